@@ -1,0 +1,71 @@
+Namespace Forms
+Partial Public NotInheritable Class MajFacture
+    Inherits GallaTor.Winforms.KryptonToolkit.Forms.BaseForm
+    Implements CompteTiers.IMajFactureForm
+
+    Private WithEvents Pan_Editions As Krypton.Toolkit.KryptonPanel
+    Private WithEvents Pan_SuiviPaiement As Krypton.Toolkit.KryptonPanel
+    Private WithEvents Pan_DetailArticles As Krypton.Toolkit.KryptonPanel
+    Private WithEvents Pan_Destinataire As Krypton.Toolkit.KryptonPanel
+    Private WithEvents ucMajPaiement As Controls.CtlFactureMajPaiement
+    Private WithEvents dGrid_Paiements As GallaTor.Winforms.KryptonToolkit.Controls.DataGridView
+    Private WithEvents SubPan_Articles As Krypton.Toolkit.KryptonPanel
+    Private WithEvents Lbl_TitGridArticles As Krypton.Toolkit.KryptonLabel
+    Private WithEvents Lbl_TitGridEditions As Krypton.Toolkit.KryptonLabel
+    Private WithEvents SubPan_Paiements As Krypton.Toolkit.KryptonPanel
+    Private WithEvents Lbl_TitGridPaiements As Krypton.Toolkit.KryptonLabel
+    Private WithEvents Txt_StatutTxt As GallaTor.Winforms.KryptonToolkit.Controls.LabeledTextBox
+    Private WithEvents Col_LblRelance As DataGridViewTextBoxColumn
+    Private WithEvents Col_LblTypeEdition As DataGridViewTextBoxColumn
+    Private WithEvents Col_DtHeEdition As DataGridViewTextBoxColumn
+    Private WithEvents Col_Libelle As DataGridViewTextBoxColumn
+    Private WithEvents Col_CdReponse As DataGridViewTextBoxColumn
+    Private WithEvents txtCotisation As GallaTor.Winforms.KryptonToolkit.Controls.LabeledTextBox
+    Private WithEvents tabPanels As TabControl
+    Private WithEvents TabPage1 As TabPage
+    Private WithEvents TabPage2 As TabPage
+    Private WithEvents TabPage3 As TabPage
+    Private WithEvents TabPage4 As TabPage
+    Private WithEvents TabPage5 As TabPage
+    Private WithEvents DtPick_Valeur As GallaTor.Winforms.KryptonToolkit.Controls.LabeledDateSelector
+    Private WithEvents txtTypeRelance As GallaTor.Winforms.KryptonToolkit.Controls.LabeledTextBox
+    Private WithEvents txtDtDernRelance As GallaTor.Winforms.KryptonToolkit.Controls.LabeledDateSelector
+    Private WithEvents txtDtRejetPrel As GallaTor.Winforms.KryptonToolkit.Controls.LabeledDateSelector
+    Private WithEvents ctlDetenteur As Lordaren.Winforms.KryptonToolkit.Controls.TiersDetenteurSelector
+    Private WithEvents DtPick_DtPrel As GallaTor.Winforms.KryptonToolkit.Controls.LabeledDateSelector
+    Private WithEvents txtCommune As GallaTor.Winforms.KryptonToolkit.Controls.LabeledTextBox
+    Private WithEvents txtCodePostal As GallaTor.Winforms.KryptonToolkit.Controls.LabeledTextBox
+    Private WithEvents txtDistributionSpeciale As GallaTor.Winforms.KryptonToolkit.Controls.LabeledTextBox
+    Private WithEvents txtPays As GallaTor.Winforms.KryptonToolkit.Controls.LabeledTextBox
+    Private WithEvents txtAdressePrincipale As GallaTor.Winforms.KryptonToolkit.Controls.LabeledTextBox
+    Private WithEvents txtComplementAdresse As GallaTor.Winforms.KryptonToolkit.Controls.LabeledTextBox
+    Private WithEvents txtDestinataire2 As GallaTor.Winforms.KryptonToolkit.Controls.LabeledTextBox
+    Private WithEvents txtDestinataire1 As GallaTor.Winforms.KryptonToolkit.Controls.LabeledTextBox
+    Private WithEvents TabPage6 As TabPage
+    Private WithEvents Pan_Diminutions As Krypton.Toolkit.KryptonPanel
+    Private WithEvents Lbl_TitGridDiminutions As Krypton.Toolkit.KryptonLabel
+    Private WithEvents KryptonButton1 As Krypton.Toolkit.KryptonButton
+    Private WithEvents dGrid_Diminutions As GallaTor.Winforms.KryptonToolkit.Controls.DataGridView
+    Private WithEvents KryptonButton2 As Krypton.Toolkit.KryptonButton
+    Private WithEvents KryptonButton3 As Krypton.Toolkit.KryptonButton
+    Private WithEvents KryptonButton4 As Krypton.Toolkit.KryptonButton
+    Private WithEvents dBindDiminutions As BindingSource
+    Private WithEvents LibelleTotalHT As DataGridViewTextBoxColumn
+    Private WithEvents LibelleTotalTva As DataGridViewTextBoxColumn
+    Private WithEvents LibelleTotalTtc As DataGridViewTextBoxColumn
+    Private WithEvents NombreUbe As DataGridViewTextBoxColumn
+    Private WithEvents EspeceCVO As DataGridViewTextBoxColumn
+    Private WithEvents Commentaire As DataGridViewTextBoxColumn
+    Private WithEvents Col_NbElement As DataGridViewTextBoxColumn
+    Private WithEvents Col_LibArticle As DataGridViewTextBoxColumn
+    Private WithEvents Col_PrixUnitHT As DataGridViewTextBoxColumn
+    Private WithEvents TauxRemise As DataGridViewTextBoxColumn
+    Private WithEvents MontantUnitTotalHT As DataGridViewTextBoxColumn
+    Private WithEvents Col_TotalHT As DataGridViewTextBoxColumn
+    Private WithEvents Col_TauxTVA As DataGridViewTextBoxColumn
+    Private WithEvents Col_TotalTVA As DataGridViewTextBoxColumn
+    Private WithEvents Col_TotalTTC As DataGridViewTextBoxColumn
+    Private WithEvents Col_Observations As DataGridViewTextBoxColumn
+    Private WithEvents btnImprDetailTitre As Krypton.Toolkit.KryptonButton
+End Class
+End Namespace
