@@ -1,0 +1,50 @@
+-- Schema of the program's database (PostgreSQL stand-in for the SQL Server the code was written for).
+-- Names are those the given SQL uses, unquoted. Flags the given SQL writes as -1/0 are smallint.
+DROP SCHEMA IF EXISTS dbo CASCADE;
+CREATE SCHEMA dbo;
+
+-- InterServices registry (outside the billing program: read here, filled by reference.sql or by tests)
+CREATE TABLE dbo.IS_COMPTABILITE (
+    IdComptabilite integer PRIMARY KEY,
+    Libelle varchar(100) NOT NULL
+);
+
+CREATE TABLE dbo.IS_ORGANISME (
+    IdOrganisme varchar(10) PRIMARY KEY,
+    LibelleCourt varchar(50) NOT NULL,
+    Libelle varchar(150) NOT NULL,
+    CdComptabilite integer NOT NULL REFERENCES dbo.IS_COMPTABILITE,
+    EstGds smallint NOT NULL DEFAULT 0,
+    EstAtm smallint NOT NULL DEFAULT 0
+);
+
+CREATE TABLE dbo.IS_USER (
+    Login varchar(50) PRIMARY KEY,
+    Nom varchar(100) NOT NULL,
+    Prenom varchar(100) NOT NULL DEFAULT ''
+);
+
+-- Billing
+CREATE TABLE dbo.FAC_REF_DIVERS (
+    IdRefDivers serial PRIMARY KEY,
+    TypeRef varchar(10) NOT NULL,
+    Code varchar(10) NOT NULL,
+    Libelle varchar(150) NOT NULL,
+    LibelleCourt varchar(50),
+    ValRef varchar(50),
+    Ordre integer NOT NULL DEFAULT 0,
+    UNIQUE (TypeRef, Code)
+);
+
+CREATE TABLE dbo.FAC_OFFRE_SERVICE (
+    IdOffreService serial PRIMARY KEY,
+    CdOrganisme varchar(10) NOT NULL REFERENCES dbo.IS_ORGANISME,
+    TypeContrat varchar(10) NOT NULL,
+    Intitule varchar(150) NOT NULL,
+    Detail varchar(250)
+);
+
+CREATE TABLE dbo.FAC_REF_ARTICLE (
+    IdReference serial PRIMARY KEY,
+    CdOffreService integer REFERENCES dbo.FAC_OFFRE_SERVICE
+);

@@ -1,0 +1,32 @@
+Imports System.Configuration
+Imports Lordaren.Authentication.Entities
+
+Namespace Global.Lordaren.Apps.GestIpg
+
+    ''' <summary>Ce que l'application sait d'elle-même au démarrage : l'utilisateur connecté et la messagerie.</summary>
+    Public Class GestIpgRuntimeSettings
+
+        Public Sub New(user As User)
+            Me.User = user
+        End Sub
+
+        ''' <summary>L'utilisateur connecté.</summary>
+        Public ReadOnly Property User As User
+
+        ''' <summary>Le serveur SMTP (réglage "SmtpHost", localhost par défaut).</summary>
+        Public ReadOnly Property ClientSmtp As Net.Mail.SmtpClient
+            Get
+                Return New Net.Mail.SmtpClient(If(ConfigurationManager.AppSettings("SmtpHost"), "localhost"))
+            End Get
+        End Property
+
+        ''' <summary>L'adresse du concepteur, destinataire des courriels en mode test (réglage "MailConcepteur").</summary>
+        Public ReadOnly Property MailConcepteur As String
+            Get
+                Return ConfigurationManager.AppSettings("MailConcepteur")
+            End Get
+        End Property
+
+    End Class
+
+End Namespace

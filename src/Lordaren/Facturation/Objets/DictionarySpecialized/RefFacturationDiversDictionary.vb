@@ -1,0 +1,29 @@
+Namespace Global.Lordaren.Facturation.Objets.DictionarySpecialized
+
+    ''' <summary>Les valeurs de référence d'un type, par code.</summary>
+    Public Class RefFacturationDiversDictionary
+        Inherits Dictionary(Of String, RefFacturationDivers)
+
+        Protected Sub New(typeRef As String)
+            For Each r In RefFacturationDiversCollection.Load(typeRef)
+                Add(r.Code, r)
+            Next
+        End Sub
+
+    End Class
+
+    ''' <summary>Les types de contrat d'une offre de service (FATYCO).</summary>
+    Public NotInheritable Class TypeContratOffreServiceDictionary
+        Inherits RefFacturationDiversDictionary
+
+        Private Sub New()
+            MyBase.New("FATYCO")
+        End Sub
+
+        Public Shared Function NewInstance() As TypeContratOffreServiceDictionary
+            Return New TypeContratOffreServiceDictionary
+        End Function
+
+    End Class
+
+End Namespace

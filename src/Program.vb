@@ -1,0 +1,42 @@
+Imports Lordaren.Apps.GestIpg
+Imports Lordaren.Authentication.Entities
+Imports Microsoft.Extensions.DependencyInjection
+
+''' <summary>Le démarrage : les services de l'application, puis l'écran nommé sur la ligne de commande.</summary>
+Public Module Program
+
+    ''' <summary>Les écrans que l'on ouvre par leur nom, et ce que le shell faisait pour chacun.</summary>
+    Public ReadOnly Screens As New Dictionary(Of String, Func(Of IServiceProvider, Form))(StringComparer.OrdinalIgnoreCase) From {
+        {"ParamOffreService", Function(s) New Forms.Parametres.ParamOffreService(s)}
+    }
+
+    ''' <summary>Les services que les écrans demandent, pour l'utilisateur du réglage "User" (par défaut le login du système).</summary>
+    Public Function BuildServices() As IServiceProvider
+        Dim login = Configuration.ConfigurationManager.AppSettings("User")
+        If String.IsNullOrEmpty(login) Then login = Environment.UserName
+        Dim user = Global.Lordaren.Authentication.Entities.User.GetUser(login)
+        If user Is Nothing Then Throw New InvalidOperationException("Utilisateur inconnu : " & login)
+
+        Dim services As New ServiceCollection
+        services.AddSingleton(New GestIpgRuntimeSettings(user))
+        services.AddSingleton(Of Global.Lordaren.Facturation.FacturationUserSettings)()
+        Return services.BuildServiceProvider()
+    End Function
+
+    ''' <summary>Crée l'écran de ce nom comme le shell le faisait.</summary>
+    Public Function CreateScreen(name As String, services As IServiceProvider) As Form
+        Return Screens(name)(services)
+    End Function
+
+    Public Function Main(args As String()) As Integer
+        If args.Length = 0 OrElse Not Screens.ContainsKey(args(0)) Then
+            Console.WriteLine("Écrans : " & String.Join(", ", Screens.Keys))
+            Return If(args.Length = 0, 0, 1)
+        End If
+        Application.EnableVisualStyles()
+        Application.SetCompatibleTextRenderingDefault(False)
+        Application.Run(CreateScreen(args(0), BuildServices()))
+        Return 0
+    End Function
+
+End Module

@@ -1,0 +1,85 @@
+' Stand-in for the maker's GallaTor entity collection base: a bindable list of entities, filled from
+' the entity's table, saved as a whole.
+Imports System.ComponentModel
+Imports GallaTor.Data
+Imports Microsoft.Data.SqlClient
+
+Namespace GallaTor.Objets.Core
+
+    ''' <summary>A bindable list of entities.</summary>
+    Public Class BaseEntityCollection(Of T As {BaseEntity, New})
+        Inherits BindingList(Of T)
+
+        Public Event DataSaved As EventHandler
+        Public Event DataSaveError As EventHandler
+
+        Public Sub New()
+        End Sub
+
+        Public Sub New(items As IEnumerable(Of T))
+            AddRange(items)
+        End Sub
+
+        Public Sub AddRange(items As IEnumerable(Of T))
+            For Each i In items
+                Add(i)
+            Next
+        End Sub
+
+        ''' <summary>Index of the object with that ObjectId, or -1.</summary>
+        Public Function FindObjectIndexByGuid(id As Guid) As Integer
+            For i = 0 To Count - 1
+                If Item(i).ObjectId = id Then Return i
+            Next
+            Return -1
+        End Function
+
+        ''' <summary>Puts the object in place of the one with the same ObjectId.</summary>
+        Public Sub UpdateElement(element As T)
+            Dim i = FindObjectIndexByGuid(element.ObjectId)
+            If i <> -1 Then Item(i) = element
+        End Sub
+
+        Public ReadOnly Property ChangedItems As List(Of T)
+            Get
+                Return Me.Where(Function(i) i.IsDirty).ToList
+            End Get
+        End Property
+
+        ''' <summary>Adds one entity per row of the table.</summary>
+        Public Sub Fill(dt As DataTable)
+            RaiseListChangedEvents = False
+            For Each row As DataRow In dt.Rows
+                Dim e As New T
+                e.Fill(row)
+                Add(e)
+            Next
+            RaiseListChangedEvents = True
+            ResetBindings()
+        End Sub
+
+        ''' <summary>Fills from the entity's table; the clause follows WHERE and may end with ORDER BY.</summary>
+        Protected Sub FillWhere(clause As String, ParamArray parameters As SqlParameter())
+            Dim m = EntityMap.Of(GetType(T))
+            Using db As New DataWorker
+                Fill(db.GetDataTable(CommandType.Text, "SELECT * FROM " & m.Table & " WHERE " & clause, parameters))
+            End Using
+        End Sub
+
+        ''' <summary>Saves every changed entity; deleted ones leave the list.</summary>
+        Public Function SaveToDatabase() As Boolean
+            Dim ok = True
+            For Each e In ChangedItems
+                If e.SaveToDatabase() Then
+                    If e.DataState = DataState.Deleted Then Remove(e)
+                Else
+                    ok = False
+                End If
+            Next
+            If ok Then RaiseEvent DataSaved(Me, EventArgs.Empty) Else RaiseEvent DataSaveError(Me, EventArgs.Empty)
+            Return ok
+        End Function
+
+    End Class
+
+End Namespace
