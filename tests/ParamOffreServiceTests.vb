@@ -1,4 +1,5 @@
 Imports Lordaren.InterServices.Objets
+Imports Lordaren.Winforms.KryptonToolkit.Controls
 Imports Xunit
 
 ''' <summary>ParamOffreService: the service offers of an organisme.</summary>
@@ -11,7 +12,7 @@ Public Class ParamOffreServiceTests
         Db.Reset()
         Db.Execute("INSERT INTO dbo.FAC_OFFRE_SERVICE (CdOrganisme, TypeContrat, Intitule, Detail) VALUES ('CARAE','TR','Conseil','d1'), ('CARAE','CO','Suivi','d2'), ('GDS67','TR','Autre',NULL)")
         _Form = Ui.Open("ParamOffreService")
-        Ui.Find(Of Control)(_Form, "ctlOrg_Organisme").GetType.GetProperty("Organisme").SetValue(Ui.Find(Of Control)(_Form, "ctlOrg_Organisme"), Organisme.GetOrganisme("CARAE"))
+        Ui.Find(Of OrganismeSelector)(_Form, "ctlOrg_Organisme").Organisme = Organisme.GetOrganisme("CARAE")
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -54,6 +55,7 @@ Public Class ParamOffreServiceTests
     Public Sub OfferWithoutTitleIsRefused()
         Click("Btn_New")
         Click("Btn_Ajouter")
+        Assert.Contains("intitulé est obligatoire", GallaTor.UI.Core.UserMessage.LastMessage)
         Assert.Equal(3L, Db.Scalar("SELECT COUNT(*) FROM dbo.FAC_OFFRE_SERVICE"))
         Assert.True(Ui.Find(Of Button)(_Form, "Btn_Ajouter").Enabled)
     End Sub

@@ -7,7 +7,7 @@ Imports Npgsql
 Public Module Db
 
     Public Sub Reset()
-        Dim folder = Path.Combine(Path.GetDirectoryName(GetType(Db).Assembly.Location), "Database")
+        Dim folder = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Database")
         Execute(File.ReadAllText(Path.Combine(folder, "schema.sql")) & File.ReadAllText(Path.Combine(folder, "reference.sql")))
     End Sub
 
@@ -35,6 +35,9 @@ End Module
 Public Module Ui
 
     Public Function Open(name As String) As Form
+        ' No message box may wait for a person: questions are answered Yes unless a test says otherwise.
+        GallaTor.UI.Core.UserMessage.AutoResponse = GallaTor.UI.Core.UserMessageResponse.Yes
+        GallaTor.UI.Core.UserMessage.LastMessage = Nothing
         Dim f = Global.Lordaren.Facturation.Winforms.KryptonToolkit.Program.CreateScreen(name, Global.Lordaren.Facturation.Winforms.KryptonToolkit.Program.BuildServices())
         f.Show()
         Application.DoEvents()

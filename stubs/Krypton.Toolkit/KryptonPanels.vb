@@ -50,8 +50,8 @@ Namespace Krypton.Toolkit
         End Sub
     End Class
 
-    ''' <summary>A GroupBox; its controls go in .Panel. The caption is Values.Heading, followed by
-    ''' Values.Description when there is one; Text is the heading.</summary>
+    ''' <summary>A GroupBox; its controls go in .Panel. Setting Values.Heading or Values.Description
+    ''' sets the caption (Text) to the heading, followed by the description when there is one.</summary>
     Public Class KryptonGroupBox
         Inherits GroupBox
         Implements ISupportInitialize
@@ -68,22 +68,8 @@ Namespace Krypton.Toolkit
 
         Public Property CaptionStyle As LabelStyle
 
-        Public Overrides Property Text As String
-            Get
-                If Values Is Nothing Then Return MyBase.Text
-                Return Values.Heading
-            End Get
-            Set(value As String)
-                If Values Is Nothing Then
-                    MyBase.Text = value
-                Else
-                    Values.Heading = value
-                End If
-            End Set
-        End Property
-
         Private Sub ShowCaption()
-            MyBase.Text = If(Values.Description.Length = 0, Values.Heading, Values.Heading & " - " & Values.Description)
+            Text = If(Values.Description.Length = 0, Values.Heading, Values.Heading & " - " & Values.Description)
         End Sub
 
         Private Sub BeginInitCore() Implements ISupportInitialize.BeginInit

@@ -28,7 +28,7 @@ Namespace Krypton.Toolkit
             End Set
         End Property
 
-        Public Property DropDownArrowColor As Color = Color.Empty
+        Public Property DropDownArrowColor As Color?
     End Class
 
     ''' <summary>Values of KryptonLabel: Text and Image are the label's own.</summary>

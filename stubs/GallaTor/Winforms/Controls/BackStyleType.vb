@@ -25,24 +25,24 @@ Namespace GallaTor.Winforms.KryptonToolkit.Controls
 
     Friend Module BackStyles
 
-        ''' <summary>The back colour a style gives; Color.Empty lets the control take its parent's.</summary>
-        Friend Function BackColorOf(style As BackStyleType) As Color
+        ''' <summary>Gives the control the back colour of the style; NotSet, Ignore and OverrideBackStyle leave it as set.</summary>
+        Friend Sub Apply(target As Control, style As BackStyleType)
             Select Case style
+                Case BackStyleType.NotSet, BackStyleType.Ignore, BackStyleType.OverrideBackStyle
                 Case BackStyleType.Transparent
-                    Return Color.Transparent
-                Case BackStyleType.Opaque, BackStyleType.DefaultControl, BackStyleType.Standard, BackStyleType.ControlColor,
-                     BackStyleType.ControlBackColor, BackStyleType.Panel, BackStyleType.Container, BackStyleType.SKIN
-                    Return SystemColors.Control
+                    target.BackColor = Color.Transparent
+                Case BackStyleType.Inherit, BackStyleType.Default
+                    target.BackColor = Color.Empty
                 Case BackStyleType.Workspace
-                    Return SystemColors.AppWorkspace
+                    target.BackColor = SystemColors.AppWorkspace
                 Case BackStyleType.Background, BackStyleType.Editable
-                    Return SystemColors.Window
+                    target.BackColor = SystemColors.Window
                 Case BackStyleType.ControlGridBrush
-                    Return SystemColors.ControlLight
+                    target.BackColor = SystemColors.ControlLight
                 Case Else
-                    Return Color.Empty
+                    target.BackColor = SystemColors.Control
             End Select
-        End Function
+        End Sub
 
     End Module
 

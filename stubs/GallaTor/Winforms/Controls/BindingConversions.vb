@@ -17,7 +17,7 @@ Namespace GallaTor.Winforms.KryptonToolkit.Controls
                         AddHandler b.Format, AddressOf OnConvert
                         AddHandler b.Parse, AddressOf OnConvert
                     End If
-                End Sub)
+                End Sub
         End Sub
 
         Private Sub OnConvert(sender As Object, e As ConvertEventArgs)
@@ -28,13 +28,14 @@ Namespace GallaTor.Winforms.KryptonToolkit.Controls
         ''' <summary>Converts value to target when one of the known conversions applies.</summary>
         Friend Function TryConvert(value As Object, target As Type, ByRef result As Object) As Boolean
             If target Is Nothing Then Return False
-            Dim nullable = Nullable.GetUnderlyingType(target) IsNot Nothing
+            Dim isNullable = Nullable.GetUnderlyingType(target) IsNot Nothing
             Dim t = If(Nullable.GetUnderlyingType(target), target)
             If value Is Nothing OrElse TypeOf value Is DBNull Then
-                If t Is GetType(Date) AndAlso Not nullable Then result = Date.MinValue : Return True
-                If t Is GetType(DateOnly) AndAlso Not nullable Then result = DateOnly.MinValue : Return True
+                If t Is GetType(Date) AndAlso Not isNullable Then result = Date.MinValue : Return True
+                If t Is GetType(DateOnly) AndAlso Not isNullable Then result = DateOnly.MinValue : Return True
                 Return False
             End If
+            If isNullable AndAlso TypeOf value Is Date AndAlso DirectCast(value, Date) = Date.MinValue Then result = Nothing : Return True
             If t.IsInstanceOfType(value) Then Return False
             If t Is GetType(Date) AndAlso TypeOf value Is DateOnly Then
                 result = DirectCast(value, DateOnly).ToDateTime(TimeOnly.MinValue)
@@ -42,7 +43,7 @@ Namespace GallaTor.Winforms.KryptonToolkit.Controls
             End If
             If t Is GetType(DateOnly) AndAlso TypeOf value Is Date Then
                 Dim d = DirectCast(value, Date)
-                result = If(d = Date.MinValue AndAlso nullable, Nothing, CObj(DateOnly.FromDateTime(d)))
+                result = If(d = Date.MinValue AndAlso isNullable, Nothing, CObj(DateOnly.FromDateTime(d)))
                 Return True
             End If
             If t Is GetType(NewAnnee) Then

@@ -1,0 +1,123 @@
+' Stand-in for the maker's GallaTor framework, GallaTor.Winforms.KryptonToolkit.Controls: GroupBoxPanel, a group box with a caption
+' (heading and description) around a panel that holds its controls.
+Imports System.ComponentModel
+
+Namespace GallaTor.Winforms.KryptonToolkit.Controls
+
+    Public Class GroupBoxPanel
+        Inherits GroupBox
+        Implements ISupportInitialize
+
+        ''' <summary>The panel inside the group box.</summary>
+        Public NotInheritable Class ContentPanel
+            Inherits Panel
+            Implements ISupportInitialize
+
+            Public Sub BeginInit() Implements ISupportInitialize.BeginInit
+                SuspendLayout()
+            End Sub
+
+            Public Sub EndInit() Implements ISupportInitialize.EndInit
+                ResumeLayout(True)
+            End Sub
+        End Class
+
+        ''' <summary>The caption texts.</summary>
+        <TypeConverter(GetType(ExpandableObjectConverter))>
+        Public NotInheritable Class CaptionValues
+            Private ReadOnly _Owner As GroupBoxPanel
+            Private _Heading As String = String.Empty
+            Private _Description As String = String.Empty
+
+            Friend Sub New(owner As GroupBoxPanel)
+                _Owner = owner
+            End Sub
+
+            Public Property Heading As String
+                Get
+                    Return _Heading
+                End Get
+                Set(value As String)
+                    _Heading = If(value, String.Empty)
+                    _Owner.ShowCaption()
+                End Set
+            End Property
+
+            Public Property Description As String
+                Get
+                    Return _Description
+                End Get
+                Set(value As String)
+                    _Description = If(value, String.Empty)
+                    _Owner.ShowCaption()
+                End Set
+            End Property
+        End Class
+
+        Private _BackStyleType As BackStyleType
+        Private _CaptionStyle As Krypton.Toolkit.LabelStyle
+
+        Public Sub New()
+            SetStyle(ControlStyles.SupportsTransparentBackColor, True)
+            Values = New CaptionValues(Me)
+            Panel = New ContentPanel With {.Dock = DockStyle.Fill}
+            Controls.Add(Panel)
+        End Sub
+
+        <DesignerSerializationVisibility(DesignerSerializationVisibility.Content)>
+        Public ReadOnly Property Panel As ContentPanel
+
+        <DesignerSerializationVisibility(DesignerSerializationVisibility.Content)>
+        Public ReadOnly Property Values As CaptionValues
+
+        Private Sub ShowCaption()
+            MyBase.Text = If(Values.Description.Length = 0, Values.Heading, Values.Heading & " - " & Values.Description)
+        End Sub
+
+        ''' <summary>The heading of the caption.</summary>
+        Public Overrides Property Text As String
+            Get
+                Return Values.Heading
+            End Get
+            Set(value As String)
+                Values.Heading = value
+            End Set
+        End Property
+
+        <DefaultValue(BackStyleType.NotSet)>
+        Public Property BackStyleType As BackStyleType
+            Get
+                Return _BackStyleType
+            End Get
+            Set(value As BackStyleType)
+                _BackStyleType = value
+                BackStyles.Apply(Me, value)
+            End Set
+        End Property
+
+        ''' <summary>The caption's look: bold for titles and group-box captions, italic for the italic styles.</summary>
+        Public Property CaptionStyle As Krypton.Toolkit.LabelStyle
+            Get
+                Return _CaptionStyle
+            End Get
+            Set(value As Krypton.Toolkit.LabelStyle)
+                _CaptionStyle = value
+                Dim name = value.ToString()
+                Dim style = If(name.StartsWith("Title", StringComparison.Ordinal) OrElse name = "GroupBoxCaption", FontStyle.Bold,
+                               If(name.StartsWith("Italic", StringComparison.Ordinal), FontStyle.Italic, FontStyle.Regular))
+                Panel.Font = New Font(Panel.Font, FontStyle.Regular)
+                MyBase.Font = New Font(Font, style)
+            End Set
+        End Property
+
+        Public Sub BeginInit() Implements ISupportInitialize.BeginInit
+            SuspendLayout()
+        End Sub
+
+        Public Sub EndInit() Implements ISupportInitialize.EndInit
+            ResumeLayout(True)
+        End Sub
+
+    End Class
+
+End Namespace
