@@ -20,3 +20,9 @@ INSERT INTO dbo.FAC_REF_DIVERS (TypeRef, Code, Libelle, LibelleCourt, Ordre) VAL
     ('FATYCO', 'TR', 'Tarif', 'Tarif', 1),
     ('FATYCO', 'CO', 'Contrat', 'Contrat', 2),
     ('FATYCO', 'CV', 'Convention', 'Convention', 3);
+
+-- Types spéciaux et groupes des prestations
+INSERT INTO dbo.FAC_REF_DIVERS (TypeRef, Code, Libelle, LibelleCourt, Ordre) VALUES
+    ('FATYSP', 'COBO', 'Cotisation bovine', 'Cot. bovine', 1),
+    ('FATYSP', 'COOC', 'Cotisation ovine/caprine', 'Cot. ovine', 2),
+    ('FAGRPR', 'IPG', 'Identification', 'IPG', 1);

@@ -48,3 +48,34 @@ CREATE TABLE dbo.FAC_REF_ARTICLE (
     IdReference serial PRIMARY KEY,
     CdOffreService integer REFERENCES dbo.FAC_OFFRE_SERVICE
 );
+
+-- Paramètres : prestations
+CREATE TABLE dbo.FAC_CATEGORIE_PRESTATION (
+    CdOrganisme varchar(10) NOT NULL REFERENCES dbo.IS_ORGANISME,
+    IdCategorie varchar(10) NOT NULL,
+    LibelleCategorie varchar(100) NOT NULL,
+    EstTypeSpecial smallint NOT NULL DEFAULT 0,
+    PrefixeCategorieOctagri varchar(20),
+    PRIMARY KEY (CdOrganisme, IdCategorie)
+);
+
+CREATE TABLE dbo.FAC_PRESTATIONS (
+    IdPrestation serial PRIMARY KEY,
+    CdOrganisme varchar(10) NOT NULL,
+    CdCategorie varchar(10) NOT NULL,
+    CodePrestation varchar(20) NOT NULL,
+    LibellePrestation varchar(150) NOT NULL,
+    LibellePrestationForPrint varchar(150),
+    TauxRemisePrelAuto numeric(6,4) NOT NULL DEFAULT 0,
+    TypeSpecial varchar(10),
+    Groupe varchar(10),
+    DtDebValidite date NOT NULL,
+    DtFinValidite date,
+    FOREIGN KEY (CdOrganisme, CdCategorie) REFERENCES dbo.FAC_CATEGORIE_PRESTATION
+);
+
+-- Commandes (the orders' own columns come with the order screens)
+CREATE TABLE dbo.FAC_CDE_COMMANDE (
+    IdCommande serial PRIMARY KEY,
+    CdPrestation integer REFERENCES dbo.FAC_PRESTATIONS
+);

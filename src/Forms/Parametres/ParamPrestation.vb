@@ -358,9 +358,9 @@ Public NotInheritable Class ParamPrestation
             Btn_AjouterPrest.Enabled = False
             Btn_ModifierPrest.Enabled = False
             Btn_SupprimerPrest.Enabled = False
-            ' With nothing in edit, New requires a loaded, non-empty _Prestations. It is Nothing
-            ' when no category is selected or the category is special.
-            Btn_NewPrest.Enabled = _Prestations IsNot Nothing AndAlso _Prestations.Count > 0
+            ' With nothing in edit, New requires a loaded _Prestations. It is Nothing when no
+            ' category is selected or the category is special.
+            Btn_NewPrest.Enabled = _Prestations IsNot Nothing
 
             lblIdPrest.Text = "ID: N/A"
         Else

@@ -122,12 +122,20 @@ Namespace GallaTor.Objets.Core
             End Get
         End Property
 
-        <Browsable(False)>
-        Public ReadOnly Property KeyValue As Integer
+        ''' <summary>True while the object has no key yet (an identity key still 0).</summary>
+        Private ReadOnly Property HasNoKey As Boolean
             Get
-                Return CInt(If(Map.KeyProperty.GetValue(Me), 0))
+                Return Map.Keys.Any(Function(k) EntityMap.IsEmptyKey(k.Prop.GetValue(Me)))
             End Get
         End Property
+
+        Private Function KeyClause(ps As List(Of SqlParameter)) As String
+            Return String.Join(" AND ", Map.Keys.Select(
+                Function(k, i)
+                    ps.Add(New SqlParameter("@key" & i, EntityMap.ToDb(k.Prop.GetValue(Me))))
+                    Return k.Name & " = @key" & i
+                End Function))
+        End Function
 
         ''' <summary>Sets the properties from a row of the entity's table.</summary>
         Public Overridable Sub Fill(row As DataRow)
@@ -145,27 +153,30 @@ Namespace GallaTor.Objets.Core
             LastError = Nothing
             Try
                 Using db As New DataWorker
+                    Dim ps As New List(Of SqlParameter)
                     Select Case DataState
                         Case DataState.Unchanged
                             Return True
                         Case DataState.Added
-                            Dim cols = m.Columns.Where(Function(c) c.Prop IsNot m.KeyProperty).ToList
+                            ' An identity key is left to the database and read back.
+                            Dim cols = m.Columns.Where(Function(c) Not (m.Identity AndAlso m.Keys.Contains(c))).ToList
                             Dim sql = "INSERT INTO " & m.Table & " (" & String.Join(", ", cols.Select(Function(c) c.Name)) &
-                                      ") VALUES (" & String.Join(", ", cols.Select(Function(c, i) "@p" & i)) & ") RETURNING " & m.Key
-                            Dim key = db.ExecuteScalar(CommandType.Text, sql, cols.Select(Function(c, i) New SqlParameter("@p" & i, EntityMap.ToDb(c.Prop.GetValue(Me)))).ToArray)
-                            m.KeyProperty.SetValue(Me, Convert.ChangeType(key, m.KeyProperty.PropertyType))
-                        Case DataState.Modified
-                            Dim cols = m.Columns.Where(Function(c) c.Prop IsNot m.KeyProperty).ToList
-                            Dim sql = "UPDATE " & m.Table & " SET " & String.Join(", ", cols.Select(Function(c, i) c.Name & " = @p" & i)) & " WHERE " & m.Key & " = @key"
-                            Dim ps = cols.Select(Function(c, i) New SqlParameter("@p" & i, EntityMap.ToDb(c.Prop.GetValue(Me)))).ToList
-                            ps.Add(New SqlParameter("@key", KeyValue))
-                            If Not db.ExecuteNonQuery(CommandType.Text, sql, ps.ToArray).Success Then Return False
-                        Case DataState.Deleted
-                            If KeyValue <> 0 Then
-                                Dim r = db.ExecuteNonQuery(CommandType.Text, "DELETE FROM " & m.Table & " WHERE " & m.Key & " = @key", New SqlParameter("@key", KeyValue))
-                                If Not r.Success Then LastError = r.Exception : Return False
+                                      ") VALUES (" & String.Join(", ", cols.Select(Function(c, i) "@p" & i)) & ")"
+                            ps.AddRange(cols.Select(Function(c, i) New SqlParameter("@p" & i, EntityMap.ToDb(c.Prop.GetValue(Me)))))
+                            If m.Identity Then
+                                Dim key = db.ExecuteScalar(CommandType.Text, sql & " RETURNING " & m.Keys(0).Name, ps.ToArray)
+                                m.Keys(0).Prop.SetValue(Me, Convert.ToInt32(key))
+                            ElseIf Not Check(db.ExecuteNonQuery(CommandType.Text, sql, ps.ToArray)) Then
+                                Return False
                             End If
-                            Return True
+                        Case DataState.Modified
+                            Dim cols = m.Columns.Where(Function(c) Not m.Keys.Contains(c)).ToList
+                            Dim sql = "UPDATE " & m.Table & " SET " & String.Join(", ", cols.Select(Function(c, i) c.Name & " = @p" & i))
+                            ps.AddRange(cols.Select(Function(c, i) New SqlParameter("@p" & i, EntityMap.ToDb(c.Prop.GetValue(Me)))))
+                            If Not Check(db.ExecuteNonQuery(CommandType.Text, sql & " WHERE " & KeyClause(ps), ps.ToArray)) Then Return False
+                        Case DataState.Deleted
+                            If HasNoKey Then Return True
+                            Return Check(db.ExecuteNonQuery(CommandType.Text, "DELETE FROM " & m.Table & " WHERE " & KeyClause(ps), ps.ToArray))
                         Case Else
                             Return False
                     End Select
@@ -179,11 +190,17 @@ Namespace GallaTor.Objets.Core
             End Try
         End Function
 
+        Private Function Check(r As QueryResult) As Boolean
+            LastError = r.Exception
+            Return r.Success
+        End Function
+
         ''' <summary>Reads the object again from the database.</summary>
         Public Overridable Sub Reload()
-            If KeyValue = 0 Then Return
+            If HasNoKey Then Return
             Using db As New DataWorker
-                Dim row = db.GetDataRow(CommandType.Text, "SELECT * FROM " & Map.Table & " WHERE " & Map.Key & " = @key", New SqlParameter("@key", KeyValue))
+                Dim ps As New List(Of SqlParameter)
+                Dim row = db.GetDataRow(CommandType.Text, "SELECT * FROM " & Map.Table & " WHERE " & KeyClause(ps), ps.ToArray)
                 If row IsNot Nothing Then Fill(row)
             End Using
         End Sub
@@ -203,9 +220,15 @@ Namespace GallaTor.Objets.Core
         Private Shared ReadOnly _Maps As New Dictionary(Of Type, EntityMap)
 
         Public Table As String
-        Public Key As String
-        Public KeyProperty As PropertyInfo
+        Public Keys As New List(Of Column)
         Public Columns As New List(Of Column)
+
+        ''' <summary>A single Integer key, numbered by the database.</summary>
+        Public ReadOnly Property Identity As Boolean
+            Get
+                Return Keys.Count = 1 AndAlso Keys(0).Prop.PropertyType Is GetType(Integer)
+            End Get
+        End Property
 
         Public Shared Function [Of](t As Type) As EntityMap
             SyncLock _Maps
@@ -213,14 +236,16 @@ Namespace GallaTor.Objets.Core
                 If _Maps.TryGetValue(t, m) Then Return m
                 Dim ta = t.GetCustomAttribute(Of TableAttribute)(True)
                 If ta Is Nothing Then Throw New InvalidOperationException(t.Name & " names no table.")
-                m = New EntityMap With {.Table = ta.Name, .Key = ta.Key}
+                m = New EntityMap With {.Table = ta.Name}
                 For Each p In t.GetProperties(BindingFlags.Public Or BindingFlags.Instance)
                     Dim ca = p.GetCustomAttribute(Of ColumnAttribute)(True)
-                    If ca Is Nothing Then Continue For
-                    m.Columns.Add(New Column With {.Name = ca.Name, .Prop = p})
-                    If String.Equals(ca.Name, ta.Key, StringComparison.OrdinalIgnoreCase) Then m.KeyProperty = p
+                    If ca IsNot Nothing Then m.Columns.Add(New Column With {.Name = ca.Name, .Prop = p})
                 Next
-                If m.KeyProperty Is Nothing Then Throw New InvalidOperationException(t.Name & " maps no key column " & ta.Key)
+                For Each k In ta.Key.Split(","c).Select(Function(x) x.Trim)
+                    Dim c = m.Columns.FirstOrDefault(Function(x) String.Equals(x.Name, k, StringComparison.OrdinalIgnoreCase))
+                    If c Is Nothing Then Throw New InvalidOperationException(t.Name & " maps no key column " & k)
+                    m.Keys.Add(c)
+                Next
                 _Maps(t) = m
                 Return m
             End SyncLock
@@ -238,7 +263,13 @@ Namespace GallaTor.Objets.Core
         End Function
 
         Public Shared Function ToDb(v As Object) As Object
+            ' Date.MinValue stands for "no date" (NULL).
+            If TypeOf v Is Date AndAlso CDate(v) = Date.MinValue Then Return DBNull.Value
             Return If(v, DBNull.Value)
+        End Function
+
+        Public Shared Function IsEmptyKey(v As Object) As Boolean
+            Return v Is Nothing OrElse (TypeOf v Is Integer AndAlso CInt(v) = 0) OrElse (TypeOf v Is String AndAlso CStr(v).Length = 0)
         End Function
 
     End Class

@@ -59,7 +59,7 @@ Namespace GallaTor.Objets.Core
         End Sub
 
         ''' <summary>Fills from the entity's table; the clause follows WHERE and may end with ORDER BY.</summary>
-        Protected Sub FillWhere(clause As String, ParamArray parameters As SqlParameter())
+        Public Sub FillWhere(clause As String, ParamArray parameters As SqlParameter())
             Dim m = EntityMap.Of(GetType(T))
             Using db As New DataWorker
                 Fill(db.GetDataTable(CommandType.Text, "SELECT * FROM " & m.Table & " WHERE " & clause, parameters))

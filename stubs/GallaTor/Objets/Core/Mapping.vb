@@ -1,7 +1,7 @@
 ' Stand-in for the maker's GallaTor persistence: how an entity names its table and columns.
 Namespace GallaTor.Objets.Core
 
-    ''' <summary>The table an entity is stored in, and its key column (an identity).</summary>
+    ''' <summary>The table an entity is stored in, and its key columns (comma-separated; a single Integer key is numbered by the database).</summary>
     <AttributeUsage(AttributeTargets.Class, Inherited:=True)>
     Public NotInheritable Class TableAttribute
         Inherits Attribute

@@ -80,38 +80,36 @@ Namespace GallaTor.Winforms.KryptonToolkit.Controls
 
         ''' <summary>The years from first to last.</summary>
         Public Sub FillAnnees(first As Integer, last As Integer)
-            Dim years As New List(Of YearValue)
-            For y = first To last
-                years.Add(New YearValue(y))
-            Next
-            FillAnnees(years)
+            Fill(Enumerable.Range(first, Math.Max(0, last - first + 1)).Select(Function(y) New YearValue(y)), False)
         End Sub
 
-        ''' <summary>The years from first to this year, preceded by "all years" (YearValue.SpecialAllAnnees) when withAll is set.</summary>
+        ''' <summary>The years from first to this year, preceded by "all years" (Annee.SpecialAllAnnees) when withAll is set.</summary>
         Public Sub FillAnnees(first As Integer, withAll As Boolean)
-            FillAnnees(first)
-            If withAll Then
-                _Filling = True
-                _ComboBox.Items.Insert(0, New AnneeItem(YearValue.SpecialAllAnnees, "Toutes les années"))
-                _Filling = False
-            End If
+            Fill(Enumerable.Range(first, Math.Max(0, Date.Today.Year - first + 1)).Select(Function(y) New YearValue(y)), withAll)
         End Sub
 
-        ''' <summary>The given years, newest first; the current year (or the newest) is selected.</summary>
+        ''' <summary>The given years.</summary>
         Public Sub FillAnnees(annees As IEnumerable(Of YearValue))
-            Dim previous = _LastYear
+            Fill(annees, False)
+        End Sub
+
+        ''' <summary>Lists the years newest first and selects the year selected before, else this year, else the newest.</summary>
+        Private Sub Fill(annees As IEnumerable(Of YearValue), withAll As Boolean)
             _Filling = True
             Try
                 _ComboBox.Items.Clear()
+                If withAll Then _ComboBox.Items.Add(New AnneeItem(YearValue.SpecialAllAnnees, "Toutes les années"))
                 For Each a In annees.OrderByDescending(Function(x) BindingConversions.YearOf(x))
                     _ComboBox.Items.Add(New AnneeItem(a, a.Notation4Chiffres))
                 Next
             Finally
                 _Filling = False
             End Try
-            Dim wanted = If(previous, Date.Today.Year)
-            Annee = New YearValue(wanted)
-            If _ComboBox.SelectedIndex < 0 AndAlso _ComboBox.Items.Count > 0 Then SelectIndex(0)
+            Annee = New YearValue(If(_LastYear, Date.Today.Year))
+            If _ComboBox.SelectedIndex < 0 Then
+                Annee = New YearValue(Date.Today.Year)
+                If _ComboBox.SelectedIndex < 0 AndAlso _ComboBox.Items.Count > 0 Then SelectIndex(If(withAll AndAlso _ComboBox.Items.Count > 1, 1, 0))
+            End If
         End Sub
 
         Public Sub ClearAnnees()

@@ -16,6 +16,8 @@ Namespace GallaTor.Winforms.KryptonToolkit.Controls
                     If e.Action = CollectionChangeAction.Add AndAlso b IsNot Nothing Then
                         AddHandler b.Format, AddressOf OnConvert
                         AddHandler b.Parse, AddressOf OnConvert
+                        ' The binding has already read its value once, without the conversions.
+                        If b.IsBinding Then b.ReadValue()
                     End If
                 End Sub
         End Sub

@@ -48,9 +48,9 @@ Namespace GallaTor.Winforms.KryptonToolkit.Controls
             End If
         End Sub
 
-        ''' <summary>Adds one column per field: a check box column for Boolean fields, a text column otherwise.</summary>
-        Public Sub GenerateColumns(fields As IEnumerable(Of DataColumn))
-            For Each field In fields
+        ''' <summary>Adds one column per field (DataColumn: name, caption, type, read-only): a check box column for Boolean fields, a text column otherwise.</summary>
+        Public Sub GenerateColumns(fields As IEnumerable)
+            For Each field As DataColumn In fields
                 Dim col As DataGridViewColumn = If(field.DataType Is GetType(Boolean), New DataGridViewCheckBoxColumn(), New DataGridViewTextBoxColumn())
                 col.Name = field.ColumnName
                 col.DataPropertyName = field.ColumnName

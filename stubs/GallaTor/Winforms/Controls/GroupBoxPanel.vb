@@ -71,18 +71,8 @@ Namespace GallaTor.Winforms.KryptonToolkit.Controls
         Public ReadOnly Property Values As CaptionValues
 
         Private Sub ShowCaption()
-            MyBase.Text = If(Values.Description.Length = 0, Values.Heading, Values.Heading & " - " & Values.Description)
+            Text = If(Values.Description.Length = 0, Values.Heading, Values.Heading & " - " & Values.Description)
         End Sub
-
-        ''' <summary>The heading of the caption.</summary>
-        Public Overrides Property Text As String
-            Get
-                Return Values.Heading
-            End Get
-            Set(value As String)
-                Values.Heading = value
-            End Set
-        End Property
 
         <DefaultValue(BackStyleType.NotSet)>
         Public Property BackStyleType As BackStyleType

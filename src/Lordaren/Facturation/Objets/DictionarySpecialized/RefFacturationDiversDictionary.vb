@@ -26,4 +26,32 @@ Namespace Global.Lordaren.Facturation.Objets.DictionarySpecialized
 
     End Class
 
+    ''' <summary>Les types spéciaux d'une prestation (FATYSP).</summary>
+    Public NotInheritable Class TypeSpecialPrestationDictionary
+        Inherits RefFacturationDiversDictionary
+
+        Private Sub New()
+            MyBase.New("FATYSP")
+        End Sub
+
+        Public Shared Function NewInstance() As TypeSpecialPrestationDictionary
+            Return New TypeSpecialPrestationDictionary
+        End Function
+
+    End Class
+
+    ''' <summary>Les groupes de prestations (FAGRPR).</summary>
+    Public NotInheritable Class GroupePrestationDictionary
+        Inherits RefFacturationDiversDictionary
+
+        Private Sub New()
+            MyBase.New("FAGRPR")
+        End Sub
+
+        Public Shared Function NewInstance() As GroupePrestationDictionary
+            Return New GroupePrestationDictionary
+        End Function
+
+    End Class
+
 End Namespace
