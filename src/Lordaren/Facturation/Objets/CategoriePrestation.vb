@@ -8,32 +8,12 @@ Namespace Global.Lordaren.Facturation.Objets
     ''' <summary>Une catégorie de prestations d'un organisme, identifiée par un code saisi.</summary>
     <Table("dbo.FAC_CATEGORIE_PRESTATION", "CdOrganisme, IdCategorie")>
     Public Class CategoriePrestation
-        Inherits BaseEntity
+        Inherits EntiteOrganisme
 
-        Private _CodeOrganisme As String
         Private _IdCategorie As String
         Private _LibelleCategorie As String
         Private _EstTypeSpecial As Boolean
         Private _PrefixeCategorieOctagri As String
-
-        <Column("CdOrganisme")>
-        Public Property CodeOrganisme As String
-            Get
-                Return _CodeOrganisme
-            End Get
-            Set(value As String)
-                SetValue(_CodeOrganisme, value)
-            End Set
-        End Property
-
-        Public Property Organisme As Organisme
-            Get
-                Return If(_CodeOrganisme Is Nothing, Nothing, Organisme.GetOrganisme(_CodeOrganisme))
-            End Get
-            Set(value As Organisme)
-                CodeOrganisme = value?.IdOrganisme
-            End Set
-        End Property
 
         <Column("IdCategorie")>
         Public Property IdCategorie As String
@@ -82,7 +62,7 @@ Namespace Global.Lordaren.Facturation.Objets
                 If DataState = DataState.Added Then Return False
                 Using db = NewLordarenDataWorker.NewInstance
                     Return CLng(db.ExecuteScalar(CommandType.Text, "SELECT COUNT(*) FROM dbo.FAC_PRESTATIONS WHERE CdOrganisme = @org AND CdCategorie = @cat",
-                                                 New SqlParameter("@org", _CodeOrganisme), New SqlParameter("@cat", _IdCategorie))) > 0
+                                                 New SqlParameter("@org", CodeOrganisme), New SqlParameter("@cat", _IdCategorie))) > 0
                 End Using
             End Get
         End Property
@@ -95,6 +75,7 @@ Namespace Global.Lordaren.Facturation.Objets
         End Function
 
         Protected Overrides Sub ValidateRules(errors As List(Of String))
+            MyBase.ValidateRules(errors)
             If String.IsNullOrWhiteSpace(_IdCategorie) Then errors.Add("Le code de la catégorie est obligatoire.")
             If String.IsNullOrWhiteSpace(_LibelleCategorie) Then errors.Add("Le libellé de la catégorie est obligatoire.")
         End Sub

@@ -8,10 +8,9 @@ Namespace Global.Lordaren.Facturation.Objets
     ''' <summary>Une offre de service d'un organisme, à laquelle des références d'articles se rattachent.</summary>
     <Table("dbo.FAC_OFFRE_SERVICE", "IdOffreService")>
     Public Class OffreService
-        Inherits BaseEntity
+        Inherits EntiteOrganisme
 
         Private _IdOffreService As Integer
-        Private _CodeOrganisme As String
         Private _TypeContrat As String
         Private _Intitule As String
         Private _Detail As String
@@ -23,25 +22,6 @@ Namespace Global.Lordaren.Facturation.Objets
             End Get
             Set(value As Integer)
                 SetValue(_IdOffreService, value)
-            End Set
-        End Property
-
-        <Column("CdOrganisme")>
-        Public Property CodeOrganisme As String
-            Get
-                Return _CodeOrganisme
-            End Get
-            Set(value As String)
-                SetValue(_CodeOrganisme, value)
-            End Set
-        End Property
-
-        Public Property Organisme As Organisme
-            Get
-                Return If(_CodeOrganisme Is Nothing, Nothing, Organisme.GetOrganisme(_CodeOrganisme))
-            End Get
-            Set(value As Organisme)
-                CodeOrganisme = value?.IdOrganisme
             End Set
         End Property
 
@@ -86,7 +66,7 @@ Namespace Global.Lordaren.Facturation.Objets
         End Property
 
         Protected Overrides Sub ValidateRules(errors As List(Of String))
-            If String.IsNullOrEmpty(_CodeOrganisme) Then errors.Add("L'organisme est obligatoire.")
+            MyBase.ValidateRules(errors)
             If String.IsNullOrWhiteSpace(_TypeContrat) Then errors.Add("Le type de contrat est obligatoire.")
             If String.IsNullOrWhiteSpace(_Intitule) Then errors.Add("L'intitulé est obligatoire.")
         End Sub

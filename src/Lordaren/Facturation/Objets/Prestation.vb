@@ -8,10 +8,9 @@ Namespace Global.Lordaren.Facturation.Objets
     ''' <summary>Une prestation facturable d'une catégorie, valable entre deux dates.</summary>
     <Table("dbo.FAC_PRESTATIONS", "IdPrestation")>
     Public Class Prestation
-        Inherits BaseEntity
+        Inherits EntiteOrganisme
 
         Private _IdPrestation As Integer
-        Private _CodeOrganisme As String
         Private _CodeCategorie As String
         Private _CodePrestation As String
         Private _LibellePrestation As String
@@ -32,16 +31,6 @@ Namespace Global.Lordaren.Facturation.Objets
             End Set
         End Property
 
-        <Column("CdOrganisme")>
-        Public Property CodeOrganisme As String
-            Get
-                Return _CodeOrganisme
-            End Get
-            Set(value As String)
-                SetValue(_CodeOrganisme, value)
-            End Set
-        End Property
-
         <Column("CdCategorie")>
         Public Property CodeCategorie As String
             Get
@@ -54,7 +43,7 @@ Namespace Global.Lordaren.Facturation.Objets
 
         Public Property Categorie As CategoriePrestation
             Get
-                Return If(_CodeCategorie Is Nothing, Nothing, CategoriePrestation.GetCategoriePrestation(Organisme.GetOrganisme(_CodeOrganisme), _CodeCategorie))
+                Return If(_CodeCategorie Is Nothing, Nothing, CategoriePrestation.GetCategoriePrestation(Organisme, _CodeCategorie))
             End Get
             Set(value As CategoriePrestation)
                 ' La prestation appartient à l'organisme de sa catégorie.
@@ -156,6 +145,7 @@ Namespace Global.Lordaren.Facturation.Objets
         End Property
 
         Protected Overrides Sub ValidateRules(errors As List(Of String))
+            MyBase.ValidateRules(errors)
             If String.IsNullOrWhiteSpace(_CodePrestation) Then errors.Add("Le code de la prestation est obligatoire.")
             If String.IsNullOrWhiteSpace(_LibellePrestation) Then errors.Add("Le libellé de la prestation est obligatoire.")
             If _DateDebutValidite = Date.MinValue Then errors.Add("La date de début de validité est obligatoire.")
