@@ -103,7 +103,7 @@ Public Class ParamPrestationTests
         OpenRow("dGrid_Prestation", "dBind_Prestation", 1)
         Type("txtTauxRemise", "12,5")
         Click("Btn_ModifierPrest")
-        Assert.Equal(0.125D, Db.Scalar("SELECT TauxRemisePrelAuto FROM dbo.FAC_PRESTATIONS WHERE CodePrestation = 'P2'"))
+        Assert.Equal(0.125D, CDec(Db.Scalar("SELECT TauxRemisePrelAuto FROM dbo.FAC_PRESTATIONS WHERE CodePrestation = 'P2'")))
     End Sub
 
     <Fact>

@@ -2,7 +2,7 @@
 Namespace GallaTor.TimeDateHelpers
 
     ''' <summary>Une année, comparable à un entier.</summary>
-    Public Structure Annee
+    Public Class Annee
         Implements IComparable(Of Annee)
 
         ''' <summary>Valeur spéciale : toutes les années.</summary>
@@ -37,7 +37,17 @@ Namespace GallaTor.TimeDateHelpers
         End Function
 
         Public Function CompareTo(other As Annee) As Integer Implements IComparable(Of Annee).CompareTo
+            If other Is Nothing Then Return 1
             Return Value.CompareTo(other.Value)
+        End Function
+
+        Public Overrides Function Equals(obj As Object) As Boolean
+            Dim a = TryCast(obj, Annee)
+            Return a IsNot Nothing AndAlso a.Value = Value
+        End Function
+
+        Public Overrides Function GetHashCode() As Integer
+            Return Value
         End Function
 
         Public Overrides Function ToString() As String
@@ -52,14 +62,35 @@ Namespace GallaTor.TimeDateHelpers
             Return New Annee(a)
         End Operator
 
+        Public Shared Widening Operator CType(a As Objets.References.Annee) As Annee
+            Return If(a Is Nothing, Nothing, New Annee(a.Value))
+        End Operator
+
         Public Shared Operator =(a As Annee, b As Annee) As Boolean
+            If a Is Nothing OrElse b Is Nothing Then Return a Is b
             Return a.Value = b.Value
         End Operator
 
         Public Shared Operator <>(a As Annee, b As Annee) As Boolean
-            Return a.Value <> b.Value
+            Return Not a = b
         End Operator
 
-    End Structure
+        Public Shared Operator <(a As Annee, b As Integer) As Boolean
+            Return a.Value < b
+        End Operator
+
+        Public Shared Operator >(a As Annee, b As Integer) As Boolean
+            Return a.Value > b
+        End Operator
+
+        Public Shared Operator <=(a As Annee, b As Integer) As Boolean
+            Return a.Value <= b
+        End Operator
+
+        Public Shared Operator >=(a As Annee, b As Integer) As Boolean
+            Return a.Value >= b
+        End Operator
+
+    End Class
 
 End Namespace

@@ -14,6 +14,8 @@ Namespace GallaTor.Winforms.KryptonToolkit.Controls
                 Sub(sender As Object, e As CollectionChangeEventArgs)
                     Dim b = TryCast(e.Element, Binding)
                     If e.Action = CollectionChangeAction.Add AndAlso b IsNot Nothing Then
+                        ' An empty value of a reference-typed property is Nothing, not DBNull (which it can't hold).
+                        If b.DataSourceNullValue Is DBNull.Value Then b.DataSourceNullValue = Nothing
                         AddHandler b.Format, AddressOf OnConvert
                         AddHandler b.Parse, AddressOf OnConvert
                         ' The binding has already read its value once, without the conversions.

@@ -116,6 +116,15 @@ Namespace GallaTor.Winforms.KryptonToolkit.Controls
         ''' Bindings updated on validation would otherwise wait for the focus to leave the whole control;
         ''' bindings updated on property change write by themselves and "Never" bindings never write.
         ''' </summary>
+        ''' <summary>On leaving the control, what its own Validating handlers left in it is written to the bound object.</summary>
+        Protected Overrides Sub OnValidating(e As CancelEventArgs)
+            MyBase.OnValidating(e)
+            If e.Cancel Then Return
+            For Each bound In DataBindings.Cast(Of Binding).Select(Function(b) b.PropertyName).Distinct.ToList
+                PushUserEdit(bound)
+            Next
+        End Sub
+
         Friend Sub PushUserEdit(propertyName As String)
             If _Pushing Then Return
             _Pushing = True

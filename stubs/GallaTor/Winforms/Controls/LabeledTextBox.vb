@@ -16,6 +16,8 @@ Namespace GallaTor.Winforms.KryptonToolkit.Controls
             Size = New Size(200, 20)
             AddHandler _TextBox.TextChanged, AddressOf TextBox_TextChanged
             AddHandler _TextBox.KeyPress, Sub(sender, e) OnKeyPress(e)
+            ' Leaving the text box is leaving the control: its Validating handlers run then.
+            AddHandler _TextBox.Validating, Sub(sender, e) OnValidating(e)
         End Sub
 
         Private Sub TextBox_TextChanged(sender As Object, e As EventArgs)

@@ -45,6 +45,8 @@ Namespace GallaTor.Winforms.KryptonToolkit.Forms
         Public Sub New(services As IServiceProvider)
             MyBase.New()
             Me.Services = services
+            ' Controls that load while the designer builds them (before they have a parent) find the services here.
+            If services IsNot Nothing Then Global.GallaTor.Winforms.KryptonToolkit.Controls.KryptonUserControl.AmbientServices = services
 
             SuspendLayout()
 
