@@ -173,7 +173,10 @@ Namespace GallaTor.Data
         ''' <summary>The T-SQL forms the given SQL uses that PostgreSQL refuses.</summary>
         Public Shared Function Rewrite(sql As String) As String
             ' DELETE dbo.X WHERE … : FROM is optional in T-SQL.
-            Return Regex.Replace(sql, "\bDELETE\s+(?!FROM\b)(dbo\.\w+)", "DELETE FROM $1", RegexOptions.IgnoreCase)
+            sql = Regex.Replace(sql, "\bDELETE\s+(?!FROM\b)(dbo\.\w+)", "DELETE FROM $1", RegexOptions.IgnoreCase)
+            ' DELETE FROM X FROM X a INNER JOIN Y b ON (c) WHERE (w) : PostgreSQL joins with USING.
+            Return Regex.Replace(sql, "\bDELETE\s+FROM\s+(dbo\.\w+)\s+FROM\s+\1\s+(\w+)\s+INNER\s+JOIN\s+(dbo\.\w+)\s+(\w+)\s+ON\s+(\(.*?\))\s+WHERE\s+",
+                                 "DELETE FROM $1 $2 USING $3 $4 WHERE $5 AND ", RegexOptions.IgnoreCase)
         End Function
 
 #End Region
