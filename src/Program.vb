@@ -16,8 +16,7 @@ Public Module Program
         ' The screens read and write numbers and dates as a French user types them.
         Globalization.CultureInfo.DefaultThreadCurrentCulture = New Globalization.CultureInfo("fr-FR")
         Threading.Thread.CurrentThread.CurrentCulture = Globalization.CultureInfo.DefaultThreadCurrentCulture
-        Dim login = Configuration.ConfigurationManager.AppSettings("User")
-        If String.IsNullOrEmpty(login) Then login = Environment.UserName
+        Dim login = GestIpgRuntimeSettings.LoginUtilisateur()
         Dim user = Global.Lordaren.Authentication.Entities.User.GetUser(login)
         If user Is Nothing Then Throw New InvalidOperationException("Utilisateur inconnu : " & login)
 

@@ -26,3 +26,23 @@ INSERT INTO dbo.FAC_REF_DIVERS (TypeRef, Code, Libelle, LibelleCourt, Ordre) VAL
     ('FATYSP', 'COBO', 'Cotisation bovine', 'Cot. bovine', 1),
     ('FATYSP', 'COOC', 'Cotisation ovine/caprine', 'Cot. ovine', 2),
     ('FAGRPR', 'IPG', 'Identification', 'IPG', 1);
+
+-- Modèles d'édition (publipostage) : un modèle par type de document et par organisme. Code = préfixe de
+-- l'organisme x 10000 + numéro du type (GDS67 0, CARAE 2, CAIAE 4, EDE67 5). Les classes viennent avec
+-- les objets qu'elles impriment.
+INSERT INTO dbo.FAC_EDI_MODELE (CdEdition, CdOrganisme, TypeDocument, Libelle, ClassePublipostage, EstRelancable)
+SELECT o.Prefixe * 10000 + d.Numero, o.Org, d.Type, d.Libelle, 'Lordaren.Facturation.Editions.Publipostages.' || d.Classe, d.Relancable
+FROM (VALUES ('GDS67', 0), ('CARAE', 2), ('CAIAE', 4), ('EDE67', 5)) AS o (Org, Prefixe)
+CROSS JOIN (VALUES
+    (101, 'RECU', 'Reçu de paiement', 'PublipostageRecu', 0),
+    (102, 'ANOCHQ', 'Lettre d''anomalie chèque', 'PublipostageLettreAnomalieCheque', -1),
+    (103, 'BONFAB', 'Bon de commande fabricant', 'PublipostageBonFabricant', 0),
+    (201, 'ADHPRL', 'Mandat de prélèvement automatique', 'PublipostageAdhesionPrelAuto', 0),
+    (202, 'AVEPRL', 'Avenant au mandat de prélèvement', 'PublipostageAvenantPrelAuto', 0),
+    (301, 'RELANC', 'Relance de facture impayée', 'PublipostageRelance', -1),
+    (9107, 'DETTIT', 'Copie détail du titre', 'PublipostageDetailTitre', 0),
+    (9108, 'AVIPRL', 'Avis de prélèvement', 'PublipostageAvisPrelevement', 0),
+    (9109, 'LETCVO', 'Lettre d''abandon de CVO', 'PublipostageLettreAbandonCvo', 0)
+) AS d (Numero, Type, Libelle, Classe, Relancable)
+WHERE NOT (o.Org = 'GDS67' AND d.Type IN ('ANOCHQ', 'LETCVO'))
+  AND NOT (o.Org = 'EDE67' AND d.Type = 'LETCVO');

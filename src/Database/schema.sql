@@ -79,3 +79,40 @@ CREATE TABLE dbo.FAC_CDE_COMMANDE (
     IdCommande serial PRIMARY KEY,
     CdPrestation integer REFERENCES dbo.FAC_PRESTATIONS
 );
+
+-- Editions : modèles de documents imprimés par publipostage, historique des éditions et de leurs impressions
+CREATE TABLE dbo.FAC_EDI_MODELE (
+    CdEdition integer PRIMARY KEY,
+    CdOrganisme varchar(10) NOT NULL REFERENCES dbo.IS_ORGANISME,
+    TypeDocument varchar(10) NOT NULL,
+    Libelle varchar(150) NOT NULL,
+    ClassePublipostage varchar(250) NOT NULL,
+    EstRelancable smallint NOT NULL DEFAULT 0,
+    AvecReedition smallint NOT NULL DEFAULT -1
+);
+
+CREATE TABLE dbo.FAC_EDI_HISTO (
+    IdEditHisto serial PRIMARY KEY,
+    CdEdition integer NOT NULL,
+    CdOrganisme varchar(10) NOT NULL,
+    Annee integer NOT NULL,
+    TypeLien varchar(10) NOT NULL,
+    ExtLinkID integer NOT NULL,
+    Rang integer NOT NULL DEFAULT 0,
+    CdEditHistoOrigine integer REFERENCES dbo.FAC_EDI_HISTO,
+    TypeEdition varchar(1) NOT NULL DEFAULT 'U',
+    CdReponse varchar(10),
+    DtHeEdition timestamp NOT NULL,
+    UserEdition varchar(50) NOT NULL
+);
+CREATE INDEX IX_FAC_EDI_HISTO_LIEN ON dbo.FAC_EDI_HISTO (TypeLien, ExtLinkID);
+
+CREATE TABLE dbo.FAC_EDI_SUIVI (
+    IdSuivi serial PRIMARY KEY,
+    CdEditHisto integer NOT NULL REFERENCES dbo.FAC_EDI_HISTO ON DELETE CASCADE,
+    DtHeEdition timestamp NOT NULL,
+    UserEdition varchar(50) NOT NULL,
+    Imprimante varchar(250),
+    NbCopies integer NOT NULL DEFAULT 1,
+    EstReedition smallint NOT NULL DEFAULT 0
+);

@@ -53,6 +53,13 @@ Namespace GallaTor.Data
 
 #Region "Transactions"
 
+        ''' <summary>True while a transaction of this thread is open (saves then join it).</summary>
+        Public Shared ReadOnly Property TransactionEnCours As Boolean
+            Get
+                Return _Current IsNot Nothing
+            End Get
+        End Property
+
         Public Function BeginTransaction() As Guid
             If _Current IsNot Nothing Then Throw New InvalidOperationException("A transaction is already open.")
             Dim t As New OpenTransaction With {.Id = Guid.NewGuid, .Connection = OpenConnection()}

@@ -10,6 +10,12 @@ Namespace Global.Lordaren.Apps.GestIpg
             Me.User = user
         End Sub
 
+        ''' <summary>Le login de l'utilisateur : le réglage "User", sinon le login du système.</summary>
+        Public Shared Function LoginUtilisateur() As String
+            Dim login = ConfigurationManager.AppSettings("User")
+            Return If(String.IsNullOrEmpty(login), Environment.UserName, login)
+        End Function
+
         ''' <summary>L'utilisateur connecté.</summary>
         Public ReadOnly Property User As User
 
