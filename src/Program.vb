@@ -8,13 +8,16 @@ Public Module Program
     ''' <summary>Les écrans que l'on ouvre par leur nom, et ce que le shell faisait pour chacun.</summary>
     Public ReadOnly Screens As New Dictionary(Of String, Func(Of IServiceProvider, Form))(StringComparer.OrdinalIgnoreCase) From {
         {"ParamOffreService", Function(s) New Forms.Parametres.ParamOffreService(s)},
-        {"ParamPrestation", Function(s) New Forms.Parametres.ParamPrestation(s)}
+        {"ParamPrestation", Function(s) New Forms.Parametres.ParamPrestation(s)},
+        {"ParamTarif", Function(s) New Forms.Parametres.ParamTarif(s)}
     }
 
     ''' <summary>Les services que les écrans demandent, pour l'utilisateur du réglage "User" (par défaut le login du système).</summary>
     Public Function BuildServices() As IServiceProvider
-        ' The screens read and write numbers and dates as a French user types them.
-        Globalization.CultureInfo.DefaultThreadCurrentCulture = New Globalization.CultureInfo("fr-FR")
+        ' The screens read and write numbers and dates as a French user types them (Mono's French data has the Arabic percent sign).
+        Dim francais As New Globalization.CultureInfo("fr-FR")
+        francais.NumberFormat.PercentSymbol = "%"
+        Globalization.CultureInfo.DefaultThreadCurrentCulture = francais
         Threading.Thread.CurrentThread.CurrentCulture = Globalization.CultureInfo.DefaultThreadCurrentCulture
         Dim login = Configuration.ConfigurationManager.AppSettings("User")
         If String.IsNullOrEmpty(login) Then login = Environment.UserName

@@ -26,3 +26,39 @@ INSERT INTO dbo.FAC_REF_DIVERS (TypeRef, Code, Libelle, LibelleCourt, Ordre) VAL
     ('FATYSP', 'COBO', 'Cotisation bovine', 'Cot. bovine', 1),
     ('FATYSP', 'COOC', 'Cotisation ovine/caprine', 'Cot. ovine', 2),
     ('FAGRPR', 'IPG', 'Identification', 'IPG', 1);
+
+-- Tarifs des articles : types spéciaux des références, rythmes de facturation
+INSERT INTO dbo.FAC_REF_DIVERS (TypeRef, Code, Libelle, LibelleCourt, Ordre) VALUES
+    ('FATYRA', 'CVO', 'Contribution volontaire obligatoire', 'CVO', 1),
+    ('FATYRA', 'FDP', 'Frais de port', 'Port', 2),
+    ('FARYFA', 'P', 'Ponctuel', 'Ponct.', 1),
+    ('FARYFA', 'M', 'Mensuel', 'Mens.', 2),
+    ('FARYFA', 'T', 'Trimestriel', 'Trim.', 3),
+    ('FARYFA', 'A', 'Annuel', 'Ann.', 4);
+
+-- Plan comptable des tarifs, le même dans chaque comptabilité : secteurs de TVA, comptes budgétaires, sections analytiques
+INSERT INTO dbo.FAC_SECTEUR_TVA (CdComptabilite, Code, Libelle, TauxTva, DtDebValidite, DtFinValidite)
+SELECT c.IdComptabilite, s.Code, s.Libelle, s.Taux, s.Debut, s.Fin
+FROM dbo.IS_COMPTABILITE c CROSS JOIN (VALUES
+    ('N196', 'Taux normal', 0.196, DATE '2000-01-01', DATE '2013-12-31'),
+    ('N', 'Taux normal', 0.2, DATE '2014-01-01', NULL::date),
+    ('R', 'Taux réduit', 0.1, DATE '2014-01-01', NULL),
+    ('R55', 'Taux réduit 5,5 %', 0.055, DATE '2000-01-01', NULL),
+    ('E', 'Exonéré', 0, DATE '2000-01-01', NULL)) AS s (Code, Libelle, Taux, Debut, Fin)
+ORDER BY c.IdComptabilite, s.Code;
+
+INSERT INTO dbo.FAC_COMPTE_BUDGETAIRE (CdComptabilite, Code, Libelle, DtDebValidite)
+SELECT c.IdComptabilite, b.Code, b.Libelle, DATE '2000-01-01'
+FROM dbo.IS_COMPTABILITE c CROSS JOIN (VALUES
+    ('706100', 'Prestations de services'),
+    ('706200', 'Cotisations'),
+    ('707000', 'Ventes de marchandises')) AS b (Code, Libelle)
+ORDER BY c.IdComptabilite, b.Code;
+
+INSERT INTO dbo.FAC_COMPTE_ANALYTIQUE (CdComptabilite, Code, Libelle, DtDebValidite)
+SELECT c.IdComptabilite, a.Code, a.Libelle, DATE '2000-01-01'
+FROM dbo.IS_COMPTABILITE c CROSS JOIN (VALUES
+    ('CONS', 'Conseil'),
+    ('IDEN', 'Identification'),
+    ('FORM', 'Formation')) AS a (Code, Libelle)
+ORDER BY c.IdComptabilite, a.Code;

@@ -79,3 +79,67 @@ CREATE TABLE dbo.FAC_CDE_COMMANDE (
     IdCommande serial PRIMARY KEY,
     CdPrestation integer REFERENCES dbo.FAC_PRESTATIONS
 );
+
+-- Paramètres : tarifs des articles (catégories, références, tarifs) et le plan comptable qu'ils imputent
+CREATE TABLE dbo.FAC_SECTEUR_TVA (
+    IdSecteurTva serial PRIMARY KEY,
+    CdComptabilite integer NOT NULL REFERENCES dbo.IS_COMPTABILITE,
+    Code varchar(20) NOT NULL,
+    Libelle varchar(100) NOT NULL,
+    TauxTva numeric(6,4) NOT NULL,
+    DtDebValidite date NOT NULL,
+    DtFinValidite date
+);
+
+CREATE TABLE dbo.FAC_COMPTE_BUDGETAIRE (
+    IdCompteBudgetaire serial PRIMARY KEY,
+    CdComptabilite integer NOT NULL REFERENCES dbo.IS_COMPTABILITE,
+    Code varchar(20) NOT NULL,
+    Libelle varchar(100) NOT NULL,
+    DtDebValidite date NOT NULL,
+    DtFinValidite date
+);
+
+CREATE TABLE dbo.FAC_COMPTE_ANALYTIQUE (
+    IdCompteAnalytique serial PRIMARY KEY,
+    CdComptabilite integer NOT NULL REFERENCES dbo.IS_COMPTABILITE,
+    Code varchar(20) NOT NULL,
+    Libelle varchar(100) NOT NULL,
+    DtDebValidite date NOT NULL,
+    DtFinValidite date
+);
+
+CREATE TABLE dbo.FAC_CATEGORIE_ARTICLE (
+    CdOrganisme varchar(10) NOT NULL REFERENCES dbo.IS_ORGANISME,
+    IdCategorie varchar(10) NOT NULL,
+    LibelleCategorie varchar(100) NOT NULL,
+    PRIMARY KEY (CdOrganisme, IdCategorie)
+);
+
+-- The references (created above with the service offers) belong to a category.
+ALTER TABLE dbo.FAC_REF_ARTICLE
+    ADD COLUMN CdOrganisme varchar(10),
+    ADD COLUMN CdCategorie varchar(10),
+    ADD COLUMN LibelleReference varchar(150),
+    ADD COLUMN TypeSpecial varchar(10),
+    ADD COLUMN CodeExterne varchar(50),
+    ADD COLUMN EstArticleCotisation smallint NOT NULL DEFAULT 0,
+    ADD COLUMN ReferenceFournisseur varchar(50),
+    ADD FOREIGN KEY (CdOrganisme, CdCategorie) REFERENCES dbo.FAC_CATEGORIE_ARTICLE;
+
+CREATE TABLE dbo.FAC_TARIF_ARTICLE (
+    IdTarifArticle serial PRIMARY KEY,
+    CdOrganisme varchar(10) NOT NULL,
+    CdCategorie varchar(10) NOT NULL,
+    CdReference integer NOT NULL REFERENCES dbo.FAC_REF_ARTICLE,
+    Libelle varchar(150) NOT NULL,
+    MontantUnitHT numeric(12,4) NOT NULL DEFAULT 0,
+    DtDebValidite date NOT NULL,
+    DtFinValidite date,
+    Remisable smallint NOT NULL DEFAULT 0,
+    RythmeFacturation varchar(10) NOT NULL DEFAULT 'P',
+    CdSecteurTva integer NOT NULL DEFAULT 0,
+    CdCompteBudgetaire integer NOT NULL DEFAULT 0,
+    CdCompteAnalytique integer NOT NULL DEFAULT 0,
+    FOREIGN KEY (CdOrganisme, CdCategorie) REFERENCES dbo.FAC_CATEGORIE_ARTICLE
+);

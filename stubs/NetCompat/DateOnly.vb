@@ -92,6 +92,10 @@ Namespace System
             Return _Value.ToString("d")
         End Function
 
+        Public Function ToShortDateString() As String
+            Return _Value.ToShortDateString()
+        End Function
+
         Public Overloads Function ToString(format As String) As String
             Return _Value.ToString(format)
         End Function

@@ -26,7 +26,7 @@ Namespace Forms.Parametres
                 LoadReferences()
             End If
 
-            Reset_ModifCategorie()
+            Reset_ModifReference()
             RedrawCurrentCategorie()
         End Sub
 

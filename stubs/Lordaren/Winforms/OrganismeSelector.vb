@@ -21,7 +21,7 @@ Namespace Lordaren.Winforms.KryptonToolkit.Controls
         Inherits GallaTor.Winforms.KryptonToolkit.Controls.KryptonUserControl
 
         Private ReadOnly _Label As New Label With {.Text = "Organisme", .Dock = DockStyle.Left, .Width = 80, .TextAlign = ContentAlignment.MiddleLeft}
-        Private WithEvents _Liste As New ComboBox With {.DropDownStyle = ComboBoxStyle.DropDownList, .Dock = DockStyle.Fill}
+        Private WithEvents _Liste As New ComboBox With {.DropDownStyle = ComboBoxStyle.DropDownList, .Dock = DockStyle.Fill, .FormattingEnabled = True}
         Private _Loaded As Boolean
 
         Public Event OrganismeChanged As EventHandler
@@ -32,13 +32,23 @@ Namespace Lordaren.Winforms.KryptonToolkit.Controls
             Height = 22
         End Sub
 
-        Public Property DisplayMode As CtlOrganismeDisplayMode
-        Public Property LoadMode As CtlOrganismeLoadMode
+        ''' <summary>How each organisme is shown: Toujours, its code and its name; otherwise its short name.</summary>
+        Public Property DisplayMode As CtlOrganismeDisplayMode = CtlOrganismeDisplayMode.SimpleChamps
+
+        ''' <summary>Which organismes are offered: Chambre, those of the chambre (not the GDS); otherwise all of them.</summary>
+        Public Property LoadMode As CtlOrganismeLoadMode = CtlOrganismeLoadMode.AllWhenNull
 
         Private Sub EnsureLoaded()
             If _Loaded Then Return
             _Loaded = True
-            _Liste.Items.AddRange(OrganismeCollection.GetOrganismeCollection(False).ToArray)
+            Dim organismes As IEnumerable(Of Organisme) = OrganismeCollection.GetOrganismeCollection(False)
+            If LoadMode = CtlOrganismeLoadMode.Chambre Then organismes = organismes.Where(Function(o) Not o.EstGds)
+            _Liste.Items.AddRange(organismes.ToArray)
+        End Sub
+
+        Private Sub _Liste_Format(sender As Object, e As ListControlConvertEventArgs) Handles _Liste.Format
+            Dim o = TryCast(e.ListItem, Organisme)
+            If o IsNot Nothing AndAlso DisplayMode = CtlOrganismeDisplayMode.Toujours Then e.Value = o.IdOrganisme & " - " & o.Libelle
         End Sub
 
         Protected Overrides Sub OnLoad(e As EventArgs)

@@ -8,32 +8,10 @@ Namespace Global.Lordaren.Facturation.Objets
     ''' <summary>Une catégorie de prestations d'un organisme, identifiée par un code saisi.</summary>
     <Table("dbo.FAC_CATEGORIE_PRESTATION", "CdOrganisme, IdCategorie")>
     Public Class CategoriePrestation
-        Inherits EntiteOrganisme
+        Inherits CategorieOrganisme
 
-        Private _IdCategorie As String
-        Private _LibelleCategorie As String
         Private _EstTypeSpecial As Boolean
         Private _PrefixeCategorieOctagri As String
-
-        <Column("IdCategorie")>
-        Public Property IdCategorie As String
-            Get
-                Return _IdCategorie
-            End Get
-            Set(value As String)
-                SetValue(_IdCategorie, value)
-            End Set
-        End Property
-
-        <Column("LibelleCategorie")>
-        Public Property LibelleCategorie As String
-            Get
-                Return _LibelleCategorie
-            End Get
-            Set(value As String)
-                SetValue(_LibelleCategorie, value)
-            End Set
-        End Property
 
         ''' <summary>Catégorie spéciale (le code réservé [ALL] : toutes catégories).</summary>
         <Column("EstTypeSpecial")>
@@ -62,7 +40,7 @@ Namespace Global.Lordaren.Facturation.Objets
                 If DataState = DataState.Added Then Return False
                 Using db = NewLordarenDataWorker.NewInstance
                     Return CLng(db.ExecuteScalar(CommandType.Text, "SELECT COUNT(*) FROM dbo.FAC_PRESTATIONS WHERE CdOrganisme = @org AND CdCategorie = @cat",
-                                                 New SqlParameter("@org", CodeOrganisme), New SqlParameter("@cat", _IdCategorie))) > 0
+                                                 New SqlParameter("@org", CodeOrganisme), New SqlParameter("@cat", IdCategorie))) > 0
                 End Using
             End Get
         End Property
@@ -74,18 +52,8 @@ Namespace Global.Lordaren.Facturation.Objets
             Return c.FirstOrDefault
         End Function
 
-        Protected Overrides Sub ValidateRules(errors As List(Of String))
-            MyBase.ValidateRules(errors)
-            If String.IsNullOrWhiteSpace(_IdCategorie) Then errors.Add("Le code de la catégorie est obligatoire.")
-            If String.IsNullOrWhiteSpace(_LibelleCategorie) Then errors.Add("Le libellé de la catégorie est obligatoire.")
-        End Sub
-
         Protected Overrides Function CanBeDeleted() As Boolean
             Return Not EstUtilise
-        End Function
-
-        Public Overrides Function ToString() As String
-            Return _LibelleCategorie
         End Function
 
     End Class

@@ -158,16 +158,22 @@ Namespace GallaTor.Objets.Core
                         Case DataState.Unchanged
                             Return True
                         Case DataState.Added
-                            ' An identity key is left to the database and read back.
-                            Dim cols = m.Columns.Where(Function(c) Not (m.Identity AndAlso m.Keys.Contains(c))).ToList
+                            ' An identity key is left to the database and read back, unless one was given (a number typed in).
+                            Dim numbered = m.Identity AndAlso HasNoKey
+                            Dim cols = m.Columns.Where(Function(c) Not (numbered AndAlso m.Keys.Contains(c))).ToList
                             Dim sql = "INSERT INTO " & m.Table & " (" & String.Join(", ", cols.Select(Function(c) c.Name)) &
                                       ") VALUES (" & String.Join(", ", cols.Select(Function(c, i) "@p" & i)) & ")"
                             ps.AddRange(cols.Select(Function(c, i) New SqlParameter("@p" & i, EntityMap.ToDb(c.Prop.GetValue(Me)))))
-                            If m.Identity Then
+                            If numbered Then
                                 Dim key = db.ExecuteScalar(CommandType.Text, sql & " RETURNING " & m.Keys(0).Name, ps.ToArray)
                                 m.Keys(0).Prop.SetValue(Me, Convert.ToInt32(key))
                             ElseIf Not Check(db.ExecuteNonQuery(CommandType.Text, sql, ps.ToArray)) Then
                                 Return False
+                            ElseIf m.Identity Then
+                                ' The table's numbering goes on after the number given.
+                                Dim k = m.Keys(0).Name
+                                db.ExecuteScalar(CommandType.Text, "SELECT setval(pg_get_serial_sequence(@t, @k), (SELECT MAX(" & k & ") FROM " & m.Table & "))",
+                                                 New SqlParameter("@t", m.Table), New SqlParameter("@k", k.ToLowerInvariant))
                             End If
                         Case DataState.Modified
                             Dim cols = m.Columns.Where(Function(c) Not m.Keys.Contains(c)).ToList
@@ -263,8 +269,9 @@ Namespace GallaTor.Objets.Core
         End Function
 
         Public Shared Function ToDb(v As Object) As Object
-            ' Date.MinValue stands for "no date" (NULL).
+            ' Date.MinValue and DateOnly.MinValue (an unset DateOnly) stand for "no date" (NULL).
             If TypeOf v Is Date AndAlso CDate(v) = Date.MinValue Then Return DBNull.Value
+            If TypeOf v Is DateOnly AndAlso DirectCast(v, DateOnly) = DateOnly.MinValue Then Return DBNull.Value
             Return If(v, DBNull.Value)
         End Function
 

@@ -48,6 +48,47 @@ Namespace GallaTor.Winforms.KryptonToolkit.Controls
             End If
         End Sub
 
+        Private Shared ReadOnly RaiseCurrentChanged As Reflection.MethodInfo = GetType(BindingSource).GetMethod("OnCurrentChanged", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Private _Source As BindingSource
+        Private _SourceHadCurrent As Boolean
+
+        Protected Overrides Sub OnDataSourceChanged(e As EventArgs)
+            MyBase.OnDataSourceChanged(e)
+            If _Source IsNot Nothing Then
+                RemoveHandler _Source.PositionChanged, AddressOf Source_PositionChanged
+                RemoveHandler _Source.CurrentChanged, AddressOf Source_CurrentChanged
+            End If
+            _Source = TryCast(DataSource, BindingSource)
+            If _Source IsNot Nothing Then
+                _SourceHadCurrent = _Source.Position <> -1
+                AddHandler _Source.PositionChanged, AddressOf Source_PositionChanged
+                AddHandler _Source.CurrentChanged, AddressOf Source_CurrentChanged
+            End If
+        End Sub
+
+        Private Sub Source_CurrentChanged(sender As Object, e As EventArgs)
+            _SourceHadCurrent = _Source.Position <> -1
+        End Sub
+
+        ''' <summary>The bound list emptied: Mono tells only the position, .NET tells the current item too; it is told here.</summary>
+        Private Sub Source_PositionChanged(sender As Object, e As EventArgs)
+            If _Source.Position = -1 AndAlso _SourceHadCurrent AndAlso RaiseCurrentChanged IsNot Nothing Then RaiseCurrentChanged.Invoke(_Source, {EventArgs.Empty})
+        End Sub
+
+        Private Shared ReadOnly ListPosition As Reflection.FieldInfo = GetType(CurrencyManager).GetField("listposition", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+
+        ''' <summary>
+        ''' A bound list replaced by a shorter one: Mono redraws the rows at the list's old position, past the new
+        ''' list's end, and fails. The rows are cleared first: the position is then brought within the new list, as
+        ''' .NET does.
+        ''' </summary>
+        Protected Overrides Sub OnRowsRemoved(e As DataGridViewRowsRemovedEventArgs)
+            MyBase.OnRowsRemoved(e)
+            If DataSource Is Nothing OrElse BindingContext Is Nothing OrElse ListPosition Is Nothing Then Return
+            Dim cm = TryCast(BindingContext(DataSource, DataMember), CurrencyManager)
+            If cm IsNot Nothing AndAlso cm.Position >= cm.Count Then ListPosition.SetValue(cm, cm.Count - 1)
+        End Sub
+
         ''' <summary>Adds one column per field (DataColumn: name, caption, type, read-only): a check box column for Boolean fields, a text column otherwise.</summary>
         Public Sub GenerateColumns(fields As IEnumerable)
             For Each field As DataColumn In fields

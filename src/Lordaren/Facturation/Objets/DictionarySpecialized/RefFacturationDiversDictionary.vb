@@ -54,4 +54,32 @@ Namespace Global.Lordaren.Facturation.Objets.DictionarySpecialized
 
     End Class
 
+    ''' <summary>Les types spéciaux d'une référence d'article (FATYRA).</summary>
+    Public NotInheritable Class TypeSpecialReferenceArticleDictionary
+        Inherits RefFacturationDiversDictionary
+
+        Private Sub New()
+            MyBase.New("FATYRA")
+        End Sub
+
+        Public Shared Function NewInstance() As TypeSpecialReferenceArticleDictionary
+            Return New TypeSpecialReferenceArticleDictionary
+        End Function
+
+    End Class
+
+    ''' <summary>Les rythmes de facturation d'un tarif (FARYFA).</summary>
+    Public NotInheritable Class RythmeFacturationDictionary
+        Inherits RefFacturationDiversDictionary
+
+        Private Sub New()
+            MyBase.New("FARYFA")
+        End Sub
+
+        Public Shared Function NewInstance() As RythmeFacturationDictionary
+            Return New RythmeFacturationDictionary
+        End Function
+
+    End Class
+
 End Namespace
