@@ -233,7 +233,7 @@ Public Class ParamTarifTests
         Type("Txt_Libelle", "Adhésion offerte")
         UserMessage.AutoResponse = UserMessageResponse.No
         Click("Btn_AjouterTarif")
-        Assert.Contains("0,00", UserMessage.LastMessage)
+        Assert.Contains("est à 0,00 €.", UserMessage.LastMessage)
         Assert.Equal(1L, Tarifs(101))
         UserMessage.AutoResponse = UserMessageResponse.Yes
         Click("Btn_AjouterTarif")
@@ -262,7 +262,7 @@ Public Class ParamTarifTests
     Public Sub TariffOfAReferenceIsCarriedOverToNextYear()
         Assert.True(Enabled("btnReconduireTarif"))
         Click("btnReconduireTarif")
-        Assert.Contains("du produit <Adhésion annuelle>", UserMessage.LastMessage)
+        Assert.Equal("La reconduction en année N+1 du produit <Adhésion annuelle> est réalisée avec succès.", UserMessage.LastMessage)
         Assert.Equal(2, Rows("dGrid_TarifArticle").Count)
         Assert.Equal(1L, Db.Scalar("SELECT COUNT(*) FROM dbo.FAC_TARIF_ARTICLE WHERE CdReference = 101 AND MontantUnitHT = 120 AND DtDebValidite = @p0 AND DtFinValidite = @p1 AND CdSecteurTva > 0",
                                    New Date(Annee + 1, 1, 1), New Date(Annee + 1, 12, 31)))
@@ -273,7 +273,7 @@ Public Class ParamTarifTests
     <Fact>
     Public Sub TariffsOfACategoryAreCarriedOverToNextYear()
         Click("btnReconduireCategorie")
-        Assert.Contains("pour 1 produit(s).", UserMessage.LastMessage)
+        Assert.Contains("a été réalisée pour 1 produit(s).", UserMessage.LastMessage)
         Assert.Equal(2L, Tarifs(101))
     End Sub
 

@@ -77,7 +77,7 @@ Namespace Forms.Parametres
             ' A category that yields no collection gets the same warning as a run where nothing
             ' was carried over.
             If lstRef Is Nothing Then
-                UserMessage.MessageWarning("Reconduction non r�alis�e.", "Aucun produit actif n'est �ligible � la reconduction automatique du tarif sur l'ann�e N+1.")
+                UserMessage.MessageWarning("Reconduction non réalisée.", "Aucun produit actif n'est éligible à la reconduction automatique du tarif sur l'année N+1.")
                 Exit Sub
             End If
 
@@ -102,9 +102,9 @@ Namespace Forms.Parametres
             Me.CursorSetDefaut()
 
             If nbRefReconduites = 0 Then
-                UserMessage.MessageWarning("Reconduction non r�alis�e.", "Aucun produit actif n'est �ligible � la reconduction automatique du tarif sur l'ann�e N+1.")
+                UserMessage.MessageWarning("Reconduction non réalisée.", "Aucun produit actif n'est éligible à la reconduction automatique du tarif sur l'année N+1.")
             Else
-                UserMessage.MessageInformation("Reconduction termin�e.", "La reconduction automatique du tarif sur l'ann�e N+1 a �t� r�alis�e pour {0} produit(s).", nbRefReconduites)
+                UserMessage.MessageInformation("Reconduction terminée.", "La reconduction automatique du tarif sur l'année N+1 a été réalisée pour {0} produit(s).", nbRefReconduites)
             End If
         End Sub
 
@@ -117,7 +117,7 @@ Namespace Forms.Parametres
 
             ' Recuperation des libelles des offres de services de l'organisme
             Dim tmpCollOffreServices As New IntegerComboItemCollection From {
-                    {0, "[Non affect�]"}
+                    {0, "[Non affecté]"}
                 }
 
             If org IsNot Nothing Then
@@ -187,9 +187,9 @@ Namespace Forms.Parametres
             Dim lstCptBudget As New IntegerComboItemCollection
             Dim lstCptAnalytique As New IntegerComboItemCollection
 
-            lstSecteurTva.Add(0, "[Non affect�]", New SecteurTva)
-            lstCptBudget.Add(0, "[Non affect�]", New CompteBudgetaire)
-            lstCptAnalytique.Add(0, "[Non affect�]", New CompteAnalytique)
+            lstSecteurTva.Add(0, "[Non affecté]", New SecteurTva)
+            lstCptBudget.Add(0, "[Non affecté]", New CompteBudgetaire)
+            lstCptAnalytique.Add(0, "[Non affecté]", New CompteAnalytique)
 
             If tarif IsNot Nothing AndAlso tarif.Organisme IsNot Nothing AndAlso tarif.Organisme.Comptabilite IsNot Nothing Then
                 ' A default DateOnly means the start date is unset, so no dated lists are loaded.
@@ -241,7 +241,7 @@ Namespace Forms.Parametres
         ''' </summary>
         Private Shared Function CheckTarif(ByVal ta As TarifArticle) As Boolean
             If ta.MontantUnitHT = 0 Then
-                If UserMessage.MessageQuestion(MessageQuestionType.YesNo, "Montant � v�rifier", "Le montant unitaire HT de ce tarif est � 0,00 �." & vbCrLf & vbCrLf & "Etes-vous s�r de vouloir valider ce tarif avec un montant �gal � z�ro ? ") = UserMessageResponse.No Then
+                If UserMessage.MessageQuestion(MessageQuestionType.YesNo, "Montant à vérifier", "Le montant unitaire HT de ce tarif est à 0,00 €." & vbCrLf & vbCrLf & "Etes-vous sûr de vouloir valider ce tarif avec un montant égal à zéro ? ") = UserMessageResponse.No Then
                     Return False
                 End If
             End If
@@ -553,7 +553,7 @@ Namespace Forms.Parametres
             Reset_ModifTarif()
 
             Me.CursorSetDefaut()
-            UserMessage.MessageInformation("Reconduction termin�e.", "La reconduction en ann�e N+1 du produit <{0}> est r�alis�e avec succ�s.", tempRef.LibelleReference)
+            UserMessage.MessageInformation("Reconduction terminée.", "La reconduction en année N+1 du produit <{0}> est réalisée avec succès.", tempRef.LibelleReference)
         End Sub
 
 #End Region

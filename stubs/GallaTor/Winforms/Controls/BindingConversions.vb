@@ -27,6 +27,11 @@ Namespace GallaTor.Winforms.KryptonToolkit.Controls
         Private Sub OnConvert(sender As Object, e As ConvertEventArgs)
             Dim converted As Object = Nothing
             If TryConvert(e.Value, e.DesiredType, converted) Then e.Value = converted
+            ' Mono's bindings leave their format string unused: the value is shown with it here, as .NET shows it.
+            Dim b = DirectCast(sender, Binding)
+            If e.DesiredType Is GetType(String) AndAlso TypeOf e.Value Is IFormattable AndAlso Not String.IsNullOrEmpty(b.FormatString) Then
+                e.Value = DirectCast(e.Value, IFormattable).ToString(b.FormatString, b.FormatInfo)
+            End If
         End Sub
 
         ''' <summary>Converts value to target when one of the known conversions applies.</summary>

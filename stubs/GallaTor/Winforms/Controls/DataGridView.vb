@@ -48,6 +48,16 @@ Namespace GallaTor.Winforms.KryptonToolkit.Controls
             End If
         End Sub
 
+        ''' <summary>A date never set (DateOnly or Date MinValue: no date, as the date selectors show it) is shown blank.</summary>
+        Protected Overrides Sub OnCellFormatting(e As DataGridViewCellFormattingEventArgs)
+            MyBase.OnCellFormatting(e)
+            If (TypeOf e.Value Is DateOnly AndAlso DirectCast(e.Value, DateOnly) = DateOnly.MinValue) OrElse
+               (TypeOf e.Value Is Date AndAlso DirectCast(e.Value, Date) = Date.MinValue) Then
+                e.Value = String.Empty
+                e.FormattingApplied = True
+            End If
+        End Sub
+
         Private Shared ReadOnly RaiseCurrentChanged As Reflection.MethodInfo = GetType(BindingSource).GetMethod("OnCurrentChanged", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
         Private _Source As BindingSource
         Private _SourceHadCurrent As Boolean
