@@ -217,14 +217,17 @@ Public Class ParamTarifTests
     End Sub
 
     <Fact>
-    Public Sub TariffOverlappingAnotherIsRefused()
+    Public Sub NewTariffReplacesAnOpenEndedOneFromToday()
+        Db.Execute("INSERT INTO dbo.FAC_TARIF_ARTICLE (CdOrganisme, CdCategorie, CdReference, Libelle, MontantUnitHT, DtDebValidite) VALUES ('CARAE','ADH',102,'Carte',5,'01/01/2020')")
+        Current("dBind_Reference", 1)
         Click("Btn_NewTarif")
-        Type("Txt_Libelle", "Adhésion bis")
-        Type("Txt_MontantUnitHT", "100")
-        Pick("DtPick_DtDebValidite", New Date(Annee, 6, 1))
+        Assert.Equal(Date.Today, Ui.Find(Of GallaTor.Winforms.KryptonToolkit.Controls.LabeledDateSelector)(_Form, "DtPick_DtDebValidite").Value)
+        Type("Txt_MontantUnitHT", "7")
         Click("Btn_AjouterTarif")
-        Assert.Contains("chevauche le tarif « Adhésion »", UserMessage.LastMessage)
-        Assert.Equal(1L, Tarifs(101))
+        Assert.Equal(2L, Tarifs(102))
+        Dim carte = ReferenceArticle.GetReferenceArticle(102)
+        Assert.Equal(7D, TarifArticle.Load(DateOnly.FromDateTime(Date.Today), carte).MontantUnitHT)
+        Assert.Equal(5D, TarifArticle.Load(DateOnly.FromDateTime(Date.Today.AddDays(-1)), carte).MontantUnitHT)
     End Sub
 
     <Fact>

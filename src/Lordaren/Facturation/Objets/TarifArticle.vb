@@ -12,8 +12,16 @@ Namespace Global.Lordaren.Facturation.Objets
     Public Class TarifArticle
         Inherits EntiteOrganisme
 
-        ''' <summary>Un tarif est en vigueur à @date (sa fin vide : sans fin).</summary>
+        ''' <summary>Un tarif (un élément comptable) est valable à @date (sa fin vide : sans fin).</summary>
         Friend Const EN_VIGUEUR As String = "DtDebValidite <= @date AND (DtFinValidite IS NULL OR DtFinValidite >= @date)"
+
+        ''' <summary>
+        ''' Le tarif d'une référence en vigueur à @date : le dernier commencé de ceux qui y sont valables (un nouveau
+        ''' tarif remplace dès son début celui qui court encore, sans fin par exemple).
+        ''' </summary>
+        Friend Const EN_VIGUEUR_DERNIER As String = EN_VIGUEUR & " AND NOT EXISTS (SELECT 1 FROM dbo.FAC_TARIF_ARTICLE suivant " &
+            "WHERE suivant.CdReference = FAC_TARIF_ARTICLE.CdReference AND suivant.DtDebValidite > FAC_TARIF_ARTICLE.DtDebValidite " &
+            "AND suivant.DtDebValidite <= @date AND (suivant.DtFinValidite IS NULL OR suivant.DtFinValidite >= @date))"
 
         Private _IdTarifArticle As Integer
         Private _CodeCategorie As String
@@ -281,7 +289,7 @@ Namespace Global.Lordaren.Facturation.Objets
                 .CodeCompteAnalytique = If(EstValable(CompteAnalytique, debut), _CodeCompteAnalytique, 0)}
         End Function
 
-        ''' <summary>Le tarif de la référence en vigueur à la date, ou Nothing.</summary>
+        ''' <summary>Le tarif de la référence en vigueur à la date (le dernier commencé), ou Nothing.</summary>
         Public Shared Function Load(jour As DateOnly, reference As ReferenceArticle) As TarifArticle
             Return Load(jour, reference.CodeOrganisme, reference.CodeCategorie, reference.IdReference)
         End Function
@@ -289,7 +297,7 @@ Namespace Global.Lordaren.Facturation.Objets
         ''' <summary>Le tarif de la référence (organisme, catégorie, référence) en vigueur à la date, ou Nothing.</summary>
         Public Shared Function Load(jour As DateOnly, codeOrganisme As String, codeCategorie As String, codeReference As Integer) As TarifArticle
             Dim c As New TarifArticleCollection
-            c.FillWhere("CdOrganisme = @org AND CdCategorie = @cat AND CdReference = @ref AND " & EN_VIGUEUR & " ORDER BY DtDebValidite DESC LIMIT 1",
+            c.FillWhere("CdOrganisme = @org AND CdCategorie = @cat AND CdReference = @ref AND " & EN_VIGUEUR_DERNIER,
                         New SqlParameter("@org", codeOrganisme), New SqlParameter("@cat", codeCategorie),
                         New SqlParameter("@ref", codeReference), New SqlParameter("@date", jour))
             Return c.FirstOrDefault
@@ -304,22 +312,8 @@ Namespace Global.Lordaren.Facturation.Objets
                 errors.Add("La date de début de validité est obligatoire.")
             ElseIf _DateFinValidite <> DateOnly.MinValue AndAlso _DateFinValidite < _DateDebutValidite Then
                 errors.Add("La fin de validité précède son début.")
-            Else
-                ' Une référence n'a qu'un tarif en vigueur à une date.
-                Dim autre = Chevauche()
-                If autre IsNot Nothing Then errors.Add("Ce tarif chevauche le tarif « " & autre.Libelle & " » valable " & autre.LibelleValidite & ".")
             End If
         End Sub
-
-        ''' <summary>Un autre tarif de la même référence dont la période croise celle-ci, ou Nothing.</summary>
-        Private Function Chevauche() As TarifArticle
-            Dim c As New TarifArticleCollection
-            c.FillWhere("CdReference = @ref AND IdTarifArticle <> @id AND (DtFinValidite IS NULL OR DtFinValidite >= @debut)" &
-                        If(_DateFinValidite = DateOnly.MinValue, "", " AND DtDebValidite <= @fin") & " ORDER BY DtDebValidite LIMIT 1",
-                        New SqlParameter("@ref", _CodeReference), New SqlParameter("@id", _IdTarifArticle),
-                        New SqlParameter("@debut", _DateDebutValidite), New SqlParameter("@fin", _DateFinValidite))
-            Return c.FirstOrDefault
-        End Function
 
         ''' <summary>« du 01/01/2025 au 31/12/2025 », ou « à partir du 01/01/2025 » sans fin.</summary>
         Public ReadOnly Property LibelleValidite As String
@@ -353,12 +347,12 @@ Namespace Global.Lordaren.Facturation.Objets
         End Function
 
         ''' <summary>
-        ''' Les tarifs de l'organisme en vigueur à la date, par catégorie et référence ; articleCotisation filtre sur
+        ''' Les tarifs de l'organisme en vigueur à la date (un par référence), par catégorie et référence ; articleCotisation filtre sur
         ''' les références d'articles de cotisation (True), les autres (False), ou non (Null).
         ''' </summary>
         Public Shared Function Load(jour As DateOnly, org As Organisme, articleCotisation As TriState) As TarifArticleCollection
             Dim c As New TarifArticleCollection
-            c.FillWhere("CdOrganisme = @org AND " & TarifArticle.EN_VIGUEUR &
+            c.FillWhere("CdOrganisme = @org AND " & TarifArticle.EN_VIGUEUR_DERNIER &
                         If(articleCotisation = TriState.Null, "", " AND CdReference IN (SELECT IdReference FROM dbo.FAC_REF_ARTICLE WHERE EstArticleCotisation = @cot)") &
                         " ORDER BY CdCategorie, CdReference, DtDebValidite",
                         New SqlParameter("@org", org.IdOrganisme), New SqlParameter("@date", jour), New SqlParameter("@cot", CShort(articleCotisation)))
