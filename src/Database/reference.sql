@@ -1,19 +1,44 @@
 -- Reference data the jobs need and no screen creates.
-INSERT INTO dbo.IS_COMPTABILITE (IdComptabilite, Libelle) VALUES
-    (1, 'Comptabilité de la chambre'),
-    (2, 'Comptabilité du GDS'),
-    (3, 'Comptabilité de l''EDE');
+-- InterServices registry: comptabilités (codes as the code names them), their options, organismes,
+-- users, parameters
+INSERT INTO dbo.IS_COMPTABILITE (IdComptabilite, Libelle, Groupe, DtDebutValidite, EstComptabiliteCAAlsace) VALUES
+    ('CAR', 'Chambre d''agriculture Alsace (CARA)', 'CAA', '2000-01-01', -1),
+    ('CAI', 'Chambre d''agriculture Alsace - identification (CAIA)', 'CAA', '2000-01-01', -1),
+    ('CRA', 'Chambre régionale d''agriculture', 'CAA', '2000-01-01', -1),
+    ('CAB', 'Chambre d''agriculture - Bas-Rhin', 'CAA', '2000-01-01', -1),
+    ('CAH', 'Chambre d''agriculture - Haut-Rhin', 'CAA', '2000-01-01', -1),
+    ('GDS', 'GDS Alsace', NULL, '2000-01-01', 0),
+    ('GDB', 'GDS Bas-Rhin', NULL, '2000-01-01', 0),
+    ('GDH', 'GDS Haut-Rhin', NULL, '2000-01-01', 0);
 
-INSERT INTO dbo.IS_ORGANISME (IdOrganisme, LibelleCourt, Libelle, CdComptabilite, EstGds, EstAtm) VALUES
-    ('CARAE', 'CARAE', 'Chambre d''agriculture', 1, 0, 0),
-    ('CAIAE', 'CAIAE', 'Chambre d''agriculture - identification', 1, 0, -1),
-    ('CRAEL', 'CRAEL', 'Chambre régionale', 1, 0, 0),
-    ('EDE67', 'EDE67', 'Etablissement de l''élevage', 3, 0, 0),
-    ('GDS67', 'GDS67', 'Groupement de défense sanitaire', 2, -1, 0),
-    ('GDSAL', 'GDSAL', 'Groupement de défense sanitaire régional', 2, -1, 0);
+-- The Chambre's ledgers: Muse, then Octagri orders (2021), then Qualiac instead of Muse (2022)
+INSERT INTO dbo.IS_COMPTABILITE_OPTIONS (CdComptabilite, DtDebutValidite, EstComptabiliteMuse, EstComptabiliteQualiac, UsesOctagri)
+SELECT c, d, m, q, o FROM (VALUES ('CAR'), ('CAI'), ('CRA'), ('CAB'), ('CAH')) AS l(c)
+CROSS JOIN (VALUES (DATE '2000-01-01', -1, 0, 0), (DATE '2021-01-01', -1, 0, -1), (DATE '2022-01-01', 0, -1, -1)) AS v(d, m, q, o);
 
-INSERT INTO dbo.IS_USER (Login, Nom, Prenom) VALUES
-    ('facturation', 'Facturation', 'Utilisateur');
+INSERT INTO dbo.IS_ORGANISME (IdOrganisme, LibelleCourt, Libelle, CdComptabilite, EstGds, EstAtm, Departement) VALUES
+    ('CARAE', 'CARAE', 'Chambre d''agriculture', 'CAR', 0, 0, 1042),
+    ('CAIAE', 'CAIAE', 'Chambre d''agriculture - identification', 'CAI', 0, 0, 1042),
+    ('CRAEL', 'CRAEL', 'Chambre régionale', 'CRA', 0, 0, 1042),
+    ('EDE67', 'EDE67', 'Etablissement de l''élevage', 'CAB', 0, 0, 67),
+    ('GDS67', 'GDS67', 'Groupement de défense sanitaire', 'GDB', -1, 0, 67),
+    ('GDSAL', 'GDSAL', 'Groupement de défense sanitaire régional', 'GDS', -1, 0, 1042),
+    ('ATMRU', 'ATMRU', 'Fonds ATM ruminants', 'CAI', 0, -1, 1042);
+
+INSERT INTO dbo.IS_USER (Login, Nom, Prenom, CdOrganisme, EstVelbeTro) VALUES
+    ('facturation', 'Facturation', 'Utilisateur', 'CARAE', 0);
+
+INSERT INTO dbo.IS_USER_ORGANISME (Login, CdOrganisme)
+SELECT 'facturation', IdOrganisme FROM dbo.IS_ORGANISME;
+
+INSERT INTO dbo.IS_PARAM_DIVERS (CodeParam, Libelle, Valeur) VALUES
+    ('DT_INIT_PREL_OCTAGRI', 'Date d''initialisation des prélèvements dans OCTAGRI', '2021-01-01'),
+    ('DT_QUALIAC_DEMARRAGE', 'Date de démarrage de Qualiac', '2022-01-01'),
+    ('PREL_AUTO_MIN_JOURS', 'Délai minimum d''une échéance de prélèvement (jours)', '10'),
+    ('PREL_AUTO_MAX_JOURS', 'Délai maximum d''une échéance de prélèvement (jours)', '30'),
+    ('DEMFACT_FORCE_EXPORT', 'Export forcé d''une demande de facturation permis', '0'),
+    ('MAJ_RESTE_MAIL_DEST', 'Destinataire du compte rendu de mise à jour des restes', 'comptabilite@localhost'),
+    ('OCTAGRI_URL', 'Adresse de l''application OCTAGRI', 'http://localhost/octagri');
 
 -- Types de contrat des offres de service
 INSERT INTO dbo.FAC_REF_DIVERS (TypeRef, Code, Libelle, LibelleCourt, Ordre) VALUES

@@ -3,25 +3,136 @@
 DROP SCHEMA IF EXISTS dbo CASCADE;
 CREATE SCHEMA dbo;
 
--- InterServices registry (outside the billing program: read here, filled by reference.sql or by tests)
+-- InterServices registry (outside the billing program: read here; organismes, comptabilités, users and
+-- parameters come from reference.sql, tiers, their addresses and herds from the tests and tries)
 CREATE TABLE dbo.IS_COMPTABILITE (
-    IdComptabilite integer PRIMARY KEY,
-    Libelle varchar(100) NOT NULL
+    IdComptabilite varchar(3) PRIMARY KEY,
+    Libelle varchar(100) NOT NULL,
+    Groupe varchar(10),
+    DtDebutValidite date NOT NULL,
+    EstComptabiliteCAAlsace smallint NOT NULL DEFAULT 0
 );
 
+-- Options of a comptabilité from a day on (until the next row's day)
+CREATE TABLE dbo.IS_COMPTABILITE_OPTIONS (
+    IdOptions serial PRIMARY KEY,
+    CdComptabilite varchar(3) NOT NULL REFERENCES dbo.IS_COMPTABILITE,
+    DtDebutValidite date NOT NULL,
+    EstComptabiliteMuse smallint NOT NULL DEFAULT 0,
+    EstComptabiliteQualiac smallint NOT NULL DEFAULT 0,
+    UsesOctagri smallint NOT NULL DEFAULT 0,
+    UNIQUE (CdComptabilite, DtDebutValidite)
+);
+
+-- Last synchronisation of a comptabilité with an outside system ('MUSE', 'OCTA')
+CREATE TABLE dbo.IS_COMPTABILITE_SYNC (
+    CdComptabilite varchar(3) NOT NULL REFERENCES dbo.IS_COMPTABILITE,
+    Systeme varchar(10) NOT NULL,
+    DtSynchro timestamp NOT NULL,
+    UserSynchro varchar(100) NOT NULL,
+    PRIMARY KEY (CdComptabilite, Systeme)
+);
+
+-- Departement: a département number (67, 68), or 1000 + region number (1042: Alsace)
 CREATE TABLE dbo.IS_ORGANISME (
     IdOrganisme varchar(10) PRIMARY KEY,
     LibelleCourt varchar(50) NOT NULL,
     Libelle varchar(150) NOT NULL,
-    CdComptabilite integer NOT NULL REFERENCES dbo.IS_COMPTABILITE,
+    CdComptabilite varchar(3) NOT NULL REFERENCES dbo.IS_COMPTABILITE,
     EstGds smallint NOT NULL DEFAULT 0,
-    EstAtm smallint NOT NULL DEFAULT 0
+    EstAtm smallint NOT NULL DEFAULT 0,
+    Departement smallint NOT NULL DEFAULT 0
 );
 
 CREATE TABLE dbo.IS_USER (
     Login varchar(50) PRIMARY KEY,
     Nom varchar(100) NOT NULL,
-    Prenom varchar(100) NOT NULL DEFAULT ''
+    Prenom varchar(100) NOT NULL DEFAULT '',
+    CdOrganisme varchar(10) REFERENCES dbo.IS_ORGANISME,
+    EstVelbeTro smallint NOT NULL DEFAULT 0
+);
+
+-- Organismes a user may work for
+CREATE TABLE dbo.IS_USER_ORGANISME (
+    Login varchar(50) NOT NULL REFERENCES dbo.IS_USER,
+    CdOrganisme varchar(10) NOT NULL REFERENCES dbo.IS_ORGANISME,
+    PRIMARY KEY (Login, CdOrganisme)
+);
+
+-- Named parameters; Valeur holds a date as yyyy-MM-dd, a whole number, a flag as -1/0, or a text
+CREATE TABLE dbo.IS_PARAM_DIVERS (
+    CodeParam varchar(30) PRIMARY KEY,
+    Libelle varchar(150) NOT NULL,
+    Valeur varchar(250)
+);
+
+-- Tiers (ship empty). TypeTiers: 1 Personne, 2 Detenteur, 3 Producteur, 4 ProprietaireVigneron,
+-- 5 Campagne, 6 TiersRattachable, 7 Expediteur, 8 BeneficiaireAutre. Numero: 8 digits, shared by the
+-- records of one campaign or attached tiers. IdTiersRattachement: the person a holder belongs to.
+CREATE TABLE dbo.IS_TIERS (
+    IdTiers integer PRIMARY KEY,
+    TypeTiers smallint NOT NULL,
+    Numero varchar(8) NOT NULL,
+    NumeroDetenteur varchar(8),
+    IdTiersRattachement integer REFERENCES dbo.IS_TIERS,
+    Civilite varchar(20),
+    Nom varchar(100) NOT NULL,
+    Prenom varchar(100),
+    CodeOctagri varchar(20),
+    Telephone varchar(20),
+    Fax varchar(20),
+    DtDebutActivite date,
+    DtFinActivite date
+);
+CREATE INDEX ON dbo.IS_TIERS (Numero);
+
+-- TypeAdresse: 'P' main, 'F' billing, 'D' special delivery
+CREATE TABLE dbo.IS_TIERS_ADRESSE (
+    IdAdresse serial PRIMARY KEY,
+    CdTiers integer NOT NULL REFERENCES dbo.IS_TIERS,
+    TypeAdresse char(1) NOT NULL,
+    Civilite varchar(20),
+    Nom varchar(100),
+    Adresse1 varchar(100),
+    Adresse2 varchar(100),
+    CodePostal varchar(10),
+    Commune varchar(100),
+    Pays varchar(50),
+    UNIQUE (CdTiers, TypeAdresse)
+);
+
+-- Herds of a tiers. Categorie: 'HCP', 'CPL', 'CPV' or 'CPLV'
+CREATE TABLE dbo.IS_CHEPTEL (
+    IdCheptel serial PRIMARY KEY,
+    CdTiers integer NOT NULL REFERENCES dbo.IS_TIERS,
+    Espece varchar(2) NOT NULL,
+    Categorie varchar(4),
+    EstFlaguePasseport smallint NOT NULL DEFAULT 0
+);
+
+-- Octagri (outside system stand-in: its companies and orders; ship empty)
+CREATE TABLE dbo.OCT_ENTREPRISE (
+    CodeEntreprise varchar(20) PRIMARY KEY,
+    NumeroComptabilite varchar(20),
+    Civilite varchar(20),
+    Nom varchar(100) NOT NULL,
+    Adresse1 varchar(100),
+    Adresse2 varchar(100),
+    CodePostal varchar(10),
+    Commune varchar(100),
+    Pays varchar(50)
+);
+
+-- CleRdo: the key the invoices and their articles hold (OctagriCleRdo)
+CREATE TABLE dbo.OCT_COMMANDE (
+    CleRdo varchar(30) PRIMARY KEY,
+    CodeEntreprise varchar(20) REFERENCES dbo.OCT_ENTREPRISE,
+    Titre varchar(150) NOT NULL,
+    EnCours smallint NOT NULL DEFAULT 0,
+    LibelleStatut varchar(50),
+    MontantHT numeric(12,2) NOT NULL DEFAULT 0,
+    MontantTVA numeric(12,2) NOT NULL DEFAULT 0,
+    MontantTTC numeric(12,2) NOT NULL DEFAULT 0
 );
 
 -- Billing

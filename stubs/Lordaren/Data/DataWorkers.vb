@@ -28,3 +28,27 @@ Namespace Lordaren.Data
     End Class
 
 End Namespace
+
+Namespace Lordaren.Core.Data
+
+    ''' <summary>Reading the registry's rows (and their nullable texts) for the registry's objects.</summary>
+    Friend Module Registre
+
+        Friend Function Lignes(sql As String, ParamArray parameters As Microsoft.Data.SqlClient.SqlParameter()) As IEnumerable(Of DataRow)
+            Using db = NewLordarenDataWorker.NewInstance
+                Return db.GetDataTable(CommandType.Text, sql, parameters).Rows.Cast(Of DataRow).ToList
+            End Using
+        End Function
+
+        ''' <summary>The first row, or Nothing.</summary>
+        Friend Function Ligne(sql As String, ParamArray parameters As Microsoft.Data.SqlClient.SqlParameter()) As DataRow
+            Return Lignes(sql, parameters).FirstOrDefault
+        End Function
+
+        Friend Function Texte(v As Object) As String
+            Return If(v Is Nothing OrElse IsDBNull(v), Nothing, CStr(v))
+        End Function
+
+    End Module
+
+End Namespace

@@ -1,5 +1,5 @@
-' Stand-in for the maker's Lordaren.InterServices.Objets: organismes and comptabilités of the
-' InterServices registry, read from its tables (dbo.IS_ORGANISME, dbo.IS_COMPTABILITE).
+' Stand-in for the maker's Lordaren.InterServices.Objets: the organismes of the InterServices registry,
+' read from its table dbo.IS_ORGANISME.
 Imports Lordaren.Core.Data
 Imports Microsoft.Data.SqlClient
 
@@ -10,10 +10,13 @@ Namespace Lordaren.InterServices.Objets
 
         Public Property IdOrganisme As String
         Public Property LibelleCourt As String
-        Public Property Libelle As String
-        Public Property CodeComptabilite As Integer
+        Public Property LibelleLong As String
+        ''' <summary>Code of the ledger the organisme books into.</summary>
+        Public Property CodeComptabilite As String
         Public Property EstGds As Boolean
         Public Property EstAtm As Boolean
+        ''' <summary>The area the organisme covers: a département or the whole region.</summary>
+        Public Property Departement As Departement
 
         Public ReadOnly Property Comptabilite As Comptabilite
             Get
@@ -21,23 +24,39 @@ Namespace Lordaren.InterServices.Objets
             End Get
         End Property
 
+        ''' <summary>The options of the organisme's ledger on that day.</summary>
+        Public Function GetOptions(jour As Date) As OptionsComptabilite
+            Return Comptabilite.GetOptions(jour)
+        End Function
+
+        Public Function GetOptions(jour As DateOnly) As OptionsComptabilite
+            Return Comptabilite.GetOptions(jour)
+        End Function
+
         Friend Shared Function FromRow(r As DataRow) As Organisme
             Return New Organisme With {
                 .IdOrganisme = CStr(r("IdOrganisme")),
                 .LibelleCourt = CStr(r("LibelleCourt")),
-                .Libelle = CStr(r("Libelle")),
-                .CodeComptabilite = CInt(r("CdComptabilite")),
+                .LibelleLong = CStr(r("Libelle")),
+                .CodeComptabilite = CStr(r("CdComptabilite")),
                 .EstGds = CInt(r("EstGds")) <> 0,
-                .EstAtm = CInt(r("EstAtm")) <> 0}
+                .EstAtm = CInt(r("EstAtm")) <> 0,
+                .Departement = CType(CInt(r("Departement")), Departement)}
         End Function
 
         ''' <summary>The organisme of that code, or Nothing.</summary>
         Public Shared Function GetOrganisme(id As String) As Organisme
-            Using db = NewLordarenDataWorker.NewInstance
-                Dim r = db.GetDataRow(CommandType.Text, "SELECT * FROM dbo.IS_ORGANISME WHERE IdOrganisme = @id", New SqlParameter("@id", id))
-                Return If(r Is Nothing, Nothing, FromRow(r))
-            End Using
+            Dim r = Ligne("SELECT * FROM dbo.IS_ORGANISME WHERE IdOrganisme = @id", New SqlParameter("@id", id))
+            Return If(r Is Nothing, Nothing, FromRow(r))
         End Function
+
+        Public Shared Operator =(a As Organisme, b As Organisme) As Boolean
+            Return Object.Equals(a, b)
+        End Operator
+
+        Public Shared Operator <>(a As Organisme, b As Organisme) As Boolean
+            Return Not Object.Equals(a, b)
+        End Operator
 
         Public Overrides Function Equals(obj As Object) As Boolean
             Dim o = TryCast(obj, Organisme)
@@ -62,45 +81,18 @@ Namespace Lordaren.InterServices.Objets
             Return New OrganismeCollection
         End Function
 
-        ''' <summary>Every organisme, by short name.</summary>
+        ''' <summary>Every organisme, by short name (after an empty entry when asked).</summary>
         Public Shared Function GetOrganismeCollection(Optional withEmpty As Boolean = False) As OrganismeCollection
             Dim l As New OrganismeCollection
             If withEmpty Then l.Add(Nothing)
-            Using db = NewLordarenDataWorker.NewInstance
-                For Each r As DataRow In db.GetDataTable(CommandType.Text, "SELECT * FROM dbo.IS_ORGANISME ORDER BY LibelleCourt").Rows
-                    l.Add(Organisme.FromRow(r))
-                Next
-            End Using
+            l.AddRange(Read("SELECT * FROM dbo.IS_ORGANISME ORDER BY LibelleCourt"))
             Return l
         End Function
 
-    End Class
-
-    ''' <summary>A comptabilité (a ledger an organisme books into).</summary>
-    Public Class Comptabilite
-
-        Public Property IdComptabilite As Integer
-        Public Property Libelle As String
-
-        Public Shared Function GetComptabilite(id As Integer) As Comptabilite
-            Using db = NewLordarenDataWorker.NewInstance
-                Dim r = db.GetDataRow(CommandType.Text, "SELECT * FROM dbo.IS_COMPTABILITE WHERE IdComptabilite = @id", New SqlParameter("@id", id))
-                If r Is Nothing Then Return Nothing
-                Return New Comptabilite With {.IdComptabilite = CInt(r("IdComptabilite")), .Libelle = CStr(r("Libelle"))}
-            End Using
-        End Function
-
-        Public Overrides Function Equals(obj As Object) As Boolean
-            Dim o = TryCast(obj, Comptabilite)
-            Return o IsNot Nothing AndAlso o.IdComptabilite = IdComptabilite
-        End Function
-
-        Public Overrides Function GetHashCode() As Integer
-            Return IdComptabilite
-        End Function
-
-        Public Overrides Function ToString() As String
-            Return Libelle
+        Friend Shared Function Read(sql As String, ParamArray parameters As SqlParameter()) As OrganismeCollection
+            Dim l As New OrganismeCollection
+            l.AddRange(Lignes(sql, parameters).Select(AddressOf Organisme.FromRow))
+            Return l
         End Function
 
     End Class

@@ -14,10 +14,12 @@ Namespace GallaTor.Objets.Core
 
         Public Event PropertyChanged As PropertyChangedEventHandler Implements INotifyPropertyChanged.PropertyChanged
         Public Event DataStateChanged As EventHandler(Of DataStateChangedEventArgs)
+        Public Event SelectedChanged As EventHandler
 
         Private _ObjectId As Guid = Guid.NewGuid
         Private _DataState As DataState = DataState.Added
         Private _Locks As New HashSet(Of Guid)
+        Private _Selected As Boolean
 
         ''' <summary>Identity of the object in memory; a copy keeps it.</summary>
         <Browsable(False)>
@@ -45,6 +47,19 @@ Namespace GallaTor.Objets.Core
             Get
                 Return _DataState <> DataState.Unchanged
             End Get
+        End Property
+
+        ''' <summary>Whether the user ticked the object in a list; not stored, so the data state stays.</summary>
+        Public Property Selected As Boolean
+            Get
+                Return _Selected
+            End Get
+            Set(value As Boolean)
+                If value = _Selected Then Return
+                _Selected = value
+                OnPropertyChanged(NameOf(Selected))
+                RaiseEvent SelectedChanged(Me, EventArgs.Empty)
+            End Set
         End Property
 
         ''' <summary>While locked, changing a property does not change the data state.</summary>
@@ -79,6 +94,7 @@ Namespace GallaTor.Objets.Core
             Dim c = DirectCast(MemberwiseClone(), BaseEntity)
             c.PropertyChangedEvent = Nothing
             c.DataStateChangedEvent = Nothing
+            c.SelectedChangedEvent = Nothing
             c._Locks = New HashSet(Of Guid)
             Return c
         End Function

@@ -46,6 +46,34 @@ Namespace GallaTor.Objets.Core
             End Get
         End Property
 
+#Region "Selection"
+
+        Public Sub SelectAll()
+            For Each i In Me
+                i.Selected = True
+            Next
+        End Sub
+
+        Public Sub SelectNone()
+            For Each i In Me
+                i.Selected = False
+            Next
+        End Sub
+
+        Public ReadOnly Property SelectedItems As List(Of T)
+            Get
+                Return Me.Where(Function(i) i.Selected).ToList
+            End Get
+        End Property
+
+        Public ReadOnly Property NombreTotalSelectionne As Integer
+            Get
+                Return Enumerable.Count(Me, Function(i) i.Selected)
+            End Get
+        End Property
+
+#End Region
+
         ''' <summary>Adds one entity per row of the table.</summary>
         Public Sub Fill(dt As DataTable)
             RaiseListChangedEvents = False

@@ -125,7 +125,7 @@ Namespace GallaTor.Winforms.KryptonToolkit.Controls
             Next
         End Sub
 
-        Friend Sub PushUserEdit(propertyName As String)
+        Protected Friend Sub PushUserEdit(propertyName As String)
             If _Pushing Then Return
             _Pushing = True
             Try
@@ -145,7 +145,7 @@ Namespace GallaTor.Winforms.KryptonToolkit.Controls
         End Sub
 
         ''' <summary>True while PushUserEdit writes: a value read back from the source meanwhile is the one just written.</summary>
-        Friend ReadOnly Property IsPushing As Boolean
+        Protected Friend ReadOnly Property IsPushing As Boolean
             Get
                 Return _Pushing
             End Get
