@@ -9,6 +9,11 @@ Namespace Lordaren.Core.Data
             Return New NewLordarenDataWorker
         End Function
 
+        ''' <summary>The date of that year, month and day as a literal of the given SQL.</summary>
+        Public Overloads Function FormatSqlDate(annee As Integer, mois As Integer, jour As Integer) As String
+            Return FormatSqlDate(New Date(annee, mois, jour))
+        End Function
+
     End Class
 
 End Namespace
