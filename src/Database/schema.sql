@@ -190,3 +190,26 @@ CREATE TABLE dbo.FAC_CDE_COMMANDE (
     IdCommande serial PRIMARY KEY,
     CdPrestation integer REFERENCES dbo.FAC_PRESTATIONS
 );
+
+-- Compte tiers : autorisations de prélèvement automatique (mandats) d'un tiers, par organisme et
+-- catégorie de prestations ; le tiers est son type et son numéro (TypeTiers, NumTiers) et le numéro du
+-- détenteur retenu (NumDetenteur). DtFinAutorisation NULL : sans fin. Iban : calculé du RIB.
+CREATE TABLE dbo.FAC_ADH_PREL_AUTO (
+    IdAdhesion serial PRIMARY KEY,
+    CdOrganisme varchar(10) NOT NULL REFERENCES dbo.IS_ORGANISME,
+    CdCategoriePrestation varchar(10) NOT NULL,
+    TypeTiers smallint NOT NULL,
+    NumTiers varchar(8) NOT NULL,
+    NumDetenteur varchar(8),
+    DtDebutAutorisation date NOT NULL,
+    DtFinAutorisation date,
+    CodeBanque varchar(5),
+    CodeGuichet varchar(5),
+    NumCompte varchar(11),
+    CleRib varchar(2),
+    NomBanque varchar(30),
+    Iban varchar(34),
+    Bic varchar(11),
+    Observations varchar(255),
+    FOREIGN KEY (CdOrganisme, CdCategoriePrestation) REFERENCES dbo.FAC_CATEGORIE_PRESTATION
+);

@@ -8,7 +8,11 @@ Namespace Global.Lordaren.Apps.GestIpg
 
         Public Sub New(user As User)
             Me.User = user
+            Current = Me
         End Sub
+
+        ''' <summary>Les réglages du programme qui tourne (les derniers créés, par le démarrage).</summary>
+        Public Shared Property Current As GestIpgRuntimeSettings
 
         ''' <summary>L'utilisateur connecté.</summary>
         Public ReadOnly Property User As User

@@ -74,6 +74,30 @@ Namespace Global.Lordaren.Facturation.Objets
             Return c.FirstOrDefault
         End Function
 
+#Region "Catégorie « toutes prestations »"
+
+        ''' <summary>Le code réservé de la catégorie spéciale qui vaut pour toutes les catégories de l'organisme.</summary>
+        Public Const CodeToutesPrestations As String = "[ALL]"
+
+        ''' <summary>La catégorie « toutes prestations » de l'organisme (code [ALL], spéciale), ou Nothing.</summary>
+        Public Shared Function GetCategorieToutesPrestations(org As Organisme) As CategoriePrestation
+            If org Is Nothing Then Return Nothing
+            Dim c = GetCategoriePrestation(org, CodeToutesPrestations)
+            Return If(IsToutesPrestations(c), c, Nothing)
+        End Function
+
+        ''' <summary>Vrai si la catégorie est la catégorie « toutes prestations » de son organisme.</summary>
+        Public Shared Function IsToutesPrestations(cat As CategoriePrestation) As Boolean
+            Return cat IsNot Nothing AndAlso cat.EstTypeSpecial AndAlso cat.IdCategorie = CodeToutesPrestations
+        End Function
+
+        ''' <summary>Vrai si l'organisme a sa catégorie « toutes prestations ».</summary>
+        Public Shared Function CategorieToutesPrestationsExists(org As Organisme) As Boolean
+            Return GetCategorieToutesPrestations(org) IsNot Nothing
+        End Function
+
+#End Region
+
         Protected Overrides Sub ValidateRules(errors As List(Of String))
             MyBase.ValidateRules(errors)
             If String.IsNullOrWhiteSpace(_IdCategorie) Then errors.Add("Le code de la catégorie est obligatoire.")

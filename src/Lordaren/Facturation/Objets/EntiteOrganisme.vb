@@ -28,6 +28,32 @@ Namespace Global.Lordaren.Facturation.Objets
             End Set
         End Property
 
+        ''' <summary>Vrai si l'utilisateur connecté peut créer des objets de cet organisme (il travaille pour lui).</summary>
+        <ComponentModel.Browsable(False)>
+        Public Overridable ReadOnly Property IsAllowedAjout As Boolean
+            Get
+                Return UtilisateurTravaillePourOrganisme()
+            End Get
+        End Property
+
+        ''' <summary>Vrai si l'utilisateur connecté peut modifier les objets de cet organisme (il travaille pour lui).</summary>
+        <ComponentModel.Browsable(False)>
+        Public Overridable ReadOnly Property IsAllowedModification As Boolean
+            Get
+                Return UtilisateurTravaillePourOrganisme()
+            End Get
+        End Property
+
+        ''' <summary>L'objet n'est ouvert qu'en lecture.</summary>
+        <ComponentModel.Browsable(False)>
+        Public Property IsReadOnly As Boolean
+
+        Private Function UtilisateurTravaillePourOrganisme() As Boolean
+            Dim user = Global.Lordaren.Apps.GestIpg.GestIpgRuntimeSettings.Current?.User
+            Return user IsNot Nothing AndAlso Not String.IsNullOrEmpty(_CodeOrganisme) AndAlso
+                user.GiveAllowedOrganismes.Any(Function(o) o.IdOrganisme = _CodeOrganisme)
+        End Function
+
         Protected Overrides Sub ValidateRules(errors As List(Of String))
             If String.IsNullOrEmpty(_CodeOrganisme) Then errors.Add("L'organisme est obligatoire.")
         End Sub

@@ -85,8 +85,12 @@ Namespace GallaTor.Objets.Core
             OnPropertyChanged(name)
         End Sub
 
+        ''' <summary>False: property changes are not told (to bindings, listeners) until it is set back.</summary>
+        <Browsable(False)>
+        Public Property RaisePropertyChangeEvents As Boolean = True
+
         Protected Sub OnPropertyChanged(name As String)
-            RaiseEvent PropertyChanged(Me, New PropertyChangedEventArgs(name))
+            If RaisePropertyChangeEvents Then RaiseEvent PropertyChanged(Me, New PropertyChangedEventArgs(name))
         End Sub
 
         ''' <summary>A copy holding the same values and ObjectId, with no listeners.</summary>
@@ -279,8 +283,10 @@ Namespace GallaTor.Objets.Core
         End Function
 
         Public Shared Function ToDb(v As Object) As Object
-            ' Date.MinValue stands for "no date" (NULL).
+            ' Date.MinValue and DateOnly.MinValue stand for "no date" (NULL); an enum is stored as its number.
             If TypeOf v Is Date AndAlso CDate(v) = Date.MinValue Then Return DBNull.Value
+            If TypeOf v Is DateOnly AndAlso DirectCast(v, DateOnly) = DateOnly.MinValue Then Return DBNull.Value
+            If v IsNot Nothing AndAlso v.GetType.IsEnum Then Return Convert.ChangeType(v, [Enum].GetUnderlyingType(v.GetType))
             Return If(v, DBNull.Value)
         End Function
 

@@ -10,8 +10,10 @@ Namespace GallaTor.Objets.Core
     Public Class BaseEntityCollection(Of T As {BaseEntity, New})
         Inherits BindingList(Of T)
 
-        Public Event DataSaved As EventHandler
-        Public Event DataSaveError As EventHandler
+        ''' <summary>An entity was written by SaveToDatabase.</summary>
+        Public Event DataSaved As EventHandler(Of UpdatableDataEntityEventArgs)
+        ''' <summary>An entity could not be written by SaveToDatabase.</summary>
+        Public Event DataSaveError As EventHandler(Of UpdatableDataEntityEventArgs)
 
         Public Sub New()
         End Sub
@@ -94,17 +96,29 @@ Namespace GallaTor.Objets.Core
             End Using
         End Sub
 
-        ''' <summary>Saves every changed entity; deleted ones leave the list.</summary>
-        Public Function SaveToDatabase() As Boolean
+        ''' <summary>Adds the entities (copies of them when copie); with updatable, their changes are told to the list's bindings.</summary>
+        Public Sub Fill(updatable As Boolean, copie As Boolean, items As IEnumerable(Of T))
+            RaiseListChangedEvents = False
+            For Each i In items
+                Add(If(copie, DirectCast(i.Copy(), T), i))
+            Next
+            RaiseListChangedEvents = updatable
+            ResetBindings()
+        End Sub
+
+        ''' <summary>Saves every changed entity, telling each write (DataSaved) or failure (DataSaveError); deleted ones leave the list.</summary>
+        Public Overridable Function SaveToDatabase() As Boolean
             Dim ok = True
             For Each e In ChangedItems
+                Dim action = If(e.DataState = DataState.Added, SaveAction.Add, If(e.DataState = DataState.Deleted, SaveAction.Delete, SaveAction.Update))
                 If e.SaveToDatabase() Then
-                    If e.DataState = DataState.Deleted Then Remove(e)
+                    If action = SaveAction.Delete Then Remove(e)
+                    RaiseEvent DataSaved(Me, New UpdatableDataEntityEventArgs(e, action))
                 Else
                     ok = False
+                    RaiseEvent DataSaveError(Me, New UpdatableDataEntityEventArgs(e, action))
                 End If
             Next
-            If ok Then RaiseEvent DataSaved(Me, EventArgs.Empty) Else RaiseEvent DataSaveError(Me, EventArgs.Empty)
             Return ok
         End Function
 
