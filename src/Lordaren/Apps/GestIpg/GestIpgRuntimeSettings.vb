@@ -14,6 +14,12 @@ Namespace Global.Lordaren.Apps.GestIpg
         ''' <summary>Les réglages du programme qui tourne (les derniers créés, par le démarrage).</summary>
         Public Shared Property Current As GestIpgRuntimeSettings
 
+        ''' <summary>Le login de l'utilisateur : le réglage "User", sinon le login du système.</summary>
+        Public Shared Function LoginUtilisateur() As String
+            Dim login = ConfigurationManager.AppSettings("User")
+            Return If(String.IsNullOrEmpty(login), Environment.UserName, login)
+        End Function
+
         ''' <summary>L'utilisateur connecté.</summary>
         Public ReadOnly Property User As User
 
