@@ -8,7 +8,8 @@ Public Module Program
     ''' <summary>Les écrans que l'on ouvre par leur nom, et ce que le shell faisait pour chacun.</summary>
     Public ReadOnly Screens As New Dictionary(Of String, Func(Of IServiceProvider, Form))(StringComparer.OrdinalIgnoreCase) From {
         {"ParamOffreService", Function(s) New Forms.Parametres.ParamOffreService(s)},
-        {"ParamPrestation", Function(s) New Forms.Parametres.ParamPrestation(s)}
+        {"ParamPrestation", Function(s) New Forms.Parametres.ParamPrestation(s)},
+        {"TiersAdhPrelAuto", Function(s) New Forms.CompteTiers.TiersAdhPrelAuto(s, s.GetRequiredService(Of Global.Lordaren.Facturation.UIWorkers.IAdhesionPrelevementAutomatiqueUIWorker)())}
     }
 
     ''' <summary>Les services que les écrans demandent, pour l'utilisateur du réglage "User" (par défaut le login du système).</summary>
@@ -23,6 +24,7 @@ Public Module Program
         Dim services As New ServiceCollection
         services.AddSingleton(New GestIpgRuntimeSettings(user))
         services.AddSingleton(Of Global.Lordaren.Facturation.FacturationUserSettings)()
+        services.AddTransient(Of Global.Lordaren.Facturation.UIWorkers.IAdhesionPrelevementAutomatiqueUIWorker, Global.Lordaren.Facturation.UIWorkers.AdhesionPrelevementAutomatiqueUIWorker)()
         Return services.BuildServiceProvider()
     End Function
 

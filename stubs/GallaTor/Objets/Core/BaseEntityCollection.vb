@@ -28,6 +28,16 @@ Namespace GallaTor.Objets.Core
             Next
         End Sub
 
+        ''' <summary>The entities the predicate keeps.</summary>
+        Public Function Where(predicate As Func(Of T, Boolean)) As IEnumerable(Of T)
+            Return Enumerable.Where(Me, predicate)
+        End Function
+
+        ''' <summary>The entities (taken as <typeparamref name="TItem"/>) the predicate keeps.</summary>
+        Public Function Where(Of TItem As T)(predicate As Func(Of TItem, Boolean)) As IEnumerable(Of TItem)
+            Return Enumerable.Where(Me.Cast(Of TItem), predicate)
+        End Function
+
         ''' <summary>Index of the object with that ObjectId, or -1.</summary>
         Public Function FindObjectIndexByGuid(id As Guid) As Integer
             For i = 0 To Count - 1
