@@ -72,6 +72,19 @@ Public Module Ui
         Application.DoEvents()
     End Sub
 
+    ''' <summary>Works the next dialog of that type once it is shown (a modal dialog holds the test until it closes).</summary>
+    Public Sub WhenDialogShows(Of T As Form)(work As Action(Of T))
+        Dim timer As New Timer With {.Interval = 20}
+        AddHandler timer.Tick,
+            Sub()
+                Dim dialog = Application.OpenForms.OfType(Of T).FirstOrDefault(Function(f) f.Visible)
+                If dialog Is Nothing Then Return
+                timer.Dispose()
+                work(dialog)
+            End Sub
+        timer.Start()
+    End Sub
+
     ''' <summary>The text of the status strip.</summary>
     Public Function Status(form As Form) As String
         Return String.Join(" ", form.Controls.OfType(Of StatusStrip).SelectMany(Function(s) s.Items.Cast(Of ToolStripItem)).Select(Function(i) i.Text))

@@ -285,11 +285,11 @@ Friend Class SaisieMasseAdhPrelAuto
 
             Dim done As Boolean = True
             Select Case Me._Mode
-                ' Creation keeps only rows whose DataState is UnChanged. Of those, an
-                ' authorisation that is not active is swapped for the blank one.
+                ' Creation keeps only new rows (no authorisation loaded, DataState not UnChanged).
+                ' Of those, an authorisation that is not active is swapped for the blank one.
                 Case AdhPrelGroupMode.Creation
                     adhTemp.Selected = False
-                    If adhTemp.DataState <> DataState.UnChanged Then
+                    If adhTemp.DataState = DataState.UnChanged Then
                         done = False
                     Else
                         ' On vérifie si l'adhésion existante n'est pas encore active.
@@ -302,7 +302,7 @@ Friend Class SaisieMasseAdhPrelAuto
                 ' one built from the template for this category.
                 Case AdhPrelGroupMode.CreationSurModele
                     adhTemp.Selected = False
-                    If adhTemp.DataState <> DataState.UnChanged Then
+                    If adhTemp.DataState = DataState.UnChanged Then
                         done = False
                     Else
                         If Not adhTemp.EstActif Then
@@ -310,11 +310,11 @@ Friend Class SaisieMasseAdhPrelAuto
                         End If
                     End If
 
-                ' Keeps, preselected, only rows whose DataState is not UnChanged and that belong
-                ' to the same group as the template.
+                ' Keeps, preselected, only loaded rows (DataState UnChanged) that belong to the
+                ' same group as the template.
                 Case AdhPrelGroupMode.ModificationGroupe
                     adhTemp.Selected = True
-                    If adhTemp.DataState = DataState.UnChanged Then
+                    If adhTemp.DataState <> DataState.UnChanged Then
                         done = False
                     Else
                         If Not adhTemp.IsSameGroupe(Me._ModeleAutorisation) Then
@@ -322,11 +322,10 @@ Friend Class SaisieMasseAdhPrelAuto
                         End If
                     End If
 
-                ' Keeps, preselected, only rows whose DataState is not UnChanged and that are
-                ' active.
+                ' Keeps, preselected, only loaded rows (DataState UnChanged) that are active.
                 Case AdhPrelGroupMode.ClotureGroupe
                     adhTemp.Selected = True
-                    If adhTemp.DataState = DataState.UnChanged Then
+                    If adhTemp.DataState <> DataState.UnChanged Then
                         done = False
                     Else
                         ' On vérifie si l'adhésion existante n'est pas encore active.

@@ -404,6 +404,7 @@ Public NotInheritable Class TiersAdhPrelAuto
 
     Private Sub ctlOrganisme_OrganismeChanged(sender As Object, e As EventArgs) Handles ctlOrganisme.OrganismeChanged
         MajStatutPrelevement()
+        MajButtons()
     End Sub
 
     Private Sub dGrid_AdhPrelAuto_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles dGrid_AdhPrelAuto.CellDoubleClick

@@ -20,8 +20,20 @@ Namespace GallaTor.Winforms.KryptonToolkit.Controls
                         AddHandler b.Parse, AddressOf OnConvert
                         ' The binding has already read its value once, without the conversions.
                         If b.IsBinding Then b.ReadValue()
+                        ' A change the bound object tells of (PropertyChanged, ResetCurrentItem) is shown again,
+                        ' which Mono's bindings leave to the source's own "…Changed" events.
+                        Dim source = TryCast(b.DataSource, IBindingList)
+                        If source IsNot Nothing Then AddHandler source.ListChanged, Sub(s, args) RelireSiChange(b, args)
                     End If
                 End Sub
+        End Sub
+
+        ''' <summary>Reads the bound value again when the current item changed (that property, or all of them).</summary>
+        Private Sub RelireSiChange(b As Binding, e As ListChangedEventArgs)
+            If e.ListChangedType <> ListChangedType.ItemChanged OrElse Not b.IsBinding OrElse b.BindingManagerBase Is Nothing Then Return
+            If e.NewIndex <> b.BindingManagerBase.Position Then Return
+            If e.PropertyDescriptor IsNot Nothing AndAlso e.PropertyDescriptor.Name <> b.BindingMemberInfo.BindingField Then Return
+            b.ReadValue()
         End Sub
 
         Private Sub OnConvert(sender As Object, e As ConvertEventArgs)

@@ -48,6 +48,15 @@ Namespace GallaTor.Winforms.KryptonToolkit.Controls
             End If
         End Sub
 
+        ''' <summary>A missing date (Date.MinValue, DateOnly.MinValue) shows as an empty cell.</summary>
+        Protected Overrides Sub OnCellFormatting(e As DataGridViewCellFormattingEventArgs)
+            If (TypeOf e.Value Is Date AndAlso CDate(e.Value) = Date.MinValue) OrElse (TypeOf e.Value Is DateOnly AndAlso DirectCast(e.Value, DateOnly) = DateOnly.MinValue) Then
+                e.Value = String.Empty
+                e.FormattingApplied = True
+            End If
+            MyBase.OnCellFormatting(e)
+        End Sub
+
         ''' <summary>Adds one column per field (DataColumn: name, caption, type, read-only): a check box column for Boolean fields, a text column otherwise.</summary>
         Public Sub GenerateColumns(fields As IEnumerable)
             For Each field As DataColumn In fields

@@ -120,17 +120,20 @@ Namespace GallaTor.Winforms.KryptonToolkit.Controls
         Protected Overrides Sub OnValidating(e As CancelEventArgs)
             MyBase.OnValidating(e)
             If e.Cancel Then Return
+            ' As a WinForms binding does on validation, every binding that may write writes, including those
+            ' updated on property change of a property without a change event.
             For Each bound In DataBindings.Cast(Of Binding).Select(Function(b) b.PropertyName).Distinct.ToList
-                PushUserEdit(bound)
+                PushUserEdit(bound, True)
             Next
         End Sub
 
-        Protected Friend Sub PushUserEdit(propertyName As String)
+        Protected Friend Sub PushUserEdit(propertyName As String, Optional enValidation As Boolean = False)
             If _Pushing Then Return
             _Pushing = True
             Try
                 For Each b As Binding In DataBindings
-                    If b.PropertyName = propertyName AndAlso b.DataSourceUpdateMode = DataSourceUpdateMode.OnValidation Then
+                    If b.PropertyName = propertyName AndAlso (b.DataSourceUpdateMode = DataSourceUpdateMode.OnValidation OrElse
+                                                         (enValidation AndAlso b.DataSourceUpdateMode = DataSourceUpdateMode.OnPropertyChanged)) Then
                         Try
                             b.WriteValue()
                         Catch ex As Exception When TypeOf ex Is FormatException OrElse TypeOf ex Is InvalidCastException OrElse
