@@ -339,6 +339,22 @@ Public Class AdhPrelAutoTests
     End Sub
 
     <Fact>
+    Public Sub MandateOfAnOrganismeTheUserDoesNotWorkForCannotBeChanged()
+        Db.Execute("DELETE FROM dbo.IS_USER_ORGANISME WHERE CdOrganisme = 'CARAE'")
+        Mandat("IDENT", New Date(2020, 1, 1), Nothing)
+        ChercherTiers()
+        Selectionner(0)
+        Dialogue(Of MajAdhPrelAuto)("btnModifier",
+            Sub(d)
+                Ui.Type(d, Ui.Find(Of Control)(d, "txtBIC"), "BNPAFRPP")
+                Assert.True(Ui.Find(Of Control)(d, "Pan_AvertModifInterdite").Visible)
+                Assert.Contains("<CARAE>", Ui.Find(Of Control)(d, "Lbl_Avertissement").Text)
+                Assert.False(Ui.Find(Of Button)(d, "Btn_Enregistrer").Enabled)
+            End Sub)
+        Assert.Equal("AGRIFRPP", Valeur("SELECT Bic", "IDENT"))
+    End Sub
+
+    <Fact>
     Public Sub NoDebitWhenEveryMandateHasEnded()
         Mandat("IDENT", New Date(2018, 1, 1), New Date(2019, 12, 31))
         ChercherTiers()
