@@ -56,6 +56,13 @@ Public Class AdhPrelAutoTests
         Return c.Controls.Cast(Of Control).SelectMany(Function(x) {x}.Concat(Descendants(x)))
     End Function
 
+    ''' <summary>The tiers with one mandate (IDENT, since 2020), found and its mandate chosen.</summary>
+    Private Sub MandatChoisi(Optional bic As String = "AGRIFRPP")
+        Mandat("IDENT", New Date(2020, 1, 1), Nothing, bic)
+        ChercherTiers()
+        Selectionner(0)
+    End Sub
+
     Private Function Grid() As DataGridView
         Return Ui.Find(Of DataGridView)(_Form, "dGrid_AdhPrelAuto")
     End Function
@@ -176,9 +183,7 @@ Public Class AdhPrelAutoTests
 
     <Fact>
     Public Sub ModifiedMandateIsSavedAndShown()
-        Mandat("IDENT", New Date(2020, 1, 1), Nothing)
-        ChercherTiers()
-        Selectionner(0)
+        MandatChoisi()
         Dialogue(Of MajAdhPrelAuto)("btnModifier",
             Sub(d)
                 Ui.Type(d, Ui.Find(Of Control)(d, "txtBIC"), "BNPAFRPP")
@@ -234,9 +239,7 @@ Public Class AdhPrelAutoTests
 
     <Fact>
     Public Sub GroupFromATemplateOffersTheOtherCategoriesWithItsAccount()
-        Mandat("IDENT", New Date(2020, 1, 1), Nothing, "BNPAFRPP")
-        ChercherTiers()
-        Selectionner(0)
+        MandatChoisi("BNPAFRPP")
         Dialogue(Of SaisieMasseAdhPrelAuto)("btnNewGroupeFromModele",
             Sub(d)
                 Assert.Equal({"CONSE", "FORMA", "[ALL]"}, Lignes(d))
@@ -286,9 +289,7 @@ Public Class AdhPrelAutoTests
 
     <Fact>
     Public Sub SwitchingToAllServicesCopiesTheAccountAndClosesTheMandate()
-        Mandat("IDENT", New Date(2020, 1, 1), Nothing, "BNPAFRPP")
-        ChercherTiers()
-        Selectionner(0)
+        MandatChoisi("BNPAFRPP")
         Dialogue(Of MajAdhPrelAuto)("btnPasserToutesOptions",
             Sub(d)
                 Assert.Equal("[ALL]", Ui.Find(Of GallaTor.Winforms.KryptonToolkit.Controls.LabeledComboBox)(d, "cmbCatPrest").SelectedValue)
@@ -314,9 +315,7 @@ Public Class AdhPrelAutoTests
 
     <Fact>
     Public Sub AmendmentIsPrintedForTheSelectedMandate()
-        Mandat("IDENT", New Date(2020, 1, 1), Nothing)
-        ChercherTiers()
-        Selectionner(0)
+        MandatChoisi()
         Ui.Find(Of Button)(_Form, "btnPrintAvenantPrelAuto").PerformClick()
         Dim doc = DocumentImprime("Avenant")
         Assert.Contains("Identification", doc)
@@ -341,9 +340,7 @@ Public Class AdhPrelAutoTests
     <Fact>
     Public Sub MandateOfAnOrganismeTheUserDoesNotWorkForCannotBeChanged()
         Db.Execute("DELETE FROM dbo.IS_USER_ORGANISME WHERE CdOrganisme = 'CARAE'")
-        Mandat("IDENT", New Date(2020, 1, 1), Nothing)
-        ChercherTiers()
-        Selectionner(0)
+        MandatChoisi()
         Dialogue(Of MajAdhPrelAuto)("btnModifier",
             Sub(d)
                 Ui.Type(d, Ui.Find(Of Control)(d, "txtBIC"), "BNPAFRPP")
