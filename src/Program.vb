@@ -9,7 +9,8 @@ Public Module Program
     Public ReadOnly Screens As New Dictionary(Of String, Func(Of IServiceProvider, Form))(StringComparer.OrdinalIgnoreCase) From {
         {"ParamOffreService", Function(s) New Forms.Parametres.ParamOffreService(s)},
         {"ParamPrestation", Function(s) New Forms.Parametres.ParamPrestation(s)},
-        {"ParamTarif", Function(s) New Forms.Parametres.ParamTarif(s)}
+        {"ParamTarif", Function(s) New Forms.Parametres.ParamTarif(s)},
+        {"TiersAdhPrelAuto", Function(s) New Forms.CompteTiers.TiersAdhPrelAuto(s, s.GetRequiredService(Of Global.Lordaren.Facturation.UIWorkers.IAdhesionPrelevementAutomatiqueUIWorker)())}
     }
 
     ''' <summary>Les services que les écrans demandent, pour l'utilisateur du réglage "User" (par défaut le login du système).</summary>
@@ -26,6 +27,7 @@ Public Module Program
         Dim services As New ServiceCollection
         services.AddSingleton(New GestIpgRuntimeSettings(user))
         services.AddSingleton(Of Global.Lordaren.Facturation.FacturationUserSettings)()
+        services.AddTransient(Of Global.Lordaren.Facturation.UIWorkers.IAdhesionPrelevementAutomatiqueUIWorker, Global.Lordaren.Facturation.UIWorkers.AdhesionPrelevementAutomatiqueUIWorker)()
         Return services.BuildServiceProvider()
     End Function
 
