@@ -71,3 +71,39 @@ CROSS JOIN (VALUES
 ) AS d (Numero, Type, Libelle, Classe, Relancable)
 WHERE NOT (o.Org = 'GDS67' AND d.Type IN ('ANOCHQ', 'LETCVO'))
   AND NOT (o.Org = 'EDE67' AND d.Type = 'LETCVO');
+
+-- Commandes : types de facture, types de paiement, fabricants, mois de contrôle laitier
+INSERT INTO dbo.FAC_REF_DIVERS (TypeRef, Code, Libelle, LibelleCourt, ValRef, Ordre) VALUES
+    ('FATYFA', 'F', 'Facture', 'Facture', 'F', 1),
+    ('FATYFA', 'R', 'Règlement à la commande', 'Règlement', 'R', 2),
+    ('FATYFA', 'P', 'Prélèvement automatique', 'Prélèvement', 'P', 3),
+    ('FATYFA', 'O', 'Facture Octagri', 'Octagri', 'O', 4),
+    ('FATYPA', 'C', 'Chèque', 'Chèque', 'C', 1),
+    ('FATYPA', 'E', 'Espèces', 'Espèces', 'E', 2),
+    ('FATYPA', 'V', 'Virement', 'Virement', 'V', 3),
+    ('FATYPA', 'T', 'Virement', 'Virement', 'T', 4),
+    ('FATYPA', 'M', 'Mutualité sociale agricole', 'MSA', 'M', 5),
+    ('FATYPA', 'A', 'Avoir client', 'Avoir', 'A', 6),
+    ('FATYPA', 'B', 'Banque', 'Banque', 'B', 7),
+    ('FATYPA', 'D', 'Divers', 'Divers', 'D', 8),
+    ('FATYPA', 'G', 'A gérer', 'A gérer', 'G', 9),
+    ('FATYPA', 'P', 'Prélèvement', 'Prélèvement', 'P', 10),
+    ('CDFABR', 'ALLF', 'Allflex', 'Allflex', 'ALLF', 1),
+    ('CDFABR', 'CHEV', 'Chevillot', 'Chevillot', 'CHEV', 2),
+    ('CDFABR', 'REYF', 'Reyflex', 'Reyflex', 'REYF', 3),
+    ('FAMOCL', '01', 'Janvier', 'Janv.', '01', 1),
+    ('FAMOCL', '02', 'Février', 'Févr.', '02', 2),
+    ('FAMOCL', '03', 'Mars', 'Mars', '03', 3),
+    ('FAMOCL', '04', 'Avril', 'Avr.', '04', 4),
+    ('FAMOCL', '05', 'Mai', 'Mai', '05', 5),
+    ('FAMOCL', '06', 'Juin', 'Juin', '06', 6),
+    ('FAMOCL', '07', 'Juillet', 'Juil.', '07', 7),
+    ('FAMOCL', '08', 'Août', 'Août', '08', 8),
+    ('FAMOCL', '09', 'Septembre', 'Sept.', '09', 9),
+    ('FAMOCL', '10', 'Octobre', 'Oct.', '10', 10),
+    ('FAMOCL', '11', 'Novembre', 'Nov.', '11', 11),
+    ('FAMOCL', '12', 'Décembre', 'Déc.', '12', 12),
+    ('FASTFA', 'AT', 'A facturer', 'A facturer', 'AT', 1),
+    ('FASTFA', 'EF', 'En cours de facturation', 'En facturation', 'EF', 2),
+    ('FASTFA', 'PA', 'Payée', 'Payée', 'PA', 3),
+    ('FASTFA', 'AN', 'Annulée', 'Annulée', 'AN', 4);

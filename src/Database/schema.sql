@@ -227,3 +227,133 @@ CREATE TABLE dbo.FAC_EDI_SUIVI (
     NbCopies integer NOT NULL DEFAULT 1,
     EstReedition smallint NOT NULL DEFAULT 0
 );
+
+-- Commandes : les lots de commandes, les commandes et leurs articles ; la facture d'une commande et ses articles
+CREATE TABLE dbo.FAC_LOT_CDE (
+    IdLotCommande serial PRIMARY KEY,
+    CdOrganisme varchar(10) NOT NULL REFERENCES dbo.IS_ORGANISME,
+    CdAnnee varchar(2) NOT NULL,
+    NumeroLot integer NOT NULL,
+    CdCategorieLot varchar(10) NOT NULL,
+    Commentaire varchar(250),
+    ReferenceExterne varchar(50),
+    DtCreation date NOT NULL,
+    UNIQUE (CdOrganisme, CdAnnee, NumeroLot),
+    FOREIGN KEY (CdOrganisme, CdCategorieLot) REFERENCES dbo.FAC_CATEGORIE_PRESTATION
+);
+
+-- The order table (created above with the services) gets the order's own columns.
+ALTER TABLE dbo.FAC_CDE_COMMANDE
+    ADD COLUMN CdOrganisme varchar(10) REFERENCES dbo.IS_ORGANISME,
+    ADD COLUMN CdAnnee varchar(2),
+    ADD COLUMN TypeFacture varchar(1),
+    ADD COLUMN TypePaiement varchar(1),
+    ADD COLUMN DetailPaiement varchar(250),
+    ADD COLUMN BonCommandeUid varchar(50),
+    ADD COLUMN DtValeur date,
+    ADD COLUMN DtRealisationPrestation date,
+    ADD COLUMN TypeTiers smallint,
+    ADD COLUMN NumTiers varchar(8),
+    ADD COLUMN NumDetenteur varchar(8),
+    ADD COLUMN Commentaire varchar(500),
+    ADD COLUMN MoisCL varchar(2),
+    ADD COLUMN SecteurCL varchar(20),
+    ADD COLUMN TauxRemise numeric(6,4) NOT NULL DEFAULT 0,
+    ADD COLUMN CdFabricant varchar(10),
+    ADD COLUMN CdLotCommandes integer REFERENCES dbo.FAC_LOT_CDE ON DELETE SET NULL,
+    ADD COLUMN DtCreation timestamp,
+    ADD COLUMN UserCreation varchar(50);
+
+CREATE TABLE dbo.FAC_CDE_ARTICLE (
+    IdCdeArticle serial PRIMARY KEY,
+    CdCommande integer NOT NULL REFERENCES dbo.FAC_CDE_COMMANDE ON DELETE CASCADE,
+    CdTarifArticle integer NOT NULL,
+    RangGroupe integer NOT NULL DEFAULT 0,
+    RangArticle integer NOT NULL DEFAULT 0,
+    NombreElement numeric(12,2) NOT NULL DEFAULT 0,
+    TauxRemise numeric(6,4) NOT NULL DEFAULT 0,
+    Observations varchar(255)
+);
+
+-- Statut: 'AT' to be billed, 'PA' paid…; Annule: -1 cancelled
+CREATE TABLE dbo.FAC_FACTURE (
+    IdFacture serial PRIMARY KEY,
+    CdOrganisme varchar(10) NOT NULL REFERENCES dbo.IS_ORGANISME,
+    Annee varchar(2) NOT NULL,
+    CdPrestation integer REFERENCES dbo.FAC_PRESTATIONS,
+    CdCommande integer REFERENCES dbo.FAC_CDE_COMMANDE ON DELETE CASCADE,
+    CdComplCotisation integer,
+    CdDemandeFact integer,
+    CdLotPaiements integer,
+    CdMuseTitre integer,
+    CdBordereauATM integer,
+    TypeFacture varchar(1) NOT NULL,
+    Statut varchar(2) NOT NULL DEFAULT 'AT',
+    NumeroOrdre integer,
+    TypeTiers smallint,
+    NumTiers varchar(8),
+    NumDetenteur varchar(8),
+    Destinataire1 varchar(100),
+    Destinataire2 varchar(100),
+    ComplementAdresse varchar(100),
+    AdresseVoie varchar(100),
+    DistributionSpeciale varchar(100),
+    CodePostal varchar(10),
+    Commune varchar(100),
+    Pays varchar(50),
+    SecteurCL varchar(20),
+    MoisCL varchar(2),
+    Observations varchar(500),
+    NetHT numeric(12,2) NOT NULL DEFAULT 0,
+    NetTva numeric(12,2) NOT NULL DEFAULT 0,
+    NetTTC numeric(12,2) NOT NULL DEFAULT 0,
+    DiminutionTTC numeric(12,2) NOT NULL DEFAULT 0,
+    TotalPaye numeric(12,2) NOT NULL DEFAULT 0,
+    ResteAPayer numeric(12,2) NOT NULL DEFAULT 0,
+    NbPaiements integer NOT NULL DEFAULT 0,
+    DerniereDatePaiement date,
+    AjustementSuiteTitre numeric(12,2),
+    DtValeur date,
+    DtCreation timestamp NOT NULL,
+    UserCreation varchar(50),
+    DtMiseEnFact date,
+    DtLimitePaiement date,
+    Annule smallint NOT NULL DEFAULT 0,
+    DtAnnulation date,
+    UserAnnulation varchar(50),
+    MotifAnnulation varchar(250),
+    OctagriCleRdo varchar(50),
+    OctagriUserCreation varchar(50)
+);
+
+CREATE TABLE dbo.FAC_ARTICLE (
+    IdArticle serial PRIMARY KEY,
+    CdFacture integer NOT NULL REFERENCES dbo.FAC_FACTURE ON DELETE CASCADE,
+    CdTarifArticle integer,
+    Rang integer NOT NULL DEFAULT 0,
+    Libelle varchar(150),
+    NombreElement numeric(12,2) NOT NULL DEFAULT 0,
+    MontantUnitBrutHT numeric(12,4) NOT NULL DEFAULT 0,
+    TauxRemise numeric(6,4) NOT NULL DEFAULT 0,
+    TauxTva numeric(6,4) NOT NULL DEFAULT 0,
+    NetHT numeric(12,2) NOT NULL DEFAULT 0,
+    NetTva numeric(12,2) NOT NULL DEFAULT 0,
+    NetTTC numeric(12,2) NOT NULL DEFAULT 0,
+    Observations varchar(255),
+    OctagriCleRdo varchar(50)
+);
+
+-- EstAutomatique: -1 recorded by a treatment; DtValidation: when the payment entered a slip (CdBordereau)
+CREATE TABLE dbo.FAC_PAIEMENT (
+    IdPaiement serial PRIMARY KEY,
+    CdFacture integer NOT NULL REFERENCES dbo.FAC_FACTURE ON DELETE CASCADE,
+    DtPaiement date,
+    MontantPaye numeric(12,2) NOT NULL DEFAULT 0,
+    CdTypePaiement varchar(1),
+    Detail varchar(250),
+    EstAutomatique smallint NOT NULL DEFAULT 0,
+    Origine varchar(10),
+    DtValidation date,
+    CdBordereau integer,
+    EstIncident smallint NOT NULL DEFAULT 0
+);

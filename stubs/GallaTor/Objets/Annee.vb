@@ -15,6 +15,30 @@ Namespace GallaTor.Objets.References
             Me.New(d.Year)
         End Sub
 
+        ''' <summary>A year written on four digits, or on two (of the 2000s: "24" is 2024).</summary>
+        Public Sub New(notation As String)
+            Me.New(If(notation.Trim.Length <= 2, 2000 + CInt(notation), CInt(notation)))
+        End Sub
+
+        ''' <summary>"24" for 2024.</summary>
+        Public ReadOnly Property Notation2Chiffres As String
+            Get
+                Return (Value Mod 100).ToString("00", Globalization.CultureInfo.InvariantCulture)
+            End Get
+        End Property
+
+        ''' <summary>"2024".</summary>
+        Public ReadOnly Property Notation4Chiffres As String
+            Get
+                Return Value.ToString("0000", Globalization.CultureInfo.InvariantCulture)
+            End Get
+        End Property
+
+        ''' <summary>The years from first to last, both included.</summary>
+        Public Shared Function GetAnnees(first As Integer, last As Integer) As List(Of Annee)
+            Return Enumerable.Range(first, Math.Max(0, last - first + 1)).Select(Function(y) New Annee(y)).ToList
+        End Function
+
         Public Shared ReadOnly Property CurrentAnnee As Annee
             Get
                 Return New Annee(Date.Today.Year)
@@ -91,5 +115,27 @@ Namespace GallaTor.Objets.References
         End Operator
 
     End Class
+
+    ''' <summary>A list of years.</summary>
+    Public Class AnneeCollection
+        Inherits List(Of Annee)
+
+        Public Shared Function NewInstance(annees As IEnumerable(Of Annee)) As AnneeCollection
+            Dim c As New AnneeCollection
+            c.AddRange(annees)
+            Return c
+        End Function
+
+    End Class
+
+    Public Module AnneeCollectionExtensions
+
+        ''' <summary>The same years as the new year type.</summary>
+        <Runtime.CompilerServices.Extension>
+        Public Function ToRenewedAnneeCollection(annees As IEnumerable(Of Annee)) As List(Of TimeDateHelpers.Annee)
+            Return annees.Select(Function(a) a.ToRenewedAnnee).ToList
+        End Function
+
+    End Module
 
 End Namespace

@@ -144,6 +144,13 @@ Namespace Global.Lordaren.Facturation.Objets
             End Get
         End Property
 
+        ''' <summary>La prestation de cet identifiant, ou Nothing.</summary>
+        Public Shared Function GetPrestation(idPrestation As Integer) As Prestation
+            Dim c As New PrestationCollection
+            c.FillWhere("IdPrestation = @id", New SqlParameter("@id", idPrestation))
+            Return c.FirstOrDefault
+        End Function
+
         Protected Overrides Sub ValidateRules(errors As List(Of String))
             MyBase.ValidateRules(errors)
             If String.IsNullOrWhiteSpace(_CodePrestation) Then errors.Add("Le code de la prestation est obligatoire.")

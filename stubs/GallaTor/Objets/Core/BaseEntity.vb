@@ -285,7 +285,7 @@ Namespace GallaTor.Objets.Core
         End Function
 
         Public Shared Function IsEmptyKey(v As Object) As Boolean
-            Return v Is Nothing OrElse (TypeOf v Is Integer AndAlso CInt(v) = 0) OrElse (TypeOf v Is String AndAlso CStr(v).Length = 0)
+            Return v Is Nothing OrElse (TypeOf v Is Integer AndAlso CInt(v) <= 0) OrElse (TypeOf v Is String AndAlso CStr(v).Length = 0)
         End Function
 
     End Class
