@@ -64,7 +64,8 @@ Namespace Lordaren.Winforms.KryptonToolkit.Controls
             End Set
         End Property
 
-        Public Property LoadMode As CtlOrganismeLoadMode
+        ''' <summary>Which organismes are offered: Chambre, those of the chambre (not the GDS); otherwise all of them.</summary>
+        Public Property LoadMode As CtlOrganismeLoadMode = CtlOrganismeLoadMode.AllWhenNull
 
         Private Sub Liste_Format(sender As Object, e As ListControlConvertEventArgs)
             Dim o = TryCast(e.ListItem, Organisme)
@@ -75,7 +76,9 @@ Namespace Lordaren.Winforms.KryptonToolkit.Controls
         Private Sub EnsureLoaded()
             If _Loaded OrElse IsDesignerHosted Then Return
             _Loaded = True
-            Remplir(OrganismeCollection.GetOrganismeCollection(False), Liste.SelectedItem)
+            Dim organismes As IEnumerable(Of Organisme) = OrganismeCollection.GetOrganismeCollection(False)
+            If LoadMode = CtlOrganismeLoadMode.Chambre Then organismes = organismes.Where(Function(o) Not o.EstGds)
+            Remplir(organismes, Liste.SelectedItem)
         End Sub
 
         Protected Overrides Sub OnLoad(e As EventArgs)
