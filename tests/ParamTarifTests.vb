@@ -23,7 +23,7 @@ Public Class ParamTarifTests
         Db.Execute("INSERT INTO dbo.FAC_REF_ARTICLE (IdReference, CdOrganisme, CdCategorie, LibelleReference, CodeExterne) VALUES (101,'CARAE','ADH','Adhésion annuelle','ADH-01'), (102,'CARAE','ADH','Carte de membre',NULL), (201,'CARAE','OLD','Ancien produit',NULL)")
         Db.Execute("SELECT setval(pg_get_serial_sequence('dbo.fac_ref_article', 'idreference'), 201)")
         Db.Execute("INSERT INTO dbo.FAC_TARIF_ARTICLE (CdOrganisme, CdCategorie, CdReference, Libelle, MontantUnitHT, DtDebValidite, DtFinValidite, CdSecteurTva, CdCompteBudgetaire) " &
-                   "SELECT 'CARAE','ADH',101,'Adhésion',120,@p0,@p1,(SELECT IdSecteurTva FROM dbo.FAC_SECTEUR_TVA WHERE CdComptabilite = 1 AND Code = 'N'),(SELECT IdCompteBudgetaire FROM dbo.FAC_COMPTE_BUDGETAIRE WHERE CdComptabilite = 1 AND Code = '706200')",
+                   "SELECT 'CARAE','ADH',101,'Adhésion',120,@p0,@p1,(SELECT IdSecteurTva FROM dbo.FAC_SECTEUR_TVA WHERE CdComptabilite = 'CAR' AND Code = 'N'),(SELECT IdCompteBudgetaire FROM dbo.FAC_COMPTE_BUDGETAIRE WHERE CdComptabilite = 'CAR' AND Code = '706200')",
                    New Date(Annee, 1, 1), New Date(Annee, 12, 31))
         Db.Execute("INSERT INTO dbo.FAC_TARIF_ARTICLE (CdOrganisme, CdCategorie, CdReference, Libelle, MontantUnitHT, DtDebValidite, DtFinValidite) VALUES ('CARAE','OLD',201,'Ancien tarif',10,'01/01/2010','31/12/2010')")
         _Form = Ui.Open("ParamTarif")
@@ -244,7 +244,7 @@ Public Class ParamTarifTests
     Public Sub ModifiedTariffIsSaved()
         OpenRow("dGrid_TarifArticle", "dBind_Tarif", 0)
         Type("Txt_MontantUnitHT", "130")
-        Choose("cmbSectionAnalytique", CInt(Db.Scalar("SELECT IdCompteAnalytique FROM dbo.FAC_COMPTE_ANALYTIQUE WHERE CdComptabilite = 1 AND Code = 'CONS'")))
+        Choose("cmbSectionAnalytique", CInt(Db.Scalar("SELECT IdCompteAnalytique FROM dbo.FAC_COMPTE_ANALYTIQUE WHERE CdComptabilite = 'CAR' AND Code = 'CONS'")))
         Click("Btn_ModifierTarif")
         Assert.Equal(1L, Db.Scalar("SELECT COUNT(*) FROM dbo.FAC_TARIF_ARTICLE WHERE CdReference = 101 AND MontantUnitHT = 130 AND CdCompteAnalytique > 0 AND CdCompteBudgetaire > 0"))
         Assert.Equal("CONS", Ui.Find(Of DataGridView)(_Form, "dGrid_TarifArticle").Rows(0).Cells("colCompteReferenceComptaAnalytique").FormattedValue)
@@ -291,7 +291,7 @@ Public Class ParamTarifTests
 
     <Fact>
     Public Sub CarriedOverTariffDropsAnAccountEndedBeforeItStarts()
-        Db.Execute("INSERT INTO dbo.FAC_COMPTE_ANALYTIQUE (CdComptabilite, Code, Libelle, DtDebValidite, DtFinValidite) VALUES (1,'FIN','Section close','01/01/2000',@p0)", New Date(Annee, 12, 31))
+        Db.Execute("INSERT INTO dbo.FAC_COMPTE_ANALYTIQUE (CdComptabilite, Code, Libelle, DtDebValidite, DtFinValidite) VALUES ('CAR','FIN','Section close','01/01/2000',@p0)", New Date(Annee, 12, 31))
         Db.Execute("UPDATE dbo.FAC_TARIF_ARTICLE SET CdCompteAnalytique = (SELECT IdCompteAnalytique FROM dbo.FAC_COMPTE_ANALYTIQUE WHERE Code = 'FIN') WHERE CdReference = 101")
         Click("btnReconduireTarif")
         Assert.Equal(1L, Db.Scalar("SELECT COUNT(*) FROM dbo.FAC_TARIF_ARTICLE WHERE CdReference = 101 AND DtDebValidite = @p0 AND CdCompteAnalytique = 0 AND CdCompteBudgetaire > 0", New Date(Annee + 1, 1, 1)))

@@ -231,7 +231,7 @@ CREATE TABLE dbo.FAC_EDI_SUIVI (
 -- Paramètres : tarifs des articles (catégories, références, tarifs) et le plan comptable qu'ils imputent
 CREATE TABLE dbo.FAC_SECTEUR_TVA (
     IdSecteurTva serial PRIMARY KEY,
-    CdComptabilite integer NOT NULL REFERENCES dbo.IS_COMPTABILITE,
+    CdComptabilite varchar(3) NOT NULL REFERENCES dbo.IS_COMPTABILITE,
     Code varchar(20) NOT NULL,
     Libelle varchar(100) NOT NULL,
     TauxTva numeric(6,4) NOT NULL,
@@ -241,7 +241,7 @@ CREATE TABLE dbo.FAC_SECTEUR_TVA (
 
 CREATE TABLE dbo.FAC_COMPTE_BUDGETAIRE (
     IdCompteBudgetaire serial PRIMARY KEY,
-    CdComptabilite integer NOT NULL REFERENCES dbo.IS_COMPTABILITE,
+    CdComptabilite varchar(3) NOT NULL REFERENCES dbo.IS_COMPTABILITE,
     Code varchar(20) NOT NULL,
     Libelle varchar(100) NOT NULL,
     DtDebValidite date NOT NULL,
@@ -250,7 +250,7 @@ CREATE TABLE dbo.FAC_COMPTE_BUDGETAIRE (
 
 CREATE TABLE dbo.FAC_COMPTE_ANALYTIQUE (
     IdCompteAnalytique serial PRIMARY KEY,
-    CdComptabilite integer NOT NULL REFERENCES dbo.IS_COMPTABILITE,
+    CdComptabilite varchar(3) NOT NULL REFERENCES dbo.IS_COMPTABILITE,
     Code varchar(20) NOT NULL,
     Libelle varchar(100) NOT NULL,
     DtDebValidite date NOT NULL,
@@ -420,3 +420,4 @@ CREATE TABLE dbo.FAC_PAIEMENT (
     DtValidation date,
     CdBordereau integer,
     EstIncident smallint NOT NULL DEFAULT 0
+);

@@ -8,18 +8,18 @@ Namespace Global.Lordaren.Facturation.Objets
     Public MustInherit Class ElementComptable
         Inherits BaseEntity
 
-        Private _CodeComptabilite As Integer
+        Private _CodeComptabilite As String
         Private _Code As String
         Private _Libelle As String
         Private _DateDebutValidite As DateOnly
         Private _DateFinValidite As DateOnly
 
         <Column("CdComptabilite")>
-        Public Property CodeComptabilite As Integer
+        Public Property CodeComptabilite As String
             Get
                 Return _CodeComptabilite
             End Get
-            Set(value As Integer)
+            Set(value As String)
                 SetValue(_CodeComptabilite, value)
             End Set
         End Property

@@ -9,15 +9,6 @@ Imports System.Text
 
 Namespace GallaTor.Objets.Editions
 
-    ''' <summary>How a print dialog treats its report.</summary>
-    Public Enum ModeTraitementEtat
-        Aucun = 0
-        ''' <summary>The report is printed once; the dialog closes after printing.</summary>
-        UniqueImpression = 1
-        EditionEtat = 2
-        MTETInitialisationParametres = 3
-    End Enum
-
     ''' <summary>A report: its title, its content, and the printer and copies it is printed with.</summary>
     Public MustInherit Class BaseEtat
 
