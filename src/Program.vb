@@ -9,7 +9,9 @@ Public Module Program
     Public ReadOnly Screens As New Dictionary(Of String, Func(Of IServiceProvider, Form))(StringComparer.OrdinalIgnoreCase) From {
         {"ParamOffreService", Function(s) New Forms.Parametres.ParamOffreService(s)},
         {"ParamPrestation", Function(s) New Forms.Parametres.ParamPrestation(s)},
-        {"ParamTarif", Function(s) New Forms.Parametres.ParamTarif(s)}
+        {"ParamTarif", Function(s) New Forms.Parametres.ParamTarif(s)},
+        {"CdeCoursGeneric", Function(s) New Forms.Commandes.CdeCoursGeneric(s)},
+        {"LotCommandes", Function(s) New Forms.Commandes.LotCommandes(s)}
     }
 
     ''' <summary>Les services que les écrans demandent, pour l'utilisateur du réglage "User" (par défaut le login du système).</summary>
@@ -26,6 +28,7 @@ Public Module Program
         Dim services As New ServiceCollection
         services.AddSingleton(New GestIpgRuntimeSettings(user))
         services.AddSingleton(Of Global.Lordaren.Facturation.FacturationUserSettings)()
+        services.AddTransient(Of Global.Lordaren.Facturation.UIWorkers.IEditionFactureUIWorker, Global.Lordaren.Facturation.UIWorkers.EditionFactureUIWorker)()
         Return services.BuildServiceProvider()
     End Function
 

@@ -32,8 +32,6 @@ Partial Public NotInheritable Class MajFacture
 
 #Region " Evenements "
 
-    Public Event FactureUpdated As EventHandler(Of FactureUpdatedEventArgs) Implements IMajFactureForm.FactureUpdated
-
     Private Sub OnFactureUpdated(e As FactureUpdatedEventArgs)
         RaiseEvent FactureUpdated(Me, e)
     End Sub

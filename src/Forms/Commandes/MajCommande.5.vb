@@ -104,8 +104,7 @@ Partial Public NotInheritable Class MajCommande
                   .TextEnabled = False,
                   .TabStop = False,
                   .Tag = String.Empty,
-                  .MaxLength = 6,
-                  .ShowZero = False
+                  .MaxLength = 6
                }
 
             Dim wLblArticleLibelle As New Krypton.Toolkit.KryptonLabel() With

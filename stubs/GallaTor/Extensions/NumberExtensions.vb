@@ -12,6 +12,18 @@ Namespace GallaTor.Extensions
             Return value.ToString("F" & decimals, CultureInfo.CurrentCulture)
         End Function
 
+        ''' <summary>The whole number written without grouping, whatever the culture ("12").</summary>
+        <Extension>
+        Public Function ToNumberInvariantString(value As Integer) As String
+            Return value.ToString(CultureInfo.InvariantCulture)
+        End Function
+
+        ''' <summary>The amount as currency with that many decimals, in the current culture ("12,50 €").</summary>
+        <Extension>
+        Public Function ToCurrencyString(value As Decimal, decimals As Integer) As String
+            Return value.ToString("C" & decimals, CultureInfo.CurrentCulture)
+        End Function
+
     End Module
 
 End Namespace

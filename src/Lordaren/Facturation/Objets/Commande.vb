@@ -634,7 +634,7 @@ Namespace Global.Lordaren.Facturation.Objets
             If Validator IsNot Nothing AndAlso Not Validator.Invoke() Then Return False
             If DataState = DataState.Added Then
                 DateCreation = Date.Now
-                UserCreation = Utilisateur.Login
+                UserCreation = Global.Lordaren.Apps.GestIpg.GestIpgRuntimeSettings.LoginUtilisateur()
             End If
             If DataState = DataState.Unchanged Then DataState = DataState.Modified
             Dim ok = Transaction.Executer(

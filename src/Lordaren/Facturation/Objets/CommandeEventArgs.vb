@@ -46,18 +46,6 @@ Namespace Global.Lordaren.Facturation.Objets
 
     End Class
 
-    ''' <summary>Un article de commande dont l'affichage est à refaire.</summary>
-    Public Class CdeArticleEventArgs
-        Inherits EventArgs
-
-        Public Sub New(article As CdeArticle)
-            Me.Article = article
-        End Sub
-
-        Public ReadOnly Property Article As CdeArticle
-
-    End Class
-
     ''' <summary>Les montants d'une ligne ou d'un total : hors taxes, TVA, toutes taxes.</summary>
     Public Structure Montants
 

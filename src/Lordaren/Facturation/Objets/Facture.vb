@@ -465,7 +465,7 @@ Namespace Global.Lordaren.Facturation.Objets
                 SetValue(_Annule, value)
                 If value Then
                     DateAnnulation = Date.Today
-                    UserAnnulation = Utilisateur.Login
+                    UserAnnulation = Global.Lordaren.Apps.GestIpg.GestIpgRuntimeSettings.LoginUtilisateur()
                 Else
                     DateAnnulation = Nothing
                     UserAnnulation = Nothing
@@ -634,7 +634,7 @@ Namespace Global.Lordaren.Facturation.Objets
         Public ReadOnly Property DateIncidentPaiement As Date
             Get
                 Dim incidents = Paiements.ActiveItems.Where(Function(p) p.HasIncidentPaiement).ToList
-                Return If(incidents.Count = 0, Nothing, incidents.Max(Function(p) p.DatePaiement))
+                Return If(incidents.Count = 0, Nothing, incidents.Max(Function(p) p.DatePaiement).ToDateTime(TimeOnly.MinValue))
             End Get
         End Property
 
@@ -842,7 +842,7 @@ Namespace Global.Lordaren.Facturation.Objets
                 Dim actifs = _Paiements.ActiveItems
                 TotalPaye = actifs.Sum(Function(p) p.MontantPaye)
                 NombrePaiements = actifs.Count
-                DerniereDatePaiement = If(actifs.Count = 0, Nothing, actifs.Max(Function(p) p.DatePaiement))
+                DerniereDatePaiement = If(actifs.Count = 0, Nothing, actifs.Max(Function(p) p.DatePaiement).ToDateTime(TimeOnly.MinValue))
             End If
             RestePayer = If(_Annule, 0D, _NetTTC - _DiminutionTTC - _TotalPaye)
         End Sub
@@ -864,7 +864,7 @@ Namespace Global.Lordaren.Facturation.Objets
             DateValeur = If(cde.DateValeur = DateOnly.MinValue, Nothing, cde.DateValeur.ToDateTime(TimeOnly.MinValue))
             If DataState = DataState.Added AndAlso _DateCreation = Nothing Then
                 DateCreation = Date.Now
-                UserCreation = Utilisateur.Login
+                UserCreation = Global.Lordaren.Apps.GestIpg.GestIpgRuntimeSettings.LoginUtilisateur()
             End If
             If nouveauTiers Then SetCompleteAdresse(cde.Tiers?.AdresseFacturation)
 

@@ -10,7 +10,7 @@ Namespace Global.Lordaren.Facturation.Objets
 
         Private _IdPaiement As Integer
         Private _CodeFacture As Integer
-        Private _DatePaiement As Date
+        Private _DatePaiement As DateOnly
         Private _MontantPaye As Decimal
         Private _CodeTypePaiement As String
         Private _Detail As String
@@ -40,11 +40,11 @@ Namespace Global.Lordaren.Facturation.Objets
         End Property
 
         <Column("DtPaiement")>
-        Public Property DatePaiement As Date
+        Public Property DatePaiement As DateOnly
             Get
                 Return _DatePaiement
             End Get
-            Set(value As Date)
+            Set(value As DateOnly)
                 SetValue(_DatePaiement, value)
             End Set
         End Property
@@ -146,7 +146,7 @@ Namespace Global.Lordaren.Facturation.Objets
 
         Protected Overrides Sub ValidateRules(errors As List(Of String))
             If _MontantPaye <= 0 Then errors.Add("Le montant payé doit être positif.")
-            If _DatePaiement = Nothing Then errors.Add("La date de paiement est obligatoire.")
+            If _DatePaiement = DateOnly.MinValue Then errors.Add("La date de paiement est obligatoire.")
             If String.IsNullOrEmpty(_CodeTypePaiement) Then errors.Add("Le type de paiement est obligatoire.")
         End Sub
 

@@ -37,17 +37,4 @@ Namespace Global.Lordaren.Facturation.Objets
 
     End Module
 
-    ''' <summary>L'utilisateur connecté, tel que les objets l'inscrivent (création, annulation…).</summary>
-    Friend Module Utilisateur
-
-        ''' <summary>Le login du réglage "User", sinon celui du système.</summary>
-        Public ReadOnly Property Login As String
-            Get
-                Dim l = Configuration.ConfigurationManager.AppSettings("User")
-                Return If(String.IsNullOrEmpty(l), Environment.UserName, l)
-            End Get
-        End Property
-
-    End Module
-
 End Namespace

@@ -85,7 +85,12 @@ Namespace GallaTor.Objets.Core
             OnPropertyChanged(name)
         End Sub
 
+        ''' <summary>While False, property changes are not told to bindings (a reload then resets them once).</summary>
+        <Browsable(False)>
+        Public Property RaisePropertyChangeEvents As Boolean = True
+
         Protected Sub OnPropertyChanged(name As String)
+            If Not RaisePropertyChangeEvents Then Return
             RaiseEvent PropertyChanged(Me, New PropertyChangedEventArgs(name))
         End Sub
 

@@ -187,6 +187,18 @@ Namespace Global.Lordaren.Facturation.Objets.ModeleCommande
 
     End Class
 
+    ''' <summary>Un article de commande dont l'affichage est à refaire.</summary>
+    Public Class CdeArticleEventArgs
+        Inherits EventArgs
+
+        Public Sub New(article As CdeArticle)
+            Me.Article = article
+        End Sub
+
+        Public ReadOnly Property Article As CdeArticle
+
+    End Class
+
     ''' <summary>Un groupe d'articles d'un bon de commande, avec ses sous-totaux.</summary>
     Public Class BonGroupeArticle
 
