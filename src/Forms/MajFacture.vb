@@ -265,8 +265,8 @@ Partial Public NotInheritable Class MajFacture
         'dBindArticles
         '
         Me.dBindArticles.AllowNew = False
-        Me.dBindArticles.DataMember = "Articles"
         Me.dBindArticles.DataSource = Me.dBindFacture
+        Me.dBindArticles.DataMember = "Articles"
         Me.dBindArticles.Filter = ""
         '
         'dBindFacture
@@ -276,14 +276,14 @@ Partial Public NotInheritable Class MajFacture
         'dBindEditions
         '
         Me.dBindEditions.AllowNew = False
-        Me.dBindEditions.DataMember = "EditViews"
         Me.dBindEditions.DataSource = Me.dBindFacture
+        Me.dBindEditions.DataMember = "EditViews"
         '
         'dBindPaiements
         '
         Me.dBindPaiements.AllowNew = False
-        Me.dBindPaiements.DataMember = "Paiements"
         Me.dBindPaiements.DataSource = Me.dBindFacture
+        Me.dBindPaiements.DataMember = "Paiements"
         '
         'Txt_Prestation
         '
@@ -1873,8 +1873,8 @@ Partial Public NotInheritable Class MajFacture
         'dBindDiminutions
         '
         Me.dBindDiminutions.AllowNew = False
-        Me.dBindDiminutions.DataMember = "Diminutions"
         Me.dBindDiminutions.DataSource = Me.dBindFacture
+        Me.dBindDiminutions.DataMember = "Diminutions"
         '
         'KryptonButton2
         '

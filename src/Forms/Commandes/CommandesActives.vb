@@ -130,8 +130,8 @@ Partial Public NotInheritable Class CommandesActives
             Me.ProgressBarInitialize(_Commandes.Count)
 
             dBindCommandes.MoveFirst()
-            ' i only advances when the current order is kept, because RemoveAt shifts the next
-            ' order into slot i. j counts passes separately so the progress bar still moves when i
+            ' i only advances when the current order is kept (or its deletion failed), because
+            ' RemoveAt shifts the next order into slot i. j counts passes separately so the progress bar still moves when i
             ' stays put.
             While i < _Commandes.Count
                 j = j + 1
@@ -145,6 +145,8 @@ Partial Public NotInheritable Class CommandesActives
                     _Commandes(i).Delete()
                     If _Commandes(i).SaveToDatabase Then
                         _Commandes.RemoveAt(i)
+                    Else
+                        i = i + 1
                     End If
                 Else
                     i = i + 1

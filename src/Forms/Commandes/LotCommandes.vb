@@ -134,8 +134,8 @@ Public NotInheritable Class LotCommandes
         If index = -1 Then Exit Sub
         ' The list only changes when the lot reports SaveToDatabase.
         If e.CurrentLotCde.SaveToDatabase Then
-            If e.Action = GallaTor.Objets.Core.ActionRealiseSurObjet.Ajout Then
-                ' After an addition the lot is reloaded by its id and put at the same index, so
+            If e.Action = GallaTor.Objets.Core.ActionRealiseSurObjet.Modification Then
+                ' After a modification the lot is reloaded by its id and put at the same index, so
                 ' the grid shows the stored values.
                 Me._Lots.Item(index) = LotCde.Load(e.CurrentLotCde.IdLotCommande)
             ElseIf e.Action = GallaTor.Objets.Core.ActionRealiseSurObjet.Suppression Then

@@ -46,7 +46,6 @@ Namespace Forms.Commandes
         ''' bon without either is rejected.
         ''' </summary>
         Public Sub Init(bon As BonCommande)
-            Me.InitializeComponent()
             ArgumentNullException.ThrowIfNull(bon, NameOf(bon))
             If bon.Prestation Is Nothing Then Throw New ArgumentNullException("bon")
             If bon.Annee Is Nothing Then Throw New ArgumentNullException("bon")
@@ -60,7 +59,6 @@ Namespace Forms.Commandes
             Me.Init(params, Nothing)
         End Sub
         Public Sub Init(params As MajCommandeInitDictionary, initAnnee As Annee)
-            Me.InitializeComponent()
             _Mode = ModeMajObjet.Creation
             Me.InitializeValues(params, initAnnee)
         End Sub
@@ -69,7 +67,6 @@ Namespace Forms.Commandes
         ''' can go back to this copy.
         ''' </summary>
         Public Sub Init(cde As Commande)
-            Me.InitializeComponent()
             ArgumentNullException.ThrowIfNull(cde, NameOf(cde))
 
             _Mode = ModeMajObjet.Modification

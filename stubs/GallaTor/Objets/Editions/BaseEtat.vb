@@ -31,8 +31,7 @@ Namespace GallaTor.Objets.Editions
         ''' <summary>The folder printed documents are written to.</summary>
         Public Shared ReadOnly Property DossierEditions As String
             Get
-                Dim dossier = ConfigurationManager.AppSettings("DossierEditions")
-                Return If(String.IsNullOrWhiteSpace(dossier), Path.Combine(Path.GetTempPath(), "Editions"), dossier)
+                Return Global.GallaTor.Objets.Editions.DossierEditions.Chemin
             End Get
         End Property
 

@@ -34,10 +34,11 @@ Namespace GallaTor.Winforms.KryptonToolkit.Controls
             If BindingConversions.SameValue(value, _LastValue) Then Return
             _LastValue = value
             If Not _Internal Then _WantedValue = value
-            RaiseEvent ValueChanged(Me, EventArgs.Empty)
+            ' The bound object is written first, so a ValueChanged handler reads the new value from it.
             ' A selection emptied by code (unknown value, items replaced) is not written back to the bound object.
             If Not _Internal OrElse value IsNot Nothing Then RaiseEvent SelectedValueChanged(Me, EventArgs.Empty)
             If Not _Internal Then PushUserEdit(NameOf(SelectedValue))
+            RaiseEvent ValueChanged(Me, EventArgs.Empty)
         End Sub
 
         Private Sub SelectIndex(index As Integer)

@@ -95,6 +95,38 @@ Namespace GallaTor.Winforms.KryptonToolkit.Forms
         ''' <summary>Raised once, after Load, when the screen is first on screen (<see cref="Loaded"/> is already True).</summary>
         Public Event FormLoaded As EventHandler
 
+#Region "Lists of the current item"
+
+        Private ReadOnly _SourcesSuivies As New HashSet(Of BindingSource)
+
+        ''' <summary>
+        ''' A binding source set on another (DataSource a BindingSource, DataMember a list property) shows the list of
+        ''' that source's current item, read again each time the current item changes, as .NET does; Mono's own
+        ''' following of the parent fails when the parent's list is replaced. The designer adds the controls last, so
+        ''' the binding sources of the screen are set up when a control is added to it.
+        ''' </summary>
+        Protected Overrides Sub OnControlAdded(e As ControlEventArgs)
+            MyBase.OnControlAdded(e)
+            For Each f In Me.GetType.GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public)
+                If Not GetType(BindingSource).IsAssignableFrom(f.FieldType) Then Continue For
+                Dim enfant = TryCast(f.GetValue(Me), BindingSource)
+                Dim parent = TryCast(enfant?.DataSource, BindingSource)
+                If parent Is Nothing OrElse String.IsNullOrEmpty(enfant.DataMember) OrElse Not _SourcesSuivies.Add(enfant) Then Continue For
+                Dim membre = enfant.DataMember
+                Dim suivre = Sub()
+                                 Dim prop = ListBindingHelper.GetListItemProperties(parent).Find(membre, True)
+                                 Dim courant = If(parent.Position >= 0 AndAlso parent.Position < parent.Count, parent.Current, Nothing)
+                                 Dim liste = If(courant Is Nothing OrElse prop Is Nothing, Nothing, prop.GetValue(courant))
+                                 enfant.DataSource = If(liste, CObj(If(prop Is Nothing, GetType(Object), ListBindingHelper.GetListItemType(prop.PropertyType))))
+                             End Sub
+                suivre()
+                AddHandler parent.CurrentChanged, Sub() suivre()
+                AddHandler parent.ListChanged, Sub(s, a) If a.ListChangedType = Global.System.ComponentModel.ListChangedType.Reset Then suivre()
+            Next
+        End Sub
+
+#End Region
+
         Protected Overrides Sub OnShown(e As EventArgs)
             MyBase.OnShown(e)
             If _Loaded Then Return
