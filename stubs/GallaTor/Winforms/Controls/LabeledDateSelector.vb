@@ -72,6 +72,20 @@ Namespace GallaTor.Winforms.KryptonToolkit.Controls
             End Try
         End Sub
 
+        Private _Entre As Boolean
+
+        Protected Overrides Sub OnEnter(e As EventArgs)
+            _Entre = True
+            MyBase.OnEnter(e)
+        End Sub
+
+        ''' <summary>Validated is told only when the control is left after being entered (Mono also validates, on closing a form, controls never entered).</summary>
+        Protected Overrides Sub OnValidated(e As EventArgs)
+            If Not _Entre Then Return
+            _Entre = False
+            MyBase.OnValidated(e)
+        End Sub
+
         ''' <summary>The date; Date.MinValue when there is none.</summary>
         <Bindable(True), Browsable(False), DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)>
         Public Property Value As Date
