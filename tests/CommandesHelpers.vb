@@ -94,7 +94,7 @@ Public Module Commandes
     End Sub
 
     ''' <summary>Leaves a control: its bound values are written (only this control is validated, as when a person tabs out of it).</summary>
-    Private Sub Quitter(c As Control)
+    Public Sub Quitter(c As Control)
         For Each b As Binding In c.DataBindings
             b.WriteValue()
         Next

@@ -71,6 +71,27 @@ Public Class CommandesTests
     End Sub
 
     <Fact>
+    Public Sub MilkControlOrderNeedsItsMonth()
+        Db.Execute("UPDATE dbo.FAC_PRESTATIONS SET Groupe = 'CL'")
+        Commandes.EnCours(
+            Sub(actives)
+                Commandes.Dans(Of MajCommande)(Sub() Cliquer(actives, "Btn_New"),
+                    Sub(m)
+                        SaisirTiers(m, "67123456")
+                        Choisir(m, "cmbTypeFacture", "F")
+                        Quantite(m, "1_1", 1D)
+                        Cliquer(m, "Btn_Valider")
+                        Assert.Contains("mois de la commande est obligatoire", GallaTor.UI.Core.UserMessage.LastMessage)
+                        Choisir(m, "cmbPeriode", "03")
+                        Commandes.Quitter(Ui.Find(Of Control)(m, "ctlPeriode"))
+                        Saisir(m, "txtSecteurCL", "S12")
+                        Cliquer(m, "Btn_Valider")
+                    End Sub)
+            End Sub)
+        Assert.Equal("03|S12|03", Scalar("SELECT c.MoisCL || '|' || c.SecteurCL || '|' || f.MoisCL FROM dbo.FAC_CDE_COMMANDE c JOIN dbo.FAC_FACTURE f ON f.CdCommande = c.IdCommande"))
+    End Sub
+
+    <Fact>
     Public Sub OrderWithoutAnyQuantityIsNotSaved()
         Commandes.EnCours(
             Sub(actives)

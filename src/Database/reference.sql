@@ -106,7 +106,11 @@ INSERT INTO dbo.FAC_REF_DIVERS (TypeRef, Code, Libelle, LibelleCourt, ValRef, Or
     ('FASTFA', 'AT', 'A facturer', 'A facturer', 'AT', 1),
     ('FASTFA', 'EF', 'En cours de facturation', 'En facturation', 'EF', 2),
     ('FASTFA', 'PA', 'Payée', 'Payée', 'PA', 3),
-    ('FASTFA', 'AN', 'Annulée', 'Annulée', 'AN', 4);
+    ('FASTFA', 'AN', 'Annulée', 'Annulée', 'AN', 4),
+    ('FAGRPR', 'CL', 'Contrôle laitier', 'CL', 'CL', 2),
+    ('FATYRA', 'CARN', 'Carnets', 'Carnets', 'CARN', 3),
+    ('FATYRA', 'FEUI', 'Feuillets', 'Feuillets', 'FEUI', 4),
+    ('FATYRA', 'R97', 'Boucles R97 OC', 'R97', 'R97', 5);
 
 -- Tarifs des articles : types spéciaux des références, rythmes de facturation
 INSERT INTO dbo.FAC_REF_DIVERS (TypeRef, Code, Libelle, LibelleCourt, Ordre) VALUES
