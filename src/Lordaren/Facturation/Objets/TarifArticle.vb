@@ -240,13 +240,14 @@ Namespace Global.Lordaren.Facturation.Objets
 
 #End Region
 
-        ''' <summary>
-        ''' Vrai si un article de commande ou de facture porte le tarif. Ces articles n'ont pas encore de table dans
-        ''' la base (ils viennent avec les commandes et les factures) : aucun tarif n'y est donc encore utilisé.
-        ''' </summary>
+        ''' <summary>Vrai si un article de commande ou de facture porte le tarif.</summary>
         Public ReadOnly Property EstUtilise As Boolean
             Get
-                Return False
+                If _IdTarifArticle = 0 Then Return False
+                Using db = NewLordarenDataWorker.NewInstance
+                    Return CLng(db.ExecuteScalar(CommandType.Text, "SELECT (SELECT COUNT(*) FROM dbo.FAC_CDE_ARTICLE WHERE CdTarifArticle = @id) + (SELECT COUNT(*) FROM dbo.FAC_ARTICLE WHERE CdTarifArticle = @id)",
+                                                 New SqlParameter("@id", _IdTarifArticle))) > 0
+                End Using
             End Get
         End Property
 
