@@ -217,14 +217,17 @@ Public Class ParamTarifTests
     End Sub
 
     <Fact>
-    Public Sub TariffOverlappingAnotherIsRefused()
+    Public Sub NewTariffReplacesAnOpenEndedOneFromToday()
+        Db.Execute("INSERT INTO dbo.FAC_TARIF_ARTICLE (CdOrganisme, CdCategorie, CdReference, Libelle, MontantUnitHT, DtDebValidite) VALUES ('CARAE','ADH',102,'Carte',5,'01/01/2020')")
+        Current("dBind_Reference", 1)
         Click("Btn_NewTarif")
-        Type("Txt_Libelle", "Adhésion bis")
-        Type("Txt_MontantUnitHT", "100")
-        Pick("DtPick_DtDebValidite", New Date(Annee, 6, 1))
+        Assert.Equal(Date.Today, Ui.Find(Of GallaTor.Winforms.KryptonToolkit.Controls.LabeledDateSelector)(_Form, "DtPick_DtDebValidite").Value)
+        Type("Txt_MontantUnitHT", "7")
         Click("Btn_AjouterTarif")
-        Assert.Contains("chevauche le tarif « Adhésion »", UserMessage.LastMessage)
-        Assert.Equal(1L, Tarifs(101))
+        Assert.Equal(2L, Tarifs(102))
+        Dim carte = ReferenceArticle.GetReferenceArticle(102)
+        Assert.Equal(7D, TarifArticle.Load(DateOnly.FromDateTime(Date.Today), carte).MontantUnitHT)
+        Assert.Equal(5D, TarifArticle.Load(DateOnly.FromDateTime(Date.Today.AddDays(-1)), carte).MontantUnitHT)
     End Sub
 
     <Fact>
@@ -233,7 +236,7 @@ Public Class ParamTarifTests
         Type("Txt_Libelle", "Adhésion offerte")
         UserMessage.AutoResponse = UserMessageResponse.No
         Click("Btn_AjouterTarif")
-        Assert.Contains("0,00", UserMessage.LastMessage)
+        Assert.Contains("est à 0,00 €.", UserMessage.LastMessage)
         Assert.Equal(1L, Tarifs(101))
         UserMessage.AutoResponse = UserMessageResponse.Yes
         Click("Btn_AjouterTarif")
@@ -262,7 +265,7 @@ Public Class ParamTarifTests
     Public Sub TariffOfAReferenceIsCarriedOverToNextYear()
         Assert.True(Enabled("btnReconduireTarif"))
         Click("btnReconduireTarif")
-        Assert.Contains("du produit <Adhésion annuelle>", UserMessage.LastMessage)
+        Assert.Equal("La reconduction en année N+1 du produit <Adhésion annuelle> est réalisée avec succès.", UserMessage.LastMessage)
         Assert.Equal(2, Rows("dGrid_TarifArticle").Count)
         Assert.Equal(1L, Db.Scalar("SELECT COUNT(*) FROM dbo.FAC_TARIF_ARTICLE WHERE CdReference = 101 AND MontantUnitHT = 120 AND DtDebValidite = @p0 AND DtFinValidite = @p1 AND CdSecteurTva > 0",
                                    New Date(Annee + 1, 1, 1), New Date(Annee + 1, 12, 31)))
@@ -273,7 +276,7 @@ Public Class ParamTarifTests
     <Fact>
     Public Sub TariffsOfACategoryAreCarriedOverToNextYear()
         Click("btnReconduireCategorie")
-        Assert.Contains("pour 1 produit(s).", UserMessage.LastMessage)
+        Assert.Contains("a été réalisée pour 1 produit(s).", UserMessage.LastMessage)
         Assert.Equal(2L, Tarifs(101))
     End Sub
 
