@@ -284,9 +284,21 @@ Public Class CommandesTests
                 SaisirCommande(actives, "68000001", "R", ("1_2", 1D))
                 Commandes.Cocher(actives, "dBindCommandes", 0, 1)
                 Cliquer(actives, "Btn_EditAllRecu")
-                Assert.Equal("Réimprimer reçu", "Réimprimer reçu")
+                Commandes.Dans(Of MajCommande)(Sub() Cliquer(actives, "Btn_New"),
+                    Sub(m)
+                        SaisirTiers(m, "67123456")
+                        Choisir(m, "cmbTypeFacture", "F")
+                        Quantite(m, "2_1", 5D)
+                        Choisir(m, "cmbFabricant", "REYF")
+                        Cliquer(m, "Btn_Valider")
+                    End Sub)
+                Commandes.Cocher(actives, "dBindCommandes", 0, 1, 2)
+                Cliquer(actives, "Btn_EditComFabr")
+                Assert.False(Ui.Find(Of Button)(actives, "Btn_EditComFabr").Enabled)
             End Sub)
         Assert.Equal(2L, Scalar("SELECT COUNT(*) FROM dbo.FAC_EDI_HISTO h JOIN dbo.FAC_EDI_MODELE m ON m.CdEdition = h.CdEdition WHERE m.TypeDocument = 'RECU' AND h.TypeEdition = 'M'"))
+        Assert.Equal(1L, Scalar("SELECT COUNT(*) FROM dbo.FAC_EDI_HISTO h JOIN dbo.FAC_EDI_MODELE m ON m.CdEdition = h.CdEdition WHERE m.TypeDocument = 'BONFAB' AND h.TypeLien = 'CDE'"))
+        Assert.Contains("Reyflex", DernierDocument())
     End Sub
 
     <Fact>
