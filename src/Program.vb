@@ -10,7 +10,9 @@ Public Module Program
         {"ParamOffreService", Function(s) New Forms.Parametres.ParamOffreService(s)},
         {"ParamPrestation", Function(s) New Forms.Parametres.ParamPrestation(s)},
         {"ParamTarif", Function(s) New Forms.Parametres.ParamTarif(s)},
-        {"TiersAdhPrelAuto", Function(s) New Forms.CompteTiers.TiersAdhPrelAuto(s, s.GetRequiredService(Of Global.Lordaren.Facturation.UIWorkers.IAdhesionPrelevementAutomatiqueUIWorker)())}
+        {"TiersAdhPrelAuto", Function(s) New Forms.CompteTiers.TiersAdhPrelAuto(s, s.GetRequiredService(Of Global.Lordaren.Facturation.UIWorkers.IAdhesionPrelevementAutomatiqueUIWorker)())},
+        {"CdeCoursGeneric", Function(s) New Forms.Commandes.CdeCoursGeneric(s)},
+        {"LotCommandes", Function(s) New Forms.Commandes.LotCommandes(s)}
     }
 
     ''' <summary>Les services que les écrans demandent, pour l'utilisateur du réglage "User" (par défaut le login du système).</summary>
@@ -28,6 +30,7 @@ Public Module Program
         services.AddSingleton(New GestIpgRuntimeSettings(user))
         services.AddSingleton(Of Global.Lordaren.Facturation.FacturationUserSettings)()
         services.AddTransient(Of Global.Lordaren.Facturation.UIWorkers.IAdhesionPrelevementAutomatiqueUIWorker, Global.Lordaren.Facturation.UIWorkers.AdhesionPrelevementAutomatiqueUIWorker)()
+        services.AddTransient(Of Global.Lordaren.Facturation.UIWorkers.IEditionFactureUIWorker, Global.Lordaren.Facturation.UIWorkers.EditionFactureUIWorker)()
         Return services.BuildServiceProvider()
     End Function
 

@@ -32,8 +32,6 @@ Partial Public NotInheritable Class MajFacture
 
 #Region " Evenements "
 
-    Public Event FactureUpdated As EventHandler(Of FactureUpdatedEventArgs) Implements IMajFactureForm.FactureUpdated
-
     Private Sub OnFactureUpdated(e As FactureUpdatedEventArgs)
         RaiseEvent FactureUpdated(Me, e)
     End Sub
@@ -87,7 +85,6 @@ Partial Public NotInheritable Class MajFacture
     ''' <DateModified>28/02/2021</DateModified>
     ''' ----------------------------------------------------------------------------------------------------
     Public Sub Init(fact As Facture)
-        InitializeComponent()
 
         '===================================================================================================
         ' On contr�le les param�tres.
