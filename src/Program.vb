@@ -11,7 +11,10 @@ Public Module Program
         {"ParamPrestation", Function(s) New Forms.Parametres.ParamPrestation(s)},
         {"ParamTarif", Function(s) New Forms.Parametres.ParamTarif(s)},
         {"CdeCoursGeneric", Function(s) New Forms.Commandes.CdeCoursGeneric(s)},
-        {"LotCommandes", Function(s) New Forms.Commandes.LotCommandes(s)}
+        {"LotCommandes", Function(s) New Forms.Commandes.LotCommandes(s)},
+        {"FactTiers", Function(s) New Forms.CompteTiers.FactTiers(s, s.GetRequiredService(Of Forms.CompteTiers.BaseMajFormLoader))},
+        {"RechNumCompta", Function(s) New Forms.Compta.RechNumCompta(s)},
+        {"FactCompTiers", AddressOf NewFactCompTiers}
     }
 
     ''' <summary>Les services que les écrans demandent, pour l'utilisateur du réglage "User" (par défaut le login du système).</summary>
@@ -29,7 +32,15 @@ Public Module Program
         services.AddSingleton(New GestIpgRuntimeSettings(user))
         services.AddSingleton(Of Global.Lordaren.Facturation.FacturationUserSettings)()
         services.AddTransient(Of Global.Lordaren.Facturation.UIWorkers.IEditionFactureUIWorker, Global.Lordaren.Facturation.UIWorkers.EditionFactureUIWorker)()
+        services.AddSingleton(Of Forms.CompteTiers.BaseMajFormLoader)(Function(p) New Forms.CompteTiers.MajFormLoader(p))
         Return services.BuildServiceProvider()
+    End Function
+
+    ''' <summary>FactCompTiers sur les factures Octagri à facturer et les entreprises Octagri de leurs tiers.</summary>
+    Private Function NewFactCompTiers(services As IServiceProvider) As Form
+        Dim f As New Forms.FactCompTiers(services)
+        f.Init(Global.Lordaren.Facturation.Objets.FactureEntrepriseOctagriDictionary.Load())
+        Return f
     End Function
 
     ''' <summary>Crée l'écran de ce nom comme le shell le faisait.</summary>

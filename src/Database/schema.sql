@@ -421,3 +421,35 @@ CREATE TABLE dbo.FAC_PAIEMENT (
     CdBordereau integer,
     EstIncident smallint NOT NULL DEFAULT 0
 );
+
+-- Compte tiers : les compléments de cotisation que des factures facturent (CdComplCotisation), les
+-- diminutions de recette portées sur les titres des factures
+CREATE TABLE dbo.FAC_COMPL_COTISATION (
+    IdComplCotisation serial PRIMARY KEY,
+    CdOrganisme varchar(10) NOT NULL REFERENCES dbo.IS_ORGANISME,
+    CdTypeCotisation integer,
+    Annee varchar(2) NOT NULL,
+    NumeroTiers varchar(8) NOT NULL,
+    SecteurCL varchar(20),
+    DtValeur date,
+    DtCreation timestamp NOT NULL,
+    Commentaire varchar(500),
+    CdComplCotisTrfAtm integer,
+    CdTransfertDetteAtm integer,
+    AvecCvoBovins smallint NOT NULL DEFAULT 0,
+    AvecForfaitCvoBovins smallint NOT NULL DEFAULT 0,
+    AvecCvoOvinsCaprins smallint NOT NULL DEFAULT 0,
+    AvecCvoOvins smallint NOT NULL DEFAULT 0,
+    AvecCvoCaprins smallint NOT NULL DEFAULT 0
+);
+
+CREATE TABLE dbo.FAC_DIMINUTION (
+    IdDiminution serial PRIMARY KEY,
+    CdFacture integer NOT NULL REFERENCES dbo.FAC_FACTURE ON DELETE CASCADE,
+    TotalHT numeric(12,2) NOT NULL DEFAULT 0,
+    TotalTva numeric(12,2) NOT NULL DEFAULT 0,
+    TotalTTC numeric(12,2) NOT NULL DEFAULT 0,
+    NombreUbe numeric(10,2) NOT NULL DEFAULT 0,
+    EspeceCVO varchar(2),
+    Commentaire varchar(250)
+);

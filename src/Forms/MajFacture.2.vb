@@ -85,7 +85,6 @@ Partial Public NotInheritable Class MajFacture
     ''' <DateModified>28/02/2021</DateModified>
     ''' ----------------------------------------------------------------------------------------------------
     Public Sub Init(fact As Facture)
-        InitializeComponent()
 
         '===================================================================================================
         ' On contr�le les param�tres.

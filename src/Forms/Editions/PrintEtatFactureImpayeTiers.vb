@@ -18,7 +18,7 @@ Namespace Forms.Editions
 Public NotInheritable Class PrintEtatFactureImpayeTiers : Inherits BasePrintEtat
 
     Private _Entity As FactureCollection
-    Private _Tiers As InterServices.Tiers
+    Private _Tiers As InterServices.Objets.Tiers
     Private _Mode As ModeleListeFactureImpaye
 
     Public Sub New(services As IServiceProvider)
@@ -38,7 +38,7 @@ Public NotInheritable Class PrintEtatFactureImpayeTiers : Inherits BasePrintEtat
         End If
         ' The organisation filter is read from the combo when the report is built, so it reflects
         ' the user's last choice rather than the one at Init.
-        Return New ListeFactureImpayeTiers(_Entity, _Tiers, GiveComboCurrentModel(Of InterServices.OrganismeCollection), _Mode, Imprimante, NombreCopies, showTotaux)
+        Return New ListeFactureImpayeTiers(_Entity, _Tiers, GiveComboCurrentModel(Of InterServices.Objets.OrganismeCollection), _Mode, Imprimante, NombreCopies, showTotaux)
     End Function
 
 #End Region
@@ -48,7 +48,7 @@ Public NotInheritable Class PrintEtatFactureImpayeTiers : Inherits BasePrintEtat
     ''' One of the two Init overloads must run before printing, because InitializeEtat reads the
     ''' fields they set.
     ''' </summary>
-    Public Overloads Sub Init(entity As VisuFactureCollection, ti As InterServices.Tiers, colOrganismes As StringComboItemCollection, titreFenetre As String, mode As ModeleListeFactureImpaye)
+    Public Overloads Sub Init(entity As VisuFactureCollection, ti As InterServices.Objets.Tiers, colOrganismes As StringComboItemCollection, titreFenetre As String, mode As ModeleListeFactureImpaye)
 
         MyBase.InnerInit(titreFenetre, False, False, ModeTraitementEtat.EditionEtat, colOrganismes, "Organisme")
 
@@ -69,7 +69,7 @@ Public NotInheritable Class PrintEtatFactureImpayeTiers : Inherits BasePrintEtat
     End Sub
 
 
-    Public Overloads Sub Init(entity As FactureCollection, ti As InterServices.Tiers, colOrganismes As StringComboItemCollection, titreFenetre As String, mode As ModeleListeFactureImpaye)
+    Public Overloads Sub Init(entity As FactureCollection, ti As InterServices.Objets.Tiers, colOrganismes As StringComboItemCollection, titreFenetre As String, mode As ModeleListeFactureImpaye)
 
         MyBase.InnerInit(titreFenetre, False, False, ModeTraitementEtat.EditionEtat, colOrganismes, "Organisme")
 

@@ -534,7 +534,7 @@ Namespace Global.Lordaren.Facturation.Objets
         ''' <summary>Les diminutions de recette des titres de la facture (aucune tant que la facture n'a pas de titre).</summary>
         Public ReadOnly Property Diminutions As IList
             Get
-                Return New List(Of Object)
+                Return Lie("Diminutions", _IdFacture, Function() If(_IdFacture = 0, New DiminutionCollection, DiminutionCollection.Load(_IdFacture)))
             End Get
         End Property
 
@@ -845,6 +845,7 @@ Namespace Global.Lordaren.Facturation.Objets
                 DerniereDatePaiement = If(actifs.Count = 0, Nothing, actifs.Max(Function(p) p.DatePaiement).ToDateTime(TimeOnly.MinValue))
             End If
             RestePayer = If(_Annule, 0D, _NetTTC - _DiminutionTTC - _TotalPaye)
+            ActualiserStatut()
         End Sub
 
         ''' <summary>

@@ -104,6 +104,12 @@ Namespace GallaTor.Objets.Core
             Return c
         End Function
 
+        ''' <summary>Gives the object another identity (that of the object it stands for in a list); returns it.</summary>
+        Public Function ReplaceObjectId(id As Guid) As BaseEntity
+            _ObjectId = id
+            Return Me
+        End Function
+
 #Region "Rules"
 
         ''' <summary>Checks the object's rules; tells the user what is wrong.</summary>
