@@ -288,6 +288,7 @@ Partial Friend NotInheritable Class CtlFactureMajPaiement
             ' explicitly.
             Txt_MontantPaye.ReadOnly = False
             DtPick_DtPaiement.ReadOnly = False
+            cmbTypePaiement.ListeEnabled = True
         Else
             Btn_AjouterArticle.Enabled = False
             Btn_ModifierArticle.Enabled = True

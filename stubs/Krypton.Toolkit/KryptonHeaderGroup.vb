@@ -87,6 +87,15 @@ Namespace Krypton.Toolkit
             End If
         End Sub
 
+        ''' <summary>The child area (between the headers) takes the new size at once, even while the designer holds
+        ''' the layout, so the anchors of its controls are measured against their final container.</summary>
+        Protected Overrides Sub OnClientSizeChanged(e As EventArgs)
+            MyBase.OnClientSizeChanged(e)
+            Dim haut = If(_header.Visible, _header.Height, 0)
+            Dim bas = If(_secondary.Visible, _secondary.Height, 0)
+            Panel.Bounds = New Rectangle(0, haut, ClientSize.Width, Math.Max(0, ClientSize.Height - haut - bas))
+        End Sub
+
         ''' <summary>Puts the button of a spec added to ButtonSpecs at the right of the header.</summary>
         Friend Sub AddSpecButton(spec As ButtonSpecHeaderGroup)
             Dim button = spec.CreateButton()

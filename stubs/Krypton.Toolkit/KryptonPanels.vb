@@ -43,6 +43,13 @@ Namespace Krypton.Toolkit
             BorderStyle = If(StateCommon.Border.DrawBorders = 0, BorderStyle.None, BorderStyle.FixedSingle)
         End Sub
 
+        ''' <summary>The child area takes the new size at once, even while the designer holds the layout, so the
+        ''' anchors of its controls are measured against their final container.</summary>
+        Protected Overrides Sub OnClientSizeChanged(e As EventArgs)
+            MyBase.OnClientSizeChanged(e)
+            Panel.Bounds = DisplayRectangle
+        End Sub
+
         Private Sub BeginInitCore() Implements ISupportInitialize.BeginInit
         End Sub
 
@@ -70,6 +77,12 @@ Namespace Krypton.Toolkit
 
         Private Sub ShowCaption()
             Text = If(Values.Description.Length = 0, Values.Heading, Values.Heading & " - " & Values.Description)
+        End Sub
+
+        ''' <summary>As KryptonGroup: the child area follows the size at once.</summary>
+        Protected Overrides Sub OnClientSizeChanged(e As EventArgs)
+            MyBase.OnClientSizeChanged(e)
+            Panel.Bounds = DisplayRectangle
         End Sub
 
         Private Sub BeginInitCore() Implements ISupportInitialize.BeginInit

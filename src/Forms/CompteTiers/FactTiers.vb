@@ -127,6 +127,7 @@ Namespace Forms.CompteTiers
 
             Me.lblCoordCheptelSelect.Text = String.Empty
             Me.lblNumTiers.Visible = False
+            _EstFlague = False
 
             ' Binding a Type gives an empty list of that type. The grid empties but keeps its
             ' column bindings.
@@ -174,7 +175,7 @@ Namespace Forms.CompteTiers
             Me.lblNumTiers.Visible = (Me.ctlFindTiers.Tiers IsNot Nothing AndAlso Me.ctlFindTiers.Tiers.NumeroTiers IsNot Nothing AndAlso Me.ctlFindTiers.Tiers.NumeroTiers.TypeTiers <> Lordaren.Core.Entities.TypeTiersEnum.BeneficiaireAutre)
 
             'flage passeport
-            _EstFlague = ((Me.ctlFindTiers.Tiers.InfoCheptel IsNot Nothing) AndAlso (Me.ctlFindTiers.Tiers.InfoCheptel.EstFlaguePasseport))
+            _EstFlague = Me.ctlFindTiers.Tiers IsNot Nothing AndAlso ((Me.ctlFindTiers.Tiers.InfoCheptel IsNot Nothing) AndAlso (Me.ctlFindTiers.Tiers.InfoCheptel.EstFlaguePasseport))
 
 
             Me.MajEtatCompte()
