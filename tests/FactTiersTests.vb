@@ -30,6 +30,25 @@ Public Class FactTiersTests
         Application.DoEvents()
     End Sub
 
+    ''' <summary>Searches the invoice of that number, year and organisme CARAE.</summary>
+    Private Sub RechercherFacture(numero As String, annee As Integer)
+        Dim recherche = Ui.Find(Of Control)(_Form, "ctlFindTiers")
+        Ui.Find(Of RadioButton)(recherche, "rdoNumFact").Checked = True
+        Ui.Find(Of TextBox)(recherche, "txtNumFact").Text = numero
+        Ui.Find(Of AnneeSelector)(recherche, "ctlAnnee").Annee = New GallaTor.TimeDateHelpers.Annee(annee)
+        Ui.Find(Of OrganismeSelector)(recherche, "ctlOrganisme").Organisme = Organisme.GetOrganisme("CARAE")
+        CompteTiers.Cliquer(recherche, "Btn_Rechercher")
+    End Sub
+
+    ''' <summary>Prints the unpaid list of that button (the first organisme entry) and returns the document of the tiers.</summary>
+    Private Function ImprimerImpayes(bouton As String) As String
+        Dim debut = Date.Now
+        CompteTiers.Dans(Of Global.Lordaren.Facturation.Winforms.KryptonToolkit.Forms.Editions.PrintEtatFactureImpayeTiers)(
+            Sub() CompteTiers.Cliquer(_Form, bouton),
+            Sub(d) CompteTiers.Cliquer(d, "btnImprimer"))
+        Return CompteTiers.Documents(debut).First(Function(x) x.Contains("Liste des factures impayées - 67 123 456"))
+    End Function
+
     <Fact>
     Public Sub FindingATiersListsItsInvoicesAndTheAccountStateOfTheOrganismeChosen()
         Assert.Equal(6, CompteTiers.Grille(_Form).Rows.Count)
@@ -53,12 +72,7 @@ Public Class FactTiersTests
 
     <Fact>
     Public Sub FindingAnInvoiceByItsNumberListsTheInvoicesOfItsTiers()
-        Dim recherche = Ui.Find(Of Control)(_Form, "ctlFindTiers")
-        Ui.Find(Of RadioButton)(recherche, "rdoNumFact").Checked = True
-        Ui.Find(Of TextBox)(recherche, "txtNumFact").Text = "13"
-        Ui.Find(Of AnneeSelector)(recherche, "ctlAnnee").Annee = New GallaTor.TimeDateHelpers.Annee(2024)
-        Ui.Find(Of OrganismeSelector)(recherche, "ctlOrganisme").Organisme = Organisme.GetOrganisme("CARAE")
-        CompteTiers.Cliquer(recherche, "Btn_Rechercher")
+        RechercherFacture("13", 2024)
 
         Assert.Equal(6, CompteTiers.Grille(_Form).Rows.Count)
         Assert.Equal("67 123 456", Etat("lblNumTiers"))
@@ -66,12 +80,7 @@ Public Class FactTiersTests
 
     <Fact>
     Public Sub AnInvoiceNumberUnknownForThatYearGivesTheNotFoundMessage()
-        Dim recherche = Ui.Find(Of Control)(_Form, "ctlFindTiers")
-        Ui.Find(Of RadioButton)(recherche, "rdoNumFact").Checked = True
-        Ui.Find(Of TextBox)(recherche, "txtNumFact").Text = "13"
-        Ui.Find(Of AnneeSelector)(recherche, "ctlAnnee").Annee = New GallaTor.TimeDateHelpers.Annee(2023)
-        Ui.Find(Of OrganismeSelector)(recherche, "ctlOrganisme").Organisme = Organisme.GetOrganisme("CARAE")
-        CompteTiers.Cliquer(recherche, "Btn_Rechercher")
+        RechercherFacture("13", 2023)
 
         Assert.Contains("La facture n", GallaTor.UI.Core.UserMessage.LastMessage)
         Assert.Contains("2023 n'existe pas", GallaTor.UI.Core.UserMessage.LastMessage)
@@ -81,12 +90,7 @@ Public Class FactTiersTests
     <Fact>
     Public Sub AnInvoiceWhoseTiersTheRegistryNoLongerHoldsIsFoundWithoutATiers()
         Db.Execute("UPDATE dbo.FAC_FACTURE SET NumTiers = '67999999' WHERE IdFacture = 102")
-        Dim recherche = Ui.Find(Of Control)(_Form, "ctlFindTiers")
-        Ui.Find(Of RadioButton)(recherche, "rdoNumFact").Checked = True
-        Ui.Find(Of TextBox)(recherche, "txtNumFact").Text = "13"
-        Ui.Find(Of AnneeSelector)(recherche, "ctlAnnee").Annee = New GallaTor.TimeDateHelpers.Annee(2024)
-        Ui.Find(Of OrganismeSelector)(recherche, "ctlOrganisme").Organisme = Organisme.GetOrganisme("CARAE")
-        CompteTiers.Cliquer(recherche, "Btn_Rechercher")
+        RechercherFacture("13", 2024)
 
         Assert.False(Ui.Find(Of Control)(_Form, "lblCheptelFlague").Visible)
         Assert.False(Ui.Find(Of Control)(_Form, "lblNumTiers").Visible)
@@ -145,12 +149,7 @@ Public Class FactTiersTests
 
     <Fact>
     Public Sub TheUnpaidListOfTheBreedingOrganismesIsPrinted()
-        Dim debut = Date.Now
-        CompteTiers.Dans(Of Global.Lordaren.Facturation.Winforms.KryptonToolkit.Forms.Editions.PrintEtatFactureImpayeTiers)(
-            Sub() CompteTiers.Cliquer(_Form, "btnPrintListeFactImpaye"),
-            Sub(d) CompteTiers.Cliquer(d, "btnImprimer"))
-
-        Dim doc = CompteTiers.Documents(debut).First(Function(x) x.Contains("Liste des factures impayées - 67 123 456"))
+        Dim doc = ImprimerImpayes("btnPrintListeFactImpaye")
         Assert.Contains("CARAE-24-000101", doc)
         Assert.Contains("CAIAE-24-000105", doc)
         Assert.Contains("CARAE-24-000107", doc)
@@ -162,12 +161,7 @@ Public Class FactTiersTests
 
     <Fact>
     Public Sub TheUnpaidListForFlaggedPassportsSaysThePassportsWait()
-        Dim debut = Date.Now
-        CompteTiers.Dans(Of Global.Lordaren.Facturation.Winforms.KryptonToolkit.Forms.Editions.PrintEtatFactureImpayeTiers)(
-            Sub() CompteTiers.Cliquer(_Form, "btnPrintListeFactImpayeFlagPasseports"),
-            Sub(d) CompteTiers.Cliquer(d, "btnImprimer"))
-
-        Dim doc = CompteTiers.Documents(debut).First(Function(x) x.Contains("Liste des factures impayées - 67 123 456"))
+        Dim doc = ImprimerImpayes("btnPrintListeFactImpayeFlagPasseports")
         Assert.Contains("Cheptel flagué : les passeports", doc)
         Assert.Contains("CARAE-24-000101", doc)
     End Sub
