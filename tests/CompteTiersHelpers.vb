@@ -93,11 +93,18 @@ Public Module CompteTiers
     Public Sub Dans(Of T As Form)(trigger As Action, work As Action(Of T))
         Dim erreur As Exception = Nothing
         Dim vu = False
+        Dim debut = Date.Now
         Dim timer As New Timer With {.Interval = 20}
         AddHandler timer.Tick,
             Sub()
                 Dim dialog = Application.OpenForms.OfType(Of T).FirstOrDefault(Function(x) x.Visible)
-                If dialog Is Nothing Then Return
+                If dialog Is Nothing Then
+                    ' Another dialog holds the test: close it rather than wait for ever.
+                    If (Date.Now - debut).TotalSeconds < 20 Then Return
+                    timer.Dispose()
+                    Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Visible AndAlso x.Modal)?.Close()
+                    Return
+                End If
                 timer.Dispose()
                 vu = True
                 Try

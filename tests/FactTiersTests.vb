@@ -112,7 +112,7 @@ Public Class FactTiersTests
         CompteTiers.Dans(Of MajFacture)(
             Sub() CompteTiers.Ouvrir(_Form, 103),
             Sub(d)
-                Ui.Find(Of CheckBox)(d, "Ck_Annule").Checked = True
+                Ui.Raise(Ui.Find(Of CheckBox)(d, "Ck_Annule"), "OnClick", EventArgs.Empty)
                 Ui.Type(d, Ui.Find(Of Control)(d, "Txt_MotifAnnulation"), "Doublon")
                 CompteTiers.Cliquer(d, "Btn_Enregistrer")
             End Sub)

@@ -88,7 +88,7 @@ Namespace Forms.CompteTiers
 
         Private Sub Relire()
             _Cotisation.Reload()
-            dBindCotisation.ResetCurrentItem()
+            dBindCotisation.ResetBindings(False)
             MajBoutons()
         End Sub
 

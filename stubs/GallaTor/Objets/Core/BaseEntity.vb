@@ -77,9 +77,13 @@ Namespace GallaTor.Objets.Core
             _Locks.Remove(id)
         End Sub
 
-        ''' <summary>Sets a field; a change marks a stored object modified and is told to bindings.</summary>
+        ''' <summary>
+        ''' Sets a field; a change marks a stored object modified and is told to bindings. An empty text where there
+        ''' was none (or the reverse) is no change: a bound text box gives back "" for a text that is Nothing.
+        ''' </summary>
         Protected Sub SetValue(Of T)(ByRef field As T, value As T, <CallerMemberName> Optional name As String = Nothing)
             If Object.Equals(field, value) Then Return
+            If GetType(T) Is GetType(String) AndAlso String.IsNullOrEmpty(CStr(CObj(field))) AndAlso String.IsNullOrEmpty(CStr(CObj(value))) Then Return
             field = value
             If _DataState = DataState.Unchanged AndAlso _Locks.Count = 0 Then DataState = DataState.Modified
             OnPropertyChanged(name)

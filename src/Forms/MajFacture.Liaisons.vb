@@ -5,15 +5,36 @@ Imports Lordaren.Facturation.Objets
 Namespace Forms
 
     ''' <summary>
-    ''' Les listes de la facture (articles, éditions, paiements, diminutions) sous Mono : son BindingSource efface le
-    ''' DataMember posé avant le DataSource, et une source chaînée à une autre perd sa position quand la source parente
-    ''' change de liste. Chaque liste est donc liée directement à la collection de la facture courante, dès que le
-    ''' designer la chaîne à la facture et à chaque fois que la facture change.
+    ''' Les liaisons de l'écran à la facture sous Mono. Son BindingSource efface le DataMember posé avant le DataSource,
+    ''' une source chaînée à une autre perd sa position quand la source parente change de liste, et un contrôle lié ne
+    ''' relit pas la facture quand elle change (ResetCurrentItem, PropertyChanged). Chaque liste de la facture (articles,
+    ''' éditions, paiements, diminutions) est donc liée directement à sa collection, et les contrôles liés à la facture
+    ''' relisent leur valeur, à chaque fois que la facture change.
     ''' </summary>
     Partial Public NotInheritable Class MajFacture
 
+        Private _Relecture As Boolean
+
         Private Sub dBindFacture_ListChanged(sender As Object, e As ListChangedEventArgs) Handles dBindFacture.ListChanged
             LierListes()
+            If e.ListChangedType = ListChangedType.ItemChanged AndAlso Not _Relecture Then
+                _Relecture = True
+                Try
+                    Relire(Me)
+                Finally
+                    _Relecture = False
+                End Try
+            End If
+        End Sub
+
+        ''' <summary>Les contrôles liés à la facture relisent leur valeur.</summary>
+        Private Sub Relire(parent As Control)
+            For Each c As Control In parent.Controls
+                For Each b As Binding In c.DataBindings
+                    If b.DataSource Is dBindFacture Then b.ReadValue()
+                Next
+                Relire(c)
+            Next
         End Sub
 
         Private Sub Listes_DataSourceChanged(sender As Object, e As EventArgs) _
