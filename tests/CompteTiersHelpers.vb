@@ -2,7 +2,10 @@ Imports System.IO
 Imports Xunit
 
 ''' <summary>The data the tests of a tiers' account share, and how they work its screens.</summary>
-Public Module CompteTiers
+Public NotInheritable Class CompteTiers
+
+    Private Sub New()
+    End Sub
 
     ''' <summary>
     ''' Tiers 67123456 (flagged herd, Octagri company E123, billing address) and 67000002 (no Octagri code); the
@@ -10,7 +13,7 @@ Public Module CompteTiers
     ''' its line); 102 CARAE paid, with a title; 103 CARAE Octagri invoice to bill (RDO-2); 104 GDS67 cancelled;
     ''' 105 CAIAE billed, of cotisation 7; 107 CARAE billed, of order 31, with title 77.
     ''' </summary>
-    Public Sub Charger()
+    Public Shared Sub Charger()
         Db.Reset()
         Db.Execute("INSERT INTO dbo.IS_TIERS (IdTiers, TypeTiers, Numero, Civilite, Nom, Prenom, CodeOctagri, Telephone, DtDebutActivite) VALUES " &
                    "(1, 1, '67123456', 'M.', 'DUPONT', 'Jean', 'E123', '0388000000', '2000-01-01'), (2, 1, '67000002', 'Mme', 'MARTIN', 'Anne', NULL, NULL, '2000-01-01')")
@@ -52,97 +55,53 @@ Public Module CompteTiers
     End Sub
 
     ''' <summary>FactTiers opened as the start opens it, with the invoices of the tiers of that number found.</summary>
-    Public Function Compte(Optional numero As String = "67123456") As Form
+    Public Shared Function Compte(Optional numero As String = "67123456") As Form
         Dim f = Ui.Open("FactTiers")
         Rechercher(f, numero)
         Return f
     End Function
 
-    Public Sub Rechercher(f As Form, numero As String)
+    Public Shared Sub Rechercher(f As Form, numero As String)
         Ui.Type(f, Ui.Find(Of Control)(f, "ctlTiers"), numero)
         Cliquer(f, "Btn_Rechercher")
     End Sub
 
-    Public Function Grille(f As Form, Optional nom As String = "dGrid_Factures") As DataGridView
+    Public Shared Function Grille(f As Form, Optional nom As String = "dGrid_Factures") As DataGridView
         Return Ui.Find(Of DataGridView)(f, nom)
     End Function
 
     ''' <summary>The row of the invoice of that id in the list of FactTiers.</summary>
-    Public Function Ligne(f As Form, idFacture As Integer) As DataGridViewRow
+    Public Shared Function Ligne(f As Form, idFacture As Integer) As DataGridViewRow
         Return Grille(f).Rows.Cast(Of DataGridViewRow).Single(Function(r) DirectCast(r.DataBoundItem, Global.Lordaren.Facturation.Objets.VisuFacture).IdFacture = idFacture)
     End Function
 
-    Public Function Cellule(f As Form, idFacture As Integer, colonne As String) As String
+    Public Shared Function Cellule(f As Form, idFacture As Integer, colonne As String) As String
         Return Convert.ToString(Ligne(f, idFacture).Cells(colonne).FormattedValue).Replace(ChrW(160), " "c).Replace(ChrW(8239), " "c)
     End Function
 
     ''' <summary>Makes the invoice's row current and double-clicks the grid, as a person opens what is behind it.</summary>
-    Public Sub Ouvrir(f As Form, idFacture As Integer)
+    Public Shared Sub Ouvrir(f As Form, idFacture As Integer)
         Ui.Part(Of BindingSource)(f, "dBindFactures").Position = Ligne(f, idFacture).Index
         Ui.Raise(Grille(f), "OnDoubleClick", EventArgs.Empty)
     End Sub
 
-    Public Sub Cliquer(f As Control, nom As String)
-        Dim b = Ui.Find(Of Button)(f, nom)
-        Assert.True(b.Enabled AndAlso b.Visible, nom & " n'est pas actif.")
-        b.PerformClick()
-        Application.DoEvents()
-    End Sub
-
-    ''' <summary>Runs <paramref name="work"/> on the next dialog of type T that <paramref name="trigger"/> shows, closes it if still open, and rethrows what failed in it.</summary>
-    Public Sub Dans(Of T As Form)(trigger As Action, work As Action(Of T))
-        Dim erreur As Exception = Nothing
-        Dim vu = False
-        Dim debut = Date.Now
-        Dim timer As New Timer With {.Interval = 20}
-        AddHandler timer.Tick,
-            Sub()
-                Dim dialog = Application.OpenForms.OfType(Of T).FirstOrDefault(Function(x) x.Visible)
-                If dialog Is Nothing Then
-                    ' Another dialog holds the test: close it rather than wait for ever.
-                    If (Date.Now - debut).TotalSeconds < 20 Then Return
-                    timer.Dispose()
-                    Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Visible AndAlso x.Modal)?.Close()
-                    Return
-                End If
-                timer.Dispose()
-                vu = True
-                Try
-                    For i = 1 To 5
-                        Application.DoEvents()
-                    Next
-                    work(dialog)
-                Catch ex As Exception
-                    erreur = ex
-                Finally
-                    If Not dialog.IsDisposed AndAlso dialog.Visible Then dialog.Close()
-                End Try
-            End Sub
-        timer.Start()
-        trigger()
-        Application.DoEvents()
-        timer.Dispose()
-        If erreur IsNot Nothing Then Throw New Exception("Dans " & GetType(T).Name & " : " & erreur.Message, erreur)
-        Assert.True(vu, GetType(T).Name & " ne s'est pas ouvert.")
-    End Sub
-
     ''' <summary>The text of a labelled control's box.</summary>
-    Public Function Texte(f As Control, nom As String) As String
+    Public Shared Function Texte(f As Control, nom As String) As String
         Dim c = Ui.Find(Of Control)(f, nom)
         Dim box = If(TypeOf c Is TextBoxBase, c, c.Controls.OfType(Of TextBoxBase).FirstOrDefault)
         Return If(box, c).Text.Replace(ChrW(160), " "c).Replace(ChrW(8239), " "c)
     End Function
 
     ''' <summary>The documents (HTML) written since <paramref name="depuis"/>, newest first.</summary>
-    Public Function Documents(depuis As Date) As List(Of String)
+    Public Shared Function Documents(depuis As Date) As List(Of String)
         Dim d As New DirectoryInfo(GallaTor.Objets.Editions.DossierEditions.Chemin)
         If Not d.Exists Then Return New List(Of String)
         Return d.GetFiles("*.html").Where(Function(x) x.LastWriteTime >= depuis.AddSeconds(-1)).
-            OrderByDescending(Function(x) x.LastWriteTimeUtc).Select(Function(x) File.ReadAllText(x.FullName).Replace(ChrW(160), " "c).Replace(ChrW(8239), " "c)).ToList
+            OrderByDescending(Function(x) x.LastWriteTimeUtc).Select(Function(x) Net.WebUtility.HtmlDecode(File.ReadAllText(x.FullName)).Replace(ChrW(160), " "c).Replace(ChrW(8239), " "c)).ToList
     End Function
 
     ''' <summary>The URLs handed to the browser while <paramref name="work"/> runs.</summary>
-    Public Function Liens(work As Action) As List(Of String)
+    Public Shared Function Liens(work As Action) As List(Of String)
         Dim ouverts As New List(Of String)
         Dim avant = GallaTor.Common.Navigateur.Opener
         GallaTor.Common.Navigateur.Opener = Function(url)
@@ -157,4 +116,4 @@ Public Module CompteTiers
         Return ouverts
     End Function
 
-End Module
+End Class

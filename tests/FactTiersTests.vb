@@ -37,15 +37,15 @@ Public Class FactTiersTests
         Ui.Find(Of TextBox)(recherche, "txtNumFact").Text = numero
         Ui.Find(Of AnneeSelector)(recherche, "ctlAnnee").Annee = New GallaTor.TimeDateHelpers.Annee(annee)
         Ui.Find(Of OrganismeSelector)(recherche, "ctlOrganisme").Organisme = Organisme.GetOrganisme("CARAE")
-        CompteTiers.Cliquer(recherche, "Btn_Rechercher")
+        Cliquer(recherche, "Btn_Rechercher")
     End Sub
 
     ''' <summary>Prints the unpaid list of that button (the first organisme entry) and returns the document of the tiers.</summary>
     Private Function ImprimerImpayes(bouton As String) As String
         Dim debut = Date.Now
-        CompteTiers.Dans(Of Global.Lordaren.Facturation.Winforms.KryptonToolkit.Forms.Editions.PrintEtatFactureImpayeTiers)(
-            Sub() CompteTiers.Cliquer(_Form, bouton),
-            Sub(d) CompteTiers.Cliquer(d, "btnImprimer"))
+        Dans(Of Global.Lordaren.Facturation.Winforms.KryptonToolkit.Forms.Editions.PrintEtatFactureImpayeTiers)(
+            Sub() Cliquer(_Form, bouton),
+            Sub(d) Cliquer(d, "btnImprimer"))
         Return CompteTiers.Documents(debut).First(Function(x) x.Contains("Liste des factures impayées - 67 123 456"))
     End Function
 
@@ -109,12 +109,12 @@ Public Class FactTiersTests
     <Fact>
     Public Sub AnInvoiceCancelledInItsDialogIsRefreshedInTheListAndTheAccount()
         ChoisirOrganisme("CARAE")
-        CompteTiers.Dans(Of MajFacture)(
+        Dans(Of MajFacture)(
             Sub() CompteTiers.Ouvrir(_Form, 103),
             Sub(d)
                 Ui.Raise(Ui.Find(Of CheckBox)(d, "Ck_Annule"), "OnClick", EventArgs.Empty)
                 Ui.Type(d, Ui.Find(Of Control)(d, "Txt_MotifAnnulation"), "Doublon")
-                CompteTiers.Cliquer(d, "Btn_Enregistrer")
+                Cliquer(d, "Btn_Enregistrer")
             End Sub)
 
         Assert.Equal(True, CompteTiers.Ligne(_Form, 103).Cells("Col_Annule").Value)
@@ -126,7 +126,7 @@ Public Class FactTiersTests
 
     <Fact>
     Public Sub TheOrderBehindARowOpensInTheOrderDialog()
-        CompteTiers.Dans(Of Commandes.MajCommande)(
+        Dans(Of Global.Lordaren.Facturation.Winforms.KryptonToolkit.Forms.Commandes.MajCommande)(
             Sub() CompteTiers.Ouvrir(_Form, 107),
             Sub(d) Assert.Equal(31, Ui.Part(Of Global.Lordaren.Facturation.Objets.Commande)(d, "_Commande").IdCommande))
     End Sub
@@ -134,12 +134,12 @@ Public Class FactTiersTests
     <Fact>
     Public Sub TheCotisationBehindARowOpensAndItsSavingRefreshesTheRow()
         Dim avant = CompteTiers.Ligne(_Form, 105).DataBoundItem
-        CompteTiers.Dans(Of MajCotisation)(
+        Dans(Of MajCotisation)(
             Sub() CompteTiers.Ouvrir(_Form, 105),
             Sub(d)
                 Assert.Equal("CAIAE-24-000105", CompteTiers.Texte(d, "txtFacture"))
                 Ui.Type(d, Ui.Find(Of Control)(d, "txtCommentaire"), "Cotisation revue")
-                CompteTiers.Cliquer(d, "Btn_Enregistrer")
+                Cliquer(d, "Btn_Enregistrer")
             End Sub)
 
         Assert.Equal("Cotisation revue", Db.Scalar("SELECT Commentaire FROM dbo.FAC_COMPL_COTISATION WHERE IdComplCotisation = 7"))
@@ -173,15 +173,15 @@ Public Class FactTiersTests
                 Ui.Raise(Ui.Find(Of Control)(_Form, "lblCodeOctagri"), "OnClick", EventArgs.Empty)
 
                 Ui.Part(Of BindingSource)(_Form, "dBindFactures").Position = CompteTiers.Ligne(_Form, 103).Index
-                CompteTiers.Cliquer(_Form, "btnLinkCdeOctagri")
+                Cliquer(_Form, "btnLinkCdeOctagri")
 
                 Ui.Part(Of BindingSource)(_Form, "dBindFactures").Position = CompteTiers.Ligne(_Form, 101).Index
-                CompteTiers.Dans(Of Compta.ChoixCdeOctagri)(
-                    Sub() CompteTiers.Cliquer(_Form, "btnLinkCdeOctagri"),
+                Dans(Of Compta.ChoixCdeOctagri)(
+                    Sub() Cliquer(_Form, "btnLinkCdeOctagri"),
                     Sub(d)
                         Assert.Contains("Nb commandes Octagri : 2", Ui.Status(d))
                         Ui.Part(Of BindingSource)(d, "dbindCommandes").Position = 1
-                        CompteTiers.Cliquer(d, "btnLinkCdeOctagri")
+                        Cliquer(d, "btnLinkCdeOctagri")
                     End Sub)
             End Sub)
 

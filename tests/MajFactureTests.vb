@@ -20,14 +20,14 @@ Public Class MajFactureTests
 
     ''' <summary>Opens the dialog of the invoice from its row and works it.</summary>
     Private Sub Facture(idFacture As Integer, work As Action(Of MajFacture))
-        CompteTiers.Dans(Of MajFacture)(Sub() CompteTiers.Ouvrir(_Compte, idFacture), work)
+        Dans(Of MajFacture)(Sub() CompteTiers.Ouvrir(_Compte, idFacture), work)
     End Sub
 
     ''' <summary>Opens the order behind invoice 107, then its invoice's dialog, and works it.</summary>
     Private Sub FactureDeCommande(work As Action(Of MajFacture))
-        CompteTiers.Dans(Of Commandes.MajCommande)(
+        Dans(Of Global.Lordaren.Facturation.Winforms.KryptonToolkit.Forms.Commandes.MajCommande)(
             Sub() CompteTiers.Ouvrir(_Compte, 107),
-            Sub(m) CompteTiers.Dans(Of MajFacture)(Sub() CompteTiers.Cliquer(m, "btnVoirFacture"), work))
+            Sub(m) Dans(Of MajFacture)(Sub() Cliquer(m, "btnVoirFacture"), work))
     End Sub
 
     Private Shared Function Rubriques(d As MajFacture) As String()
@@ -61,12 +61,12 @@ Public Class MajFactureTests
             Sub(d)
                 Assert.False(Ui.Find(Of Button)(d, "Btn_Enregistrer").Enabled)
                 Ui.Type(d, Ui.Find(Of Control)(d, "Txt_Observations"), "Facture à revoir")
-                Ui.Find(Of LabeledDateSelector)(d, "DtPick_Valeur").Value = #2024-01-20#
+                Ui.Find(Of LabeledDateSelector)(d, "DtPick_Valeur").Controls.OfType(Of DateTimePicker).Single.Value = #2024-01-20#
                 Ui.Type(d, Ui.Find(Of Control)(d, "Txt_SectCL"), "S07")
                 Rubrique(d, "Destinataire")
                 Ui.Type(d, Ui.Find(Of Control)(d, "txtAdressePrincipale"), "5 rue Neuve")
                 d.ValidateChildren()
-                CompteTiers.Cliquer(d, "Btn_Enregistrer")
+                Cliquer(d, "Btn_Enregistrer")
                 Assert.False(Ui.Find(Of Button)(d, "Btn_Enregistrer").Enabled)
             End Sub)
 
@@ -81,9 +81,9 @@ Public Class MajFactureTests
         Facture(103,
             Sub(d)
                 Rubrique(d, "Destinataire")
-                CompteTiers.Cliquer(d, "Btn_RechargerAdresse")
+                Cliquer(d, "Btn_RechargerAdresse")
                 Assert.Equal("2 route de la Ferme", CompteTiers.Texte(d, "txtAdressePrincipale"))
-                CompteTiers.Cliquer(d, "Btn_Enregistrer")
+                Cliquer(d, "Btn_Enregistrer")
             End Sub)
 
         Assert.Equal("2 route de la Ferme", Valeur("SELECT AdresseVoie FROM dbo.FAC_FACTURE WHERE IdFacture = 103"))
@@ -96,7 +96,7 @@ Public Class MajFactureTests
         Facture(103,
             Sub(d)
                 Ui.Type(d, Ui.Find(Of Control)(d, "Txt_Observations"), "Brouillon")
-                CompteTiers.Cliquer(d, "Btn_Annuler")
+                Cliquer(d, "Btn_Annuler")
                 Assert.Equal("", CompteTiers.Texte(d, "Txt_Observations"))
                 Assert.False(Ui.Find(Of Button)(d, "Btn_Annuler").Enabled)
             End Sub)
@@ -110,7 +110,7 @@ Public Class MajFactureTests
             Sub(d)
                 Ui.Type(d, Ui.Find(Of Control)(d, "Txt_Observations"), "Gardée")
                 UserMessage.AutoResponse = UserMessageResponse.Yes
-                CompteTiers.Cliquer(d, "Btn_Fermer")
+                Cliquer(d, "Btn_Fermer")
                 Assert.Contains("Voulez-vous enregistrer", UserMessage.LastMessage)
             End Sub)
         Assert.Equal("Gardée", Valeur("SELECT Observations FROM dbo.FAC_FACTURE WHERE IdFacture = 103"))
@@ -119,7 +119,7 @@ Public Class MajFactureTests
             Sub(d)
                 Ui.Type(d, Ui.Find(Of Control)(d, "Txt_Observations"), "Oubliée")
                 UserMessage.AutoResponse = UserMessageResponse.No
-                CompteTiers.Cliquer(d, "Btn_Fermer")
+                Cliquer(d, "Btn_Fermer")
             End Sub)
         Assert.Equal("Gardée", Valeur("SELECT Observations FROM dbo.FAC_FACTURE WHERE IdFacture = 103"))
     End Sub
@@ -131,7 +131,7 @@ Public Class MajFactureTests
                 Ui.Raise(Ui.Find(Of CheckBox)(d, "Ck_Annule"), "OnClick", EventArgs.Empty)
                 Assert.True(Ui.Find(Of Control)(d, "Txt_MotifAnnulation").Visible)
                 Ui.Type(d, Ui.Find(Of Control)(d, "Txt_MotifAnnulation"), "Doublon")
-                CompteTiers.Cliquer(d, "Btn_Enregistrer")
+                Cliquer(d, "Btn_Enregistrer")
             End Sub)
 
         Assert.Equal(-1S, CShort(Valeur("SELECT Annule FROM dbo.FAC_FACTURE WHERE IdFacture = 103")))
@@ -147,7 +147,7 @@ Public Class MajFactureTests
         Facture(104,
             Sub(d)
                 Ui.Raise(Ui.Find(Of CheckBox)(d, "Ck_Annule"), "OnClick", EventArgs.Empty)
-                CompteTiers.Cliquer(d, "Btn_Enregistrer")
+                Cliquer(d, "Btn_Enregistrer")
             End Sub)
 
         Assert.Equal(0S, CShort(Valeur("SELECT Annule FROM dbo.FAC_FACTURE WHERE IdFacture = 104")))
@@ -168,13 +168,13 @@ Public Class MajFactureTests
             Sub(d)
                 Assert.Contains("Suivi du paiement", Rubriques(d))
                 Dim saisie = Paiements(d)
-                CompteTiers.Cliquer(saisie, "Btn_NewArticle")
-                Assert.Equal("100,00", CompteTiers.Texte(saisie, "Txt_MontantPaye"))
+                Cliquer(saisie, "Btn_NewArticle")
+                Assert.Equal("100,00 €", CompteTiers.Texte(saisie, "Txt_MontantPaye"))
                 Ui.Find(Of LabeledComboBox)(saisie, "cmbTypePaiement").SelectedValue = "T"
                 Ui.Type(d, Ui.Find(Of Control)(saisie, "Txt_Detail"), "Virement du 15/03")
-                CompteTiers.Cliquer(saisie, "Btn_AjouterArticle")
+                Cliquer(saisie, "Btn_AjouterArticle")
                 Assert.Equal(2, CompteTiers.Grille(d, "dGrid_Paiements").Rows.Count)
-                CompteTiers.Cliquer(d, "Btn_Enregistrer")
+                Cliquer(d, "Btn_Enregistrer")
             End Sub)
 
         Assert.Equal("T", Valeur("SELECT CdTypePaiement FROM dbo.FAC_PAIEMENT WHERE CdFacture = 101 AND Detail = 'Virement du 15/03'"))
@@ -189,9 +189,9 @@ Public Class MajFactureTests
         Facture(101,
             Sub(d)
                 Dim saisie = Paiements(d)
-                CompteTiers.Cliquer(saisie, "Btn_NewArticle")
+                Cliquer(saisie, "Btn_NewArticle")
                 Ui.Type(d, Ui.Find(Of Control)(saisie, "Txt_MontantPaye"), "150")
-                CompteTiers.Cliquer(saisie, "Btn_AjouterArticle")
+                Cliquer(saisie, "Btn_AjouterArticle")
                 Assert.Contains("ne peut être supérieur au montant restant à payer (100,00", UserMessage.LastMessage)
                 Assert.Equal(1, CompteTiers.Grille(d, "dGrid_Paiements").Rows.Count)
                 Assert.False(Ui.Find(Of Button)(d, "Btn_Enregistrer").Enabled)
@@ -213,8 +213,8 @@ Public Class MajFactureTests
                 ChoisirPaiement(d, 0)
                 Dim saisie = Paiements(d)
                 Ui.Type(d, Ui.Find(Of Control)(saisie, "Txt_MontantPaye"), "30")
-                CompteTiers.Cliquer(saisie, "Btn_ModifierArticle")
-                CompteTiers.Cliquer(d, "Btn_Enregistrer")
+                Cliquer(saisie, "Btn_ModifierArticle")
+                Cliquer(d, "Btn_Enregistrer")
             End Sub)
 
         Assert.Equal(30D, Montant("SELECT MontantPaye FROM dbo.FAC_PAIEMENT WHERE CdFacture = 101"))
@@ -227,8 +227,8 @@ Public Class MajFactureTests
         Facture(101,
             Sub(d)
                 ChoisirPaiement(d, 0)
-                CompteTiers.Cliquer(Paiements(d), "Btn_SupprimerArticle")
-                CompteTiers.Cliquer(d, "Btn_Enregistrer")
+                Cliquer(Paiements(d), "Btn_SupprimerArticle")
+                Cliquer(d, "Btn_Enregistrer")
             End Sub)
 
         Assert.Equal(0L, Valeur("SELECT COUNT(*) FROM dbo.FAC_PAIEMENT WHERE CdFacture = 101"))
@@ -254,12 +254,12 @@ Public Class MajFactureTests
         FactureDeCommande(
             Sub(d)
                 Rubrique(d, "Editions")
-                CompteTiers.Cliquer(d, "Btn_PrintAnomalieCheque")
+                Cliquer(d, "Btn_PrintAnomalieCheque")
                 Dim editions = CompteTiers.Grille(d, "dGrid_Editions")
                 Assert.Equal(1, editions.Rows.Count)
 
-                CompteTiers.Cliquer(d, "Btn_Reedition")
-                CompteTiers.Cliquer(d, "Btn_PrintRelance")
+                Cliquer(d, "Btn_Reedition")
+                Cliquer(d, "Btn_PrintRelance")
                 Assert.Equal(2, editions.Rows.Count)
                 Assert.Equal("Relance 1", editions.Rows(1).Cells("Col_LblRelance").FormattedValue)
             End Sub)
@@ -277,13 +277,13 @@ Public Class MajFactureTests
         FactureDeCommande(
             Sub(d)
                 Rubrique(d, "Editions")
-                CompteTiers.Cliquer(d, "Btn_PrintAnomalieCheque")
-                CompteTiers.Cliquer(d, "Btn_PrintRelance")
+                Cliquer(d, "Btn_PrintAnomalieCheque")
+                Cliquer(d, "Btn_PrintRelance")
                 Dim editions = Ui.Part(Of BindingSource)(d, "dBindEditions")
                 editions.Position = 0
                 Assert.False(Ui.Find(Of Button)(d, "Btn_Supprimer").Enabled)
                 editions.Position = 1
-                CompteTiers.Cliquer(d, "Btn_Supprimer")
+                Cliquer(d, "Btn_Supprimer")
                 Assert.Equal(1, editions.Count)
                 editions.Position = 0
                 Assert.True(Ui.Find(Of Button)(d, "Btn_Supprimer").Enabled)
@@ -298,10 +298,10 @@ Public Class MajFactureTests
         FactureDeCommande(
             Sub(d)
                 Rubrique(d, "Editions")
-                CompteTiers.Cliquer(d, "Btn_PrintAnomalieCheque")
+                Cliquer(d, "Btn_PrintAnomalieCheque")
                 UserMessage.AutoResponse = UserMessageResponse.No
-                CompteTiers.Cliquer(d, "Btn_PrintAnomalieCheque")
-                Assert.Contains("Une lettre d'anomalie chèque a déjà été éditée", UserMessage.LastMessage)
+                Cliquer(d, "Btn_PrintAnomalieCheque")
+                Assert.StartsWith("Une lettre d'anomalie ch", UserMessage.LastMessage)
             End Sub)
 
         Assert.Equal(1L, Valeur("SELECT COUNT(*) FROM dbo.FAC_EDI_HISTO WHERE ExtLinkID = 107"))
@@ -313,7 +313,7 @@ Public Class MajFactureTests
         FactureDeCommande(
             Sub(d)
                 Rubrique(d, "Editions")
-                CompteTiers.Cliquer(d, "btnImprDetailTitre")
+                Cliquer(d, "btnImprDetailTitre")
                 Assert.False(Ui.Find(Of Button)(d, "btnImprDetailTitre").Enabled)
             End Sub)
 

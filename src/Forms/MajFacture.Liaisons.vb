@@ -5,26 +5,35 @@ Imports Lordaren.Facturation.Objets
 Namespace Forms
 
     ''' <summary>
-    ''' Les liaisons de l'écran à la facture sous Mono. Son BindingSource efface le DataMember posé avant le DataSource,
-    ''' une source chaînée à une autre perd sa position quand la source parente change de liste, et un contrôle lié ne
-    ''' relit pas la facture quand elle change (ResetCurrentItem, PropertyChanged). Chaque liste de la facture (articles,
-    ''' éditions, paiements, diminutions) est donc liée directement à sa collection, et les contrôles liés à la facture
-    ''' relisent leur valeur, à chaque fois que la facture change.
+    ''' Les liaisons de l'écran à la facture sous Mono : un contrôle lié ne relit pas la facture quand elle change
+    ''' (ResetCurrentItem après un rechargement, PropertyChanged), et une liste chaînée à la facture ne suit que le
+    ''' changement de facture, pas celui de ses collections (rechargées, éditions invalidées). A chaque changement de la
+    ''' facture, ses listes sont donc liées à ses collections du moment et les contrôles liés relisent leur valeur.
     ''' </summary>
     Partial Public NotInheritable Class MajFacture
 
         Private _Relecture As Boolean
 
         Private Sub dBindFacture_ListChanged(sender As Object, e As ListChangedEventArgs) Handles dBindFacture.ListChanged
-            LierListes()
-            If e.ListChangedType = ListChangedType.ItemChanged AndAlso Not _Relecture Then
-                _Relecture = True
-                Try
-                    Relire(Me)
-                Finally
-                    _Relecture = False
-                End Try
-            End If
+            If e.ListChangedType <> ListChangedType.ItemChanged OrElse _Relecture Then Return
+            _Relecture = True
+            Try
+                Dim fact = TryCast(dBindFacture.DataSource, Facture)
+                If fact IsNot Nothing Then
+                    Lier(dBindArticles, fact.Articles)
+                    Lier(dBindEditions, fact.EditViews)
+                    Lier(dBindPaiements, fact.Paiements)
+                    Lier(dBindDiminutions, fact.Diminutions)
+                End If
+                Relire(Me)
+            Finally
+                _Relecture = False
+            End Try
+        End Sub
+
+        ''' <summary>Lie la liste à la collection, si elle n'y est pas déjà liée.</summary>
+        Private Shared Sub Lier(liste As BindingSource, collection As Object)
+            If liste.DataSource IsNot collection Then liste.DataSource = collection
         End Sub
 
         ''' <summary>Les contrôles liés à la facture relisent leur valeur.</summary>
@@ -35,19 +44,6 @@ Namespace Forms
                 Next
                 Relire(c)
             Next
-        End Sub
-
-        Private Sub Listes_DataSourceChanged(sender As Object, e As EventArgs) _
-                Handles dBindArticles.DataSourceChanged, dBindEditions.DataSourceChanged, dBindPaiements.DataSourceChanged, dBindDiminutions.DataSourceChanged
-            If DirectCast(sender, BindingSource).DataSource Is dBindFacture Then LierListes()
-        End Sub
-
-        Private Sub LierListes()
-            Dim fact = TryCast(dBindFacture.DataSource, Facture)
-            Lier(dBindArticles, If(CObj(fact?.Articles), GetType(Article)))
-            Lier(dBindEditions, If(CObj(fact?.EditViews), GetType(EditHistoViewFact)))
-            Lier(dBindPaiements, If(CObj(fact?.Paiements), GetType(Paiement)))
-            Lier(dBindDiminutions, If(CObj(fact?.Diminutions), GetType(Diminution)))
         End Sub
 
         ''' <summary>L'échelle à laquelle le dessin de l'écran a été mis pour les polices du système.</summary>
@@ -65,11 +61,6 @@ Namespace Forms
         Protected Overrides Sub OnLoad(e As EventArgs)
             MyBase.OnLoad(e)
             If Not IsDesignerHosted Then Size = New Size(CInt(Size.Width * _Echelle.Width), CInt(Size.Height * _Echelle.Height))
-        End Sub
-
-        ''' <summary>Lie la liste à sa collection, si elle n'y est pas déjà liée.</summary>
-        Private Shared Sub Lier(liste As BindingSource, source As Object)
-            If liste IsNot Nothing AndAlso liste.DataSource IsNot source Then liste.DataSource = source
         End Sub
 
     End Class

@@ -32,6 +32,13 @@ Namespace GallaTor.Winforms.KryptonToolkit.Controls
             If e.DesiredType Is GetType(String) AndAlso TypeOf e.Value Is IFormattable AndAlso Not String.IsNullOrEmpty(b.FormatString) Then
                 e.Value = DirectCast(e.Value, IFormattable).ToString(b.FormatString, b.FormatInfo)
             End If
+            ' A number shown with its format ("100,00 €") is read back as .NET reads it, any number style allowed.
+            Dim cible = If(Nullable.GetUnderlyingType(If(e.DesiredType, GetType(Object))), e.DesiredType)
+            Dim n As Decimal
+            If TypeOf e.Value Is String AndAlso cible IsNot Nothing AndAlso IsNumber(cible) AndAlso Not cible.IsEnum AndAlso
+               Decimal.TryParse(CStr(e.Value), Globalization.NumberStyles.Any, If(b.FormatInfo, Globalization.CultureInfo.CurrentCulture), n) Then
+                e.Value = Convert.ChangeType(n, cible)
+            End If
         End Sub
 
         ''' <summary>Converts value to target when one of the known conversions applies.</summary>
