@@ -11,7 +11,8 @@ Public NotInheritable Class CompteTiers
     ''' Tiers 67123456 (flagged herd, Octagri company E123, billing address) and 67000002 (no Octagri code); the
     ''' invoices of 67123456: 101 CARAE billed, 20 € of 120 € paid by cheque, two Octagri orders (RDO-1 on it, RDO-2 on
     ''' its line); 102 CARAE paid, with a title; 103 CARAE Octagri invoice to bill (RDO-2); 104 GDS67 cancelled;
-    ''' 105 CAIAE billed, of cotisation 7; 107 CARAE billed, of order 31, with title 77.
+    ''' 105 CAIAE billed, of cotisation 7; 107 CARAE billed, of order 31, with title 77. Holders 67000003
+    ''' (Octagri E456) and 67000004; 108, the Octagri invoice of 67000002 to bill.
     ''' </summary>
     Public Shared Sub Charger()
         Db.Reset()
@@ -21,6 +22,10 @@ Public NotInheritable Class CompteTiers
                    "(1, 'P', 'M.', 'DUPONT Jean', '1 rue des Champs', NULL, '67000', 'STRASBOURG', 'FRANCE'), " &
                    "(1, 'F', 'M.', 'DUPONT Jean', '2 route de la Ferme', 'BP 3', '67100', 'STRASBOURG', 'FRANCE'), " &
                    "(2, 'P', 'Mme', 'MARTIN Anne', '3 place du Marché', NULL, '68000', 'COLMAR', 'FRANCE')")
+        Db.Execute("INSERT INTO dbo.IS_TIERS (IdTiers, TypeTiers, Numero, Nom, CodeOctagri, DtDebutActivite, IdTiersRattachement) VALUES " &
+                   "(3, 2, '67000003', 'EARL DUPONT', 'E456', '2000-01-01', 1), (4, 2, '67000004', 'GAEC DES PRES', NULL, '2000-01-01', NULL)")
+        Db.Execute("INSERT INTO dbo.IS_TIERS_ADRESSE (CdTiers, TypeAdresse, Nom, Adresse1, CodePostal, Commune) VALUES " &
+                   "(3, 'P', 'EARL DUPONT', '1 rue des Champs', '67000', 'STRASBOURG'), (4, 'P', 'GAEC DES PRES', 'Ferme des Prés', '67200', 'ERSTEIN')")
         Db.Execute("INSERT INTO dbo.IS_CHEPTEL (CdTiers, Espece, Categorie, EstFlaguePasseport) VALUES (1, 'BV', 'HCP', -1)")
         Db.Execute("INSERT INTO dbo.OCT_ENTREPRISE (CodeEntreprise, NumeroComptabilite, Civilite, Nom, Adresse1, CodePostal, Commune, Pays) VALUES " &
                    "('E123', 'C0042', 'M.', 'DUPONT JEAN', '2 RTE DE LA FERME', '67100', 'STRASBOURG', 'FRANCE')")
@@ -45,7 +50,8 @@ Public NotInheritable Class CompteTiers
                    "(103, 'CARAE', '24', NULL, NULL, NULL, NULL, 'O', 'AT', NULL, 1, '67123456', 'M. DUPONT Jean', '1 rue des Champs', '67000', 'STRASBOURG', 'FRANCE', 25, 5, 30, 0, 30, 0, '2024-01-12', 'facturation', NULL, NULL, 0, 'RDO-2', NULL), " &
                    "(104, 'GDS67', '24', NULL, NULL, NULL, NULL, 'F', 'AN', NULL, 1, '67123456', 'M. DUPONT Jean', '1 rue des Champs', '67000', 'STRASBOURG', 'FRANCE', 40, 0, 40, 0, 0, 0, '2024-01-13', 'facturation', NULL, NULL, -1, NULL, NULL), " &
                    "(105, 'CAIAE', '24', NULL, NULL, 7, NULL, 'F', 'EF', 5, 1, '67123456', 'M. DUPONT Jean', '1 rue des Champs', '67000', 'STRASBOURG', 'FRANCE', 66.67, 13.33, 80, 0, 80, 0, '2024-03-02', 'facturation', '2024-03-05', '2024-04-05', 0, NULL, NULL), " &
-                   "(107, 'CARAE', '24', 1, 31, NULL, 77, 'F', 'EF', 15, 1, '67123456', 'M. DUPONT Jean', '1 rue des Champs', '67000', 'STRASBOURG', 'FRANCE', 100, 20, 120, 0, 120, 0, '2024-04-01 09:00', 'facturation', '2024-04-10', '2024-05-10', 0, NULL, NULL)")
+                   "(107, 'CARAE', '24', 1, 31, NULL, 77, 'F', 'EF', 15, 1, '67123456', 'M. DUPONT Jean', '1 rue des Champs', '67000', 'STRASBOURG', 'FRANCE', 100, 20, 120, 0, 120, 0, '2024-04-01 09:00', 'facturation', '2024-04-10', '2024-05-10', 0, NULL, NULL), " &
+                   "(108, 'CARAE', '24', NULL, NULL, NULL, NULL, 'O', 'AT', NULL, 1, '67000002', 'Mme MARTIN Anne', '3 place du Marché', '68000', 'COLMAR', 'FRANCE', 10, 2, 12, 0, 12, 0, '2024-05-01', 'facturation', NULL, NULL, 0, NULL, NULL)")
         Db.Execute("INSERT INTO dbo.FAC_ARTICLE (CdFacture, CdTarifArticle, Rang, Libelle, NombreElement, MontantUnitBrutHT, TauxTva, NetHT, NetTva, NetTTC, OctagriCleRdo) VALUES " &
                    "(101, NULL, 1, 'Conseil', 1, 100, 0.2, 100, 20, 120, 'RDO-2'), (102, NULL, 1, 'Analyse', 1, 41.67, 0.2, 41.67, 8.33, 50, NULL), " &
                    "(107, 21, 1, 'Visite d''élevage', 2, 50, 0.2, 100, 20, 120, NULL)")

@@ -16,7 +16,14 @@ Namespace Lordaren.Octagri.Objets
         Public Property NumeroComptabiliteCA67 As String
         Public Property Civilite As String Implements IAdresse.Civilite
         Public Property Nom As String Implements IAdresse.Nom
-        Public Property Adresse As String Implements IAdresse.Adresse1
+        Public Property Adresse As String
+
+        ''' <summary>The first address line (Adresse), under its address name.</summary>
+        Public ReadOnly Property Adresse1 As String Implements IAdresse.Adresse1
+            Get
+                Return Adresse
+            End Get
+        End Property
         Public Property Adresse2 As String Implements IAdresse.Adresse2
         Public Property CodePostal As String Implements IAdresse.CodePostal
         Public Property Commune As String Implements IAdresse.Commune
