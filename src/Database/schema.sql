@@ -421,3 +421,20 @@ CREATE TABLE dbo.FAC_PAIEMENT (
     CdBordereau integer,
     EstIncident smallint NOT NULL DEFAULT 0
 );
+
+-- Comptabilité : les lots de paiements (les reçus passés ensemble en comptabilité) ; DtCompta : jour de la
+-- validation (NULL : lot non validé). Une facture d'un lot y a son rang (OrdreLotPaiements).
+CREATE TABLE dbo.FAC_LOT_PAIEMENTS (
+    IdLotPaiements serial PRIMARY KEY,
+    CdOrganisme varchar(10) NOT NULL REFERENCES dbo.IS_ORGANISME,
+    CdAnnee varchar(2) NOT NULL,
+    NumeroLot integer NOT NULL,
+    Libelle varchar(100),
+    Commentaire varchar(500),
+    DtCreation date NOT NULL,
+    DtCompta date,
+    UserValidation varchar(50),
+    UNIQUE (CdOrganisme, CdAnnee, NumeroLot)
+);
+ALTER TABLE dbo.FAC_FACTURE ADD COLUMN OrdreLotPaiements smallint;
+ALTER TABLE dbo.FAC_FACTURE ADD FOREIGN KEY (CdLotPaiements) REFERENCES dbo.FAC_LOT_PAIEMENTS;

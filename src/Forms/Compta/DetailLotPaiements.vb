@@ -85,10 +85,12 @@ Partial Public NotInheritable Class DetailLotPaiements
         If cde Is Nothing Then Return
 
         Using dlg As New MajCommande(Services)
+            AddHandler dlg.CommandeUpdated, AddressOf CommandeUpdated
 
             dlg.Init(cde)
 
             dlg.ShowDialog(CType(InitialFormPosition.CenterOnParentForm, InitialFormPosition), Me)
+            RemoveHandler dlg.CommandeUpdated, AddressOf CommandeUpdated
         End Using
     End Sub
 
@@ -117,8 +119,6 @@ Partial Public NotInheritable Class DetailLotPaiements
         dBind_Lot.ResetBindings(False)
 
         dBind_RecusRattachees.MovePrevious()
-        ' S'il y a plus d'une autre facture dans la liste ...
-        If pos >= 1 And pos <> dBind_RecusRattachees.Count - 1 Then dBind_RecusRattachees.MovePrevious()
 
         CompteElements()
     End Sub
@@ -404,9 +404,6 @@ Partial Public NotInheritable Class DetailLotPaiements
             _Lot.Factures.Add(fact)
 
             ' Suppression de la liste des factures rattachables
-            _FacturesRattachables = FactureCollection.NewInstance(
-                From f In _FacturesRattachables
-                Order By f.NumeroTiers)
             _Lot.TrierFactures()
             dBindFacturesEnCours.RemoveCurrent()
             dBind_Lot.ResetBindings(False)
@@ -421,10 +418,8 @@ Partial Public NotInheritable Class DetailLotPaiements
 
         ' Ajout de la facture à la liste des commandes rattachables si la categorie de prestation correspond
         If fact.CodeCategoriePrestation = catSel.IdCategorie And fact.CodeOrganisme = catSel.CodeOrganisme And fact.EstRecu Then
-            _FacturesRattachables.Add(fact)
-            _FacturesRattachables = FactureCollection.NewInstance(
-                From f In _FacturesRattachables
-                Order By f.NumeroTiers)
+            ' Inserted in place, by tiers, so the grid bound to this list shows it.
+            _FacturesRattachables.Insert(_FacturesRattachables.TakeWhile(Function(f) String.CompareOrdinal(f.NumTiers, fact.NumTiers) <= 0).Count, fact)
         End If
     End Sub
 

@@ -20,6 +20,13 @@ Namespace GallaTor.Objets.References
             Me.New(If(notation.Trim.Length <= 2, 2000 + CInt(notation), CInt(notation)))
         End Sub
 
+        ''' <summary>The year's number (Value).</summary>
+        Public ReadOnly Property AnneeNumber As Integer
+            Get
+                Return Value
+            End Get
+        End Property
+
         ''' <summary>"24" for 2024.</summary>
         Public ReadOnly Property Notation2Chiffres As String
             Get

@@ -40,6 +40,15 @@ Namespace GallaTor.Objets.Core
             If i <> -1 Then Item(i) = element
         End Sub
 
+        ''' <summary>Moves the item one place up or down the list; nothing at either end.</summary>
+        Public Sub MoveItem(item As T, direction As CollectionItemMovingDirection)
+            Dim i = IndexOf(item)
+            Dim j = If(direction = CollectionItemMovingDirection.Up, i - 1, i + 1)
+            If i < 0 OrElse j < 0 OrElse j >= Count Then Return
+            Me(i) = Me(j)
+            Me(j) = item
+        End Sub
+
         Public ReadOnly Property ChangedItems As List(Of T)
             Get
                 Return Me.Where(Function(i) i.IsDirty).ToList
