@@ -42,6 +42,8 @@ Partial Public NotInheritable Class DetailLotPaiements
         Else
             dBind_Lot.DataSource = _Lot
         End If
+        ' Mono drops the DataMember the designer sets before the DataSource; it is given again once the lot is bound.
+        dBind_RecusRattachees.DataMember = "Factures"
     End Sub
 
 #End Region '    ===========================================================================================================================

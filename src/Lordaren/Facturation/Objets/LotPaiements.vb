@@ -118,7 +118,6 @@ Namespace Global.Lordaren.Facturation.Objets
         End Property
 
         ''' <summary>Les factures du lot dans leur ordre ; celles d'un lot enregistré sont lues à la première demande.</summary>
-        <Browsable(False)>
         Public ReadOnly Property Factures As FactureCollection
             Get
                 If _Factures Is Nothing Then _Factures = If(_IdLotPaiements <= 0, FactureCollection.NewInstance, FactureCollection.LoadForLotPaiements(_IdLotPaiements))
