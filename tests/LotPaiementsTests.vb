@@ -1,5 +1,4 @@
 Imports System.IO
-Imports System.Reflection
 Imports GallaTor.UI.Core
 Imports GallaTor.UI.Specialized
 Imports Lordaren.Facturation.Objets
@@ -63,7 +62,7 @@ Public Class LotPaiementsTests
 #Region "Working the screens"
 
     Private Shared Sub Click(f As Control, name As String)
-        Dim b = Named(Of Button)(f, name)
+        Dim b = Ui.Find(Of Button)(f, name)
         Assert.True(b.Enabled AndAlso b.Visible, name & " n'est pas actif.")
         b.PerformClick()
         Application.DoEvents()
@@ -74,47 +73,11 @@ Public Class LotPaiementsTests
         Return b.Enabled AndAlso b.Visible
     End Function
 
-    ''' <summary>The control of that name; the order dialog builds its controls twice (constructor and Init): the last ones are those in use.</summary>
-    Private Shared Function Named(Of T As Control)(f As Control, name As String) As T
-        Return f.Controls.Find(name, True).OfType(Of T).Last
-    End Function
-
     Private Shared Sub Choose(f As Control, name As String, value As Object)
-        Dim combo = Named(Of Control)(f, name).Controls.OfType(Of ComboBox).Single
+        Dim combo = Ui.Find(Of Control)(f, name).Controls.OfType(Of ComboBox).Single
         combo.SelectedIndex = combo.Items.Cast(Of ComboItem).ToList.FindIndex(Function(i) Object.Equals(i.Value, value))
         f.FindForm.ValidateChildren()
         Application.DoEvents()
-    End Sub
-
-    ''' <summary>
-    ''' Runs <paramref name="work"/> on the next dialog of type T that <paramref name="trigger"/> shows, once it has done
-    ''' building itself (the order dialog lets events run while it does), closes it if still open, and rethrows what failed in it.
-    ''' </summary>
-    Private Shared Sub Within(Of T As Form)(trigger As Action, work As Action(Of T))
-        Dim failure As Exception = Nothing
-        Dim busy = GetType(T).GetField("_IsProcessing_Reset", BindingFlags.Instance Or BindingFlags.NonPublic)
-        Dim timer As New Timer With {.Interval = 20}
-        AddHandler timer.Tick,
-            Sub()
-                Dim dialog = Application.OpenForms.OfType(Of T).FirstOrDefault(Function(f) f.Visible)
-                If dialog Is Nothing OrElse (busy IsNot Nothing AndAlso CBool(busy.GetValue(dialog))) Then Return
-                timer.Dispose()
-                Try
-                    dialog.Activate()
-                    For i = 1 To 5
-                        Application.DoEvents()
-                    Next
-                    work(dialog)
-                Catch ex As Exception
-                    failure = ex
-                Finally
-                    If Not dialog.IsDisposed AndAlso dialog.Visible Then dialog.Close()
-                End Try
-            End Sub
-        timer.Start()
-        trigger()
-        Application.DoEvents()
-        If failure IsNot Nothing Then Throw New Exception("In " & GetType(T).Name & ": " & failure.Message, failure)
     End Sub
 
     ''' <summary>The values of a grid's column, row by row.</summary>
@@ -135,7 +98,7 @@ Public Class LotPaiementsTests
     ''' <summary>Opens the composition of the lot of that label, chooses the category IDEN and works the dialog.</summary>
     Private Sub Compose(libelle As String, work As Action(Of DetailLotPaiements))
         OpenLot(libelle)
-        Within(Of DetailLotPaiements)(Sub() Click(_Form, "Btn_CompositionLot"),
+        Commandes.Dans(Of DetailLotPaiements)(Sub() Click(_Form, "Btn_CompositionLot"),
             Sub(d)
                 Choose(d, "cmbCategorie", "IDEN")
                 work(d)
@@ -181,7 +144,7 @@ Public Class LotPaiementsTests
         Click(_Form, "Btn_New")
         Ui.Type(_Form, Ui.Find(Of Control)(_Form, "txtLibelle"), "Chèques de mars")
         Dim composed = False
-        Within(Of DetailLotPaiements)(Sub() Click(_Form, "Btn_Creer"), Sub(d) composed = True)
+        Commandes.Dans(Of DetailLotPaiements)(Sub() Click(_Form, "Btn_Creer"), Sub(d) composed = True)
         Assert.True(composed)
         Assert.Equal(3, CInt(Db.Scalar("SELECT NumeroLot FROM dbo.FAC_LOT_PAIEMENTS WHERE Libelle = 'Chèques de mars' AND CdOrganisme = 'CARAE' AND CdAnnee = @p0", An)))
         Assert.Equal("Chèques de mars", Lots(0))
@@ -237,7 +200,7 @@ Public Class LotPaiementsTests
     <Fact>
     Public Sub PrintsALotToItsFile()
         OpenLot("Chèques de janvier")
-        Within(Of PrintEtatLotPaiements)(Sub() Click(_Form, "Btn_Imprimer"), Sub(d) Click(d, "btnImprimer"))
+        Commandes.Dans(Of PrintEtatLotPaiements)(Sub() Click(_Form, "Btn_Imprimer"), Sub(d) Click(d, "btnImprimer"))
         Dim message = UserMessage.LastMessage
         Dim html = File.ReadAllText(message.Substring(message.IndexOf(GallaTor.Objets.Editions.BaseEtat.DossierEditions, StringComparison.Ordinal)))
         Assert.Contains("Lot de paiements n°CARAE-" & An & "-0001", html)
@@ -301,7 +264,7 @@ Public Class LotPaiementsTests
     Public Sub AValidatedLotIsNotRecomposed()
         OpenLot("Chèques de janvier")
         Click(_Form, "Btn_Valider")
-        Within(Of DetailLotPaiements)(Sub() Click(_Form, "Btn_CompositionLot"),
+        Commandes.Dans(Of DetailLotPaiements)(Sub() Click(_Form, "Btn_CompositionLot"),
             Sub(d)
                 Choose(d, "cmbCategorie", "IDEN")
                 Current(d, "dBind_RecusRattachees", 0)
@@ -312,6 +275,41 @@ Public Class LotPaiementsTests
         Dim lot = LotPaiements.Load(1)
         Assert.False(Facture.Load(1).RattacherLotPaiements(lot, 2))
         Assert.False(lot.Factures(0).OterRattachementLotPaiements())
+    End Sub
+
+    <Fact>
+    Public Sub CreatesAnOrderFromTheLotAndListsItsReceipt()
+        Compose("Chèques de février",
+            Sub(d)
+                Choose(d, "cmbNewCde", 1)
+                Commandes.Dans(Of MajCommande)(Sub() Click(d, "Btn_New"),
+                    Sub(m)
+                        Commandes.SaisirTiers(m, "67999999")
+                        Commandes.Choisir(m, "cmbTypeFacture", "R")
+                        Commandes.Choisir(m, "cmbTypePaiement", "C")
+                        Commandes.Quantite(m, "1_1", 2)
+                        Commandes.Cliquer(m, "Btn_Valider")
+                    End Sub)
+                Assert.Equal({"MARTIN Paul", "MULLER Jean", "WEBER Anne"}, Attachable(d))
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ViewsAndDeletesAnOrderFromTheLot()
+        Compose("Chèques de février",
+            Sub(d)
+                Current(d, "dBindFacturesEnCours", 1)
+                Dim shown As Integer
+                Commandes.Dans(Of MajCommande)(Sub() Click(d, "btnViewCommande"), Sub(m) shown = Ui.Part(Of Commande)(m, "InitCommande").IdCommande)
+                Assert.Equal(2, shown)
+                UserMessage.AutoResponse = UserMessageResponse.No
+                Click(d, "Btn_SupprimerCde")
+                Assert.Equal(2L, CLng(Db.Scalar("SELECT COUNT(*) FROM dbo.FAC_CDE_COMMANDE WHERE IdCommande IN (1, 2)")))
+                UserMessage.AutoResponse = UserMessageResponse.Yes
+                Click(d, "Btn_SupprimerCde")
+                Assert.Equal(0L, CLng(Db.Scalar("SELECT COUNT(*) FROM dbo.FAC_CDE_COMMANDE WHERE IdCommande = 2")))
+                Assert.Equal({"MARTIN Paul"}, Attachable(d))
+            End Sub)
     End Sub
 
 #End Region
