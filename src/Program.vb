@@ -15,7 +15,8 @@ Public Module Program
         {"LotCommandes", Function(s) New Forms.Commandes.LotCommandes(s)},
         {"FactTiers", Function(s) New Forms.CompteTiers.FactTiers(s, s.GetRequiredService(Of Forms.CompteTiers.BaseMajFormLoader))},
         {"RechNumCompta", Function(s) New Forms.Compta.RechNumCompta(s)},
-        {"FactCompTiers", AddressOf NewFactCompTiers}
+        {"FactCompTiers", AddressOf NewFactCompTiers},
+        {"GestLotsPaiements", Function(s) New Forms.Compta.GestLotsPaiements(s)}
     }
 
     ''' <summary>Les services que les écrans demandent, pour l'utilisateur du réglage "User" (par défaut le login du système).</summary>

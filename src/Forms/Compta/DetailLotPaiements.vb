@@ -42,6 +42,8 @@ Partial Public NotInheritable Class DetailLotPaiements
         Else
             dBind_Lot.DataSource = _Lot
         End If
+        ' Mono drops the DataMember the designer sets before the DataSource; it is given again once the lot is bound.
+        dBind_RecusRattachees.DataMember = "Factures"
     End Sub
 
 #End Region '    ===========================================================================================================================
@@ -85,10 +87,12 @@ Partial Public NotInheritable Class DetailLotPaiements
         If cde Is Nothing Then Return
 
         Using dlg As New MajCommande(Services)
+            AddHandler dlg.CommandeUpdated, AddressOf CommandeUpdated
 
             dlg.Init(cde)
 
             dlg.ShowDialog(CType(InitialFormPosition.CenterOnParentForm, InitialFormPosition), Me)
+            RemoveHandler dlg.CommandeUpdated, AddressOf CommandeUpdated
         End Using
     End Sub
 
@@ -117,8 +121,6 @@ Partial Public NotInheritable Class DetailLotPaiements
         dBind_Lot.ResetBindings(False)
 
         dBind_RecusRattachees.MovePrevious()
-        ' S'il y a plus d'une autre facture dans la liste ...
-        If pos >= 1 And pos <> dBind_RecusRattachees.Count - 1 Then dBind_RecusRattachees.MovePrevious()
 
         CompteElements()
     End Sub
@@ -404,9 +406,6 @@ Partial Public NotInheritable Class DetailLotPaiements
             _Lot.Factures.Add(fact)
 
             ' Suppression de la liste des factures rattachables
-            _FacturesRattachables = FactureCollection.NewInstance(
-                From f In _FacturesRattachables
-                Order By f.NumeroTiers)
             _Lot.TrierFactures()
             dBindFacturesEnCours.RemoveCurrent()
             dBind_Lot.ResetBindings(False)
@@ -421,10 +420,8 @@ Partial Public NotInheritable Class DetailLotPaiements
 
         ' Ajout de la facture à la liste des commandes rattachables si la categorie de prestation correspond
         If fact.CodeCategoriePrestation = catSel.IdCategorie And fact.CodeOrganisme = catSel.CodeOrganisme And fact.EstRecu Then
-            _FacturesRattachables.Add(fact)
-            _FacturesRattachables = FactureCollection.NewInstance(
-                From f In _FacturesRattachables
-                Order By f.NumeroTiers)
+            ' Inserted in place, by tiers, so the grid bound to this list shows it.
+            _FacturesRattachables.Insert(_FacturesRattachables.TakeWhile(Function(f) String.CompareOrdinal(f.NumTiers, fact.NumTiers) <= 0).Count, fact)
         End If
     End Sub
 
