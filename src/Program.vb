@@ -11,7 +11,8 @@ Public Module Program
         {"ParamPrestation", Function(s) New Forms.Parametres.ParamPrestation(s)},
         {"ParamTarif", Function(s) New Forms.Parametres.ParamTarif(s)},
         {"CdeCoursGeneric", Function(s) New Forms.Commandes.CdeCoursGeneric(s)},
-        {"LotCommandes", Function(s) New Forms.Commandes.LotCommandes(s)}
+        {"LotCommandes", Function(s) New Forms.Commandes.LotCommandes(s)},
+        {"FactAFacturer", Function(s) New Forms.Compta.FactAFacturer(s)}
     }
 
     ''' <summary>Les services que les écrans demandent, pour l'utilisateur du réglage "User" (par défaut le login du système).</summary>

@@ -143,3 +143,10 @@ FROM dbo.IS_COMPTABILITE c CROSS JOIN (VALUES
     ('IDEN', 'Identification'),
     ('FORM', 'Formation')) AS a (Code, Libelle)
 ORDER BY c.IdComptabilite, a.Code;
+
+-- Comptabilité : regroupements des factures en titres ; calendrier des prélèvements (le 10 de chaque mois, réglé le 15)
+INSERT INTO dbo.FAC_REF_DIVERS (TypeRef, Code, Libelle, LibelleCourt, ValRef, Ordre) VALUES
+    ('FAREGR', 'F', 'Un titre par facture', 'Par facture', 'F', 1),
+    ('FAREGR', 'T', 'Un titre par tiers', 'Par tiers', 'T', 2);
+INSERT INTO dbo.FAC_ECHEANCE_PREL_AUTO (DtEcheance, DtReglement)
+SELECT d::date + 9, d::date + 14 FROM generate_series(DATE '2020-01-01', DATE '2035-12-01', INTERVAL '1 month') AS d;

@@ -421,3 +421,80 @@ CREATE TABLE dbo.FAC_PAIEMENT (
     CdBordereau integer,
     EstIncident smallint NOT NULL DEFAULT 0
 );
+
+-- Comptabilité : demandes de facturation, calendrier des prélèvements, titres ; les factures à facturer
+CREATE TABLE dbo.FAC_DEMANDE_FACTURATION (
+    IdDemFact serial PRIMARY KEY,
+    CdOrganisme varchar(10) NOT NULL REFERENCES dbo.IS_ORGANISME,
+    Annee varchar(2) NOT NULL,
+    NumeroOrdre integer NOT NULL,
+    TypeFacture varchar(1) NOT NULL,
+    LibelleObjet varchar(250),
+    Observations varchar(500),
+    ModeRegroupement varchar(10),
+    DtCreation date NOT NULL,
+    UserCreation varchar(50),
+    DtValidation date,
+    UserValidation varchar(50),
+    DtEcheance date,
+    DtReglement date,
+    DtTransmission date,
+    ModeTransmission varchar(1),
+    UserTransmission varchar(50),
+    NbFactures integer NOT NULL DEFAULT 0,
+    NbTitres integer NOT NULL DEFAULT 0,
+    TotalHT numeric(12,2) NOT NULL DEFAULT 0,
+    TotalTva numeric(12,2) NOT NULL DEFAULT 0,
+    TotalTTC numeric(12,2) NOT NULL DEFAULT 0,
+    TauxRemiseMax numeric(6,4) NOT NULL DEFAULT 0,
+    UNIQUE (CdOrganisme, Annee, NumeroOrdre)
+);
+-- DtEcheance: the day debited; DtReglement: the day the debit is settled
+CREATE TABLE dbo.FAC_ECHEANCE_PREL_AUTO (
+    IdEcheance serial PRIMARY KEY,
+    DtEcheance date NOT NULL UNIQUE,
+    DtReglement date NOT NULL
+);
+-- Titles the accounting gives the invoices (FAC_FACTURE.CdMuseTitre); AnneeTitre: 2 digits
+CREATE TABLE dbo.FAC_MUSE_TITRE (
+    IdMuseTitre serial PRIMARY KEY,
+    CdOrganisme varchar(10) REFERENCES dbo.IS_ORGANISME,
+    AnneeTitre varchar(2),
+    NumeroTitre integer NOT NULL,
+    DtTitre date,
+    TypeFacture varchar(1),
+    TotalTTC numeric(12,2) NOT NULL DEFAULT 0,
+    ResteAPayer numeric(12,2) NOT NULL DEFAULT 0,
+    IndicateurSynchroMuse smallint NOT NULL DEFAULT 0
+);
+-- Invoices waiting for a billing request: in none, not cancelled, still to bill, of a billed type
+CREATE VIEW dbo.V_FAC_A_FACTURER AS
+SELECT f.IdFacture AS IDFacture, f.CdOrganisme, f.Annee, f.CdPrestation, f.TypeFacture
+FROM dbo.FAC_FACTURE f
+WHERE f.CdDemandeFact IS NULL AND f.Annule = 0 AND f.Statut = 'AT' AND f.TypeFacture IN ('F', 'P', 'O');
+-- Slips: of payments (FAC_PAIEMENT.CdBordereau) and of ATM CVO transfers (FAC_FACTURE.CdBordereauATM)
+CREATE TABLE dbo.FAC_BORDEREAU (
+    IdBordereau serial PRIMARY KEY,
+    CdOrganisme varchar(10) REFERENCES dbo.IS_ORGANISME,
+    Annee varchar(2),
+    NumeroOrdre integer NOT NULL DEFAULT 0,
+    DtValidation date,
+    NbPaiements integer NOT NULL DEFAULT 0,
+    Total numeric(12,2) NOT NULL DEFAULT 0
+);
+CREATE TABLE dbo.FAC_BORDEREAU_ATM (
+    IdBordereauAtm serial PRIMARY KEY,
+    CdOrganisme varchar(10) REFERENCES dbo.IS_ORGANISME,
+    Annee varchar(2),
+    NumeroOrdre integer NOT NULL DEFAULT 0
+);
+-- Direct-debit mandates of a tiers at an organisme (active while DtFinAutorisation is empty)
+CREATE TABLE dbo.FAC_ADH_PREL_AUTO (
+    IdAdhPrelAuto serial PRIMARY KEY,
+    CdOrganisme varchar(10) REFERENCES dbo.IS_ORGANISME,
+    NumTiers varchar(8),
+    DtDebutAutorisation date,
+    DtFinAutorisation date,
+    Iban varchar(34),
+    Bic varchar(11)
+);

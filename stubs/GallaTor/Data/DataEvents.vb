@@ -36,4 +36,14 @@ Namespace GallaTor.Data
     ''' <summary>The handler a screen hands to a load (usually BaseForm.HandleBaseFormEvents).</summary>
     Public Delegate Sub DataWorkerEventHandler(sender As Object, e As DataWorkerEventArgs)
 
+    ''' <summary>What a load reports to a screen that hands an EventHandler(Of DataProcessingEventArgs).</summary>
+    Public Class DataProcessingEventArgs
+        Inherits DataWorkerEventArgs
+
+        Public Sub New(commandText As String)
+            MyBase.New(commandText)
+        End Sub
+
+    End Class
+
 End Namespace

@@ -34,6 +34,18 @@ Namespace GallaTor.Objets.References
             End Get
         End Property
 
+        ''' <summary>The year's number (the same as Value).</summary>
+        Public ReadOnly Property AnneeNumber As Integer
+            Get
+                Return Value
+            End Get
+        End Property
+
+        ''' <summary>The years from first to the next one.</summary>
+        Public Shared Function GetAnnees(first As Integer) As List(Of Annee)
+            Return GetAnnees(first, Date.Today.Year + 1)
+        End Function
+
         ''' <summary>The years from first to last, both included.</summary>
         Public Shared Function GetAnnees(first As Integer, last As Integer) As List(Of Annee)
             Return Enumerable.Range(first, Math.Max(0, last - first + 1)).Select(Function(y) New Annee(y)).ToList

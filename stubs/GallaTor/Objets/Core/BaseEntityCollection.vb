@@ -40,6 +40,20 @@ Namespace GallaTor.Objets.Core
             If i <> -1 Then Item(i) = element
         End Sub
 
+        ''' <summary>Applies what a dialog did to an object: added, replaced, or removed from the list.</summary>
+        Public Sub UpdateElement(element As T, action As ActionRealiseSurObjet)
+            Dim i = FindObjectIndexByGuid(element.ObjectId)
+            Select Case action
+                Case ActionRealiseSurObjet.Creation
+                    If i = -1 Then Add(element) Else Item(i) = element
+                Case ActionRealiseSurObjet.Suppression
+                    If i <> -1 Then RemoveAt(i)
+                Case ActionRealiseSurObjet.Rien, ActionRealiseSurObjet.Lecture
+                Case Else
+                    If i <> -1 Then Item(i) = element
+            End Select
+        End Sub
+
         Public ReadOnly Property ChangedItems As List(Of T)
             Get
                 Return Me.Where(Function(i) i.IsDirty).ToList
