@@ -12,7 +12,12 @@ Public Module Program
         {"ParamTarif", Function(s) New Forms.Parametres.ParamTarif(s)},
         {"CdeCoursGeneric", Function(s) New Forms.Commandes.CdeCoursGeneric(s)},
         {"LotCommandes", Function(s) New Forms.Commandes.LotCommandes(s)},
-        {"FactAFacturer", Function(s) New Forms.Compta.FactAFacturer(s)}
+        {"FactAFacturer", Function(s) New Forms.Compta.FactAFacturer(s)},
+        {"GestDemFact", Function(s)
+                            Dim f As New Forms.Compta.GestDemFact(s)
+                            f.Init(New Global.Lordaren.Octagri.Process.AnomalieTiersSet())
+                            Return f
+                        End Function}
     }
 
     ''' <summary>Les services que les écrans demandent, pour l'utilisateur du réglage "User" (par défaut le login du système).</summary>

@@ -544,7 +544,7 @@ Public NotInheritable Class CtlFactureMajDemFact
     Private Sub Btn_Valider_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Btn_Valider.Click
         ParentCursorSetHourglass()
 
-        If UpdateEcheances() And _DemFact.ValiderDemande Then
+        If UpdateEcheances() AndAlso _DemFact.ValiderDemande Then
 
             ParentStatusSetInfo(FormIcons.Disquette, "Enregristrement de la validation de la demande de facturation {0} en cours ...".ToFormatInvariant(_DemFact.LibelleNumeroDemandeComplet))
             If _DemFact.SaveToDatabase() Then

@@ -498,3 +498,15 @@ CREATE TABLE dbo.FAC_ADH_PREL_AUTO (
     Iban varchar(34),
     Bic varchar(11)
 );
+CREATE TABLE dbo.FAC_TRANSFERT_DETTE_ATM (
+    IdTransfertDetteAtm serial PRIMARY KEY,
+    CdOrganisme varchar(10) REFERENCES dbo.IS_ORGANISME,
+    Annee varchar(2),
+    NumeroOrdre integer NOT NULL DEFAULT 0
+);
+-- CVO of a cotisation's invoice, and the slips that transfer it
+CREATE TABLE dbo.FAC_BILAN_CVO (
+    IdBilanCvo serial PRIMARY KEY,
+    CdFacture integer REFERENCES dbo.FAC_FACTURE ON DELETE CASCADE,
+    CdTransfertDetteAtm integer REFERENCES dbo.FAC_TRANSFERT_DETTE_ATM
+);

@@ -116,6 +116,7 @@ Namespace Forms.Compta
 #End Region
 
         Private Sub btnReloadOctagri_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnReloadOctagri.Click
+            LoadDemandes()
         End Sub
 
         ''' <summary>

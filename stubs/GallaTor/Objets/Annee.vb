@@ -110,6 +110,22 @@ Namespace GallaTor.Objets.References
             Return Not a = b
         End Operator
 
+        Public Shared Operator <(a As Annee, b As Integer) As Boolean
+            Return a.Value < b
+        End Operator
+
+        Public Shared Operator >(a As Annee, b As Integer) As Boolean
+            Return a.Value > b
+        End Operator
+
+        Public Shared Operator <=(a As Annee, b As Integer) As Boolean
+            Return a.Value <= b
+        End Operator
+
+        Public Shared Operator >=(a As Annee, b As Integer) As Boolean
+            Return a.Value >= b
+        End Operator
+
         Public Shared Operator <(a As Annee, b As Annee) As Boolean
             Return a.Value < b.Value
         End Operator

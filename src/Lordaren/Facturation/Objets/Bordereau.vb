@@ -205,4 +205,65 @@ Namespace Global.Lordaren.Facturation.Objets
 
     End Class
 
+    ''' <summary>Un bordereau de transfert de dette ATM : les cotisations (FAC_BILAN_CVO.CdTransfertDetteAtm) dont il transfère la CVO.</summary>
+    <Table("dbo.FAC_TRANSFERT_DETTE_ATM", "IdTransfertDetteAtm")>
+    Public Class BordereauTransDetteAtm
+        Inherits EntiteOrganisme
+
+        Private _IdTransfertDetteAtm As Integer
+        Private _CodeAnnee As String
+        Private _NumeroOrdre As Integer
+
+        <Column("IdTransfertDetteAtm")>
+        Public Property IdTransfertDetteAtm As Integer
+            Get
+                Return _IdTransfertDetteAtm
+            End Get
+            Set(value As Integer)
+                SetValue(_IdTransfertDetteAtm, value)
+            End Set
+        End Property
+
+        <Column("Annee")>
+        Public Property CodeAnnee As String
+            Get
+                Return _CodeAnnee
+            End Get
+            Set(value As String)
+                SetValue(_CodeAnnee, value)
+            End Set
+        End Property
+
+        <Column("NumeroOrdre")>
+        Public Property NumeroOrdre As Integer
+            Get
+                Return _NumeroOrdre
+            End Get
+            Set(value As Integer)
+                SetValue(_NumeroOrdre, value)
+            End Set
+        End Property
+
+        Public ReadOnly Property AnneeComptable As GallaTor.Objets.References.Annee
+            Get
+                Return If(String.IsNullOrEmpty(_CodeAnnee), Nothing, New GallaTor.Objets.References.Annee(_CodeAnnee))
+            End Get
+        End Property
+
+        Public ReadOnly Property LibelleNumeroBordereauTransDetteAtmComplet As String
+            Get
+                Return "{0}-{1}-{2}".ToFormatInvariant(CodeOrganisme, _CodeAnnee, _NumeroOrdre.ToString("0000", Globalization.CultureInfo.InvariantCulture))
+            End Get
+        End Property
+
+        Public ReadOnly Property Cotisations As List(Of BilanCvoCotisation)
+            Get
+                Dim c As New FactureCollection
+                c.FillWhere("IdFacture IN (SELECT CdFacture FROM dbo.FAC_BILAN_CVO WHERE CdTransfertDetteAtm = @id) ORDER BY IdFacture", New SqlParameter("@id", _IdTransfertDetteAtm))
+                Return c.Select(Function(f) New BilanCvoCotisation With {.Facture = f}).ToList
+            End Get
+        End Property
+
+    End Class
+
 End Namespace

@@ -685,7 +685,7 @@ Namespace Global.Lordaren.Facturation.Objets
 
         Public ReadOnly Property DateTitre As Date
             Get
-                Return Nothing
+                Return If(Titre Is Nothing, Nothing, Titre.DateTitre)
             End Get
         End Property
 

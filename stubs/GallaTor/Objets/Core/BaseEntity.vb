@@ -10,6 +10,7 @@ Namespace GallaTor.Objets.Core
 
     ''' <summary>An object stored in one row of a table.</summary>
     Public MustInherit Class BaseEntity
+        Inherits UpdatableDataEntity
         Implements INotifyPropertyChanged
 
         Public Event PropertyChanged As PropertyChangedEventHandler Implements INotifyPropertyChanged.PropertyChanged
@@ -169,7 +170,7 @@ Namespace GallaTor.Objets.Core
         End Sub
 
         ''' <summary>Writes the object's state to the database (insert, update or delete).</summary>
-        Public Overridable Function SaveToDatabase() As Boolean
+        Public Overrides Function SaveToDatabase() As Boolean
             Dim m = Map
             LastError = Nothing
             Try
@@ -223,7 +224,7 @@ Namespace GallaTor.Objets.Core
         End Function
 
         ''' <summary>Reads the object again from the database.</summary>
-        Public Overridable Sub Reload()
+        Public Overrides Sub Reload()
             If HasNoKey Then Return
             Using db As New DataWorker
                 Dim ps As New List(Of SqlParameter)

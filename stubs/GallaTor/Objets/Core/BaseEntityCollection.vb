@@ -54,6 +54,25 @@ Namespace GallaTor.Objets.Core
             End Select
         End Sub
 
+        ''' <summary>Reads every object again from the database.</summary>
+        Public Sub ReloadAll()
+            For Each e In Me.ToList
+                e.Reload()
+            Next
+            ResetBindings()
+        End Sub
+
+        Private ReadOnly _Retires As New List(Of T)
+
+        ''' <summary>When set, an object removed from the list is marked deleted and deleted at the next save.</summary>
+        Public Property DeleteOnListRemove As Boolean
+
+        Protected Overrides Sub RemoveItem(index As Integer)
+            Dim e = Item(index)
+            If DeleteOnListRemove AndAlso e.DataState <> DataState.Deleted AndAlso e.DataState <> DataState.Added AndAlso e.Delete() Then _Retires.Add(e)
+            MyBase.RemoveItem(index)
+        End Sub
+
         Public ReadOnly Property ChangedItems As List(Of T)
             Get
                 Return Me.Where(Function(i) i.IsDirty).ToList
@@ -111,6 +130,9 @@ Namespace GallaTor.Objets.Core
         ''' <summary>Saves every changed entity; deleted ones leave the list.</summary>
         Public Function SaveToDatabase() As Boolean
             Dim ok = True
+            For Each e In _Retires.ToList
+                If e.SaveToDatabase() Then _Retires.Remove(e) Else ok = False
+            Next
             For Each e In ChangedItems
                 If e.SaveToDatabase() Then
                     If e.DataState = DataState.Deleted Then Remove(e)
