@@ -10,10 +10,10 @@ Public Module DonneesFacturation
     Public Sub Inserer()
         Db.Execute("INSERT INTO dbo.FAC_CATEGORIE_PRESTATION (CdOrganisme, IdCategorie, LibelleCategorie) VALUES ('CARAE','IDE','Identification')")
         Db.Execute("INSERT INTO dbo.FAC_PRESTATIONS (IdPrestation, CdOrganisme, CdCategorie, CodePrestation, LibellePrestation, DtDebValidite) VALUES (1,'CARAE','IDE','BOUCLES','Boucles','01/01/2000'), (2,'CARAE','IDE','CONSEIL','Conseil','01/01/2000')")
-        Db.Execute("INSERT INTO dbo.FAC_FACTURE (IdFacture, CdOrganisme, Annee, CdPrestation, TypeFacture, NumTiers, Destinataire1, NetHT, NetTva, NetTTC, ResteAPayer, DtCreation) VALUES " &
-                   "(1,'CARAE','21',1,'F','00000001','EARL A',100,20,120,120,now()), (2,'CARAE','21',1,'F','00000002','GAEC B',50,10,60,60,now()), " &
-                   "(3,'CARAE','21',2,'F','00000003','SCEA C',10,2,12,12,now()), (4,'CARAE','21',1,'P','00000004','EARL D',10,2,12,12,now()), " &
-                   "(5,'CARAE','20',1,'F','00000005','EARL E',10,2,12,12,now()), (6,'GDS67','21',1,'F','00000006','EARL F',10,2,12,12,now())")
+        Db.Execute("INSERT INTO dbo.FAC_FACTURE (IdFacture, CdOrganisme, Annee, CdPrestation, TypeFacture, TypeTiers, NumTiers, Destinataire1, NetHT, NetTva, NetTTC, ResteAPayer, DtCreation) VALUES " &
+                   "(1,'CARAE','21',1,'F',1,'00000001','EARL A',100,20,120,120,now()), (2,'CARAE','21',1,'F',1,'00000002','GAEC B',50,10,60,60,now()), " &
+                   "(3,'CARAE','21',2,'F',1,'00000003','SCEA C',10,2,12,12,now()), (4,'CARAE','21',1,'P',1,'00000004','EARL D',10,2,12,12,now()), " &
+                   "(5,'CARAE','20',1,'F',1,'00000005','EARL E',10,2,12,12,now()), (6,'GDS67','21',1,'F',1,'00000006','EARL F',10,2,12,12,now())")
         Db.Execute("SELECT setval(pg_get_serial_sequence('dbo.fac_facture', 'idfacture'), 6)")
     End Sub
 
@@ -119,6 +119,210 @@ Public Class FactAFacturerTests
         Assert.Equal(2L, Db.Scalar("SELECT COUNT(*) FROM dbo.FAC_FACTURE f JOIN dbo.FAC_DEMANDE_FACTURATION d ON d.IdDemFact = f.CdDemandeFact"))
         Assert.Contains("Elle regroupe 2 factures", GallaTor.UI.Core.UserMessage.LastMessage)
         Assert.Equal(1, Grid.Rows.Count)
+    End Sub
+
+End Class
+
+''' <summary>GestDemFact: the billing requests of an organisme and year, and what is done to them.</summary>
+Public Class GestDemFactTests
+    Implements IDisposable
+
+    Private ReadOnly _Form As Form
+
+    Public Sub New()
+        Db.Reset()
+        DonneesFacturation.Inserer()
+        ' Request 1: invoices 1 and 2 (type F); request 2: invoice 4 (direct debit), made on 1 January 2019 (no due date then).
+        Db.Execute("INSERT INTO dbo.FAC_DEMANDE_FACTURATION (IdDemFact, CdOrganisme, Annee, NumeroOrdre, TypeFacture, LibelleObjet, DtCreation, NbFactures, TotalTTC) VALUES " &
+                   "(1,'CARAE','21',1,'F','Boucles',current_date,2,180), (2,'CARAE','21',2,'P','Prélèvements','01/01/2019',1,12)")
+        Db.Execute("SELECT setval(pg_get_serial_sequence('dbo.fac_demande_facturation', 'iddemfact'), 2)")
+        Db.Execute("UPDATE dbo.FAC_FACTURE SET CdDemandeFact = 1, CodePostal = '67000', Commune = 'Strasbourg' WHERE IdFacture IN (1, 2)")
+        Db.Execute("UPDATE dbo.FAC_FACTURE SET CdDemandeFact = 2 WHERE IdFacture = 4")
+        Db.Execute("INSERT INTO dbo.FAC_ARTICLE (CdFacture, Libelle, NombreElement, MontantUnitBrutHT, TauxTva, NetHT, NetTva, NetTTC) VALUES (1,'Boucle',10,10,0.2,100,20,120), (2,'Boucle',5,10,0.2,50,10,60)")
+        _Form = Ui.Open("GestDemFact")
+        Ui.Find(Of AnneeSelector)(_Form, "ctlAnnee").Annee = 2021
+        Ui.Find(Of OrganismeSelector)(_Form, "ctlOrganisme").Organisme = Organisme.GetOrganisme("CARAE")
+        Application.DoEvents()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        _Form.Dispose()
+    End Sub
+
+    Private ReadOnly Property Grid As DataGridView
+        Get
+            Return Ui.Find(Of DataGridView)(_Form, "dGrid_DemFact")
+        End Get
+    End Property
+
+    Private Function Bouton(name As String) As Button
+        Return Ui.Find(Of Button)(_Form, name)
+    End Function
+
+    Private Sub Ouvrir(ligne As Integer)
+        Ui.Part(Of BindingSource)(_Form, "dBind_Demandes").Position = ligne
+        Ui.Raise(Grid, "OnDoubleClick", EventArgs.Empty)
+    End Sub
+
+    ''' <summary>Opens the request of that number (the list is newest first).</summary>
+    Private Sub OuvrirDemande(numero As Integer)
+        Ouvrir(If(numero = 1, 1, 0))
+    End Sub
+
+    ''' <summary>Lists the requests again (as choosing the organisme does).</summary>
+    Private Sub Relire()
+        Dim org = Ui.Find(Of OrganismeSelector)(_Form, "ctlOrganisme")
+        org.Organisme = Organisme.GetOrganisme("CAIAE")
+        org.Organisme = Organisme.GetOrganisme("CARAE")
+        Application.DoEvents()
+    End Sub
+
+    Private Sub Titrer()
+        Db.Execute("INSERT INTO dbo.FAC_MUSE_TITRE (IdMuseTitre, CdOrganisme, AnneeTitre, NumeroTitre, DtTitre) VALUES (7,'CARAE','21',501,'10/02/2021'), (8,'CARAE','21',502,'10/02/2021')")
+        Db.Execute("UPDATE dbo.FAC_FACTURE SET CdMuseTitre = IdFacture + 6 WHERE IdFacture IN (1, 2)")
+        Relire()
+    End Sub
+
+    Private Sub Valider(numero As Integer)
+        OuvrirDemande(numero)
+        Bouton("Btn_Valider").PerformClick()
+        Application.DoEvents()
+    End Sub
+
+    <Fact>
+    Public Sub RequestsAreListedNewestFirst()
+        Assert.Equal(2, Grid.Rows.Count)
+        Assert.Equal("0002", Grid.Rows(0).Cells("colLibNumDemande").Value)
+        Assert.Equal("2", Ui.Find(Of Control)(_Form, "Txt_NbDemandes").Text)
+    End Sub
+
+    <Fact>
+    Public Sub ValidatedRequestPutsItsInvoicesInBilling()
+        Valider(1)
+        Assert.Equal(1L, Db.Scalar("SELECT COUNT(*) FROM dbo.FAC_DEMANDE_FACTURATION WHERE IdDemFact = 1 AND DtValidation = current_date"))
+        Assert.Equal(2L, Db.Scalar("SELECT COUNT(*) FROM dbo.FAC_FACTURE WHERE CdDemandeFact = 1 AND Statut = 'EF' AND DtMiseEnFact = current_date"))
+        Assert.True(Bouton("Btn_OterValidation").Enabled)
+        Assert.False(Bouton("Btn_Supprimer").Enabled)
+    End Sub
+
+    <Fact>
+    Public Sub DirectDebitRequestWithoutDueDateIsNotValidated()
+        Valider(2)
+        Assert.Equal(0L, Db.Scalar("SELECT COUNT(*) FROM dbo.FAC_DEMANDE_FACTURATION WHERE DtValidation IS NOT NULL"))
+        Assert.True(Bouton("Btn_Valider").Enabled)
+    End Sub
+
+    <Fact>
+    Public Sub DirectDebitRequestIsValidatedWithTheChosenDueDate()
+        Db.Execute("UPDATE dbo.FAC_DEMANDE_FACTURATION SET DtCreation = '25/02/2021' WHERE IdDemFact = 2")
+        Relire()
+        OuvrirDemande(2)
+        Dim combo = Ui.Find(Of LabeledComboBox)(_Form, "cmbEchPrelevement")
+        Assert.Equal(1, combo.Count)
+        combo.SelectFirstItem()
+        Bouton("Btn_Valider").PerformClick()
+        Assert.Equal(1L, Db.Scalar("SELECT COUNT(*) FROM dbo.FAC_DEMANDE_FACTURATION WHERE IdDemFact = 2 AND DtValidation IS NOT NULL AND DtReglement = '15/03/2021'"))
+    End Sub
+
+    <Fact>
+    Public Sub RemovedValidationPutsInvoicesBackToBill()
+        Valider(1)
+        Bouton("Btn_OterValidation").PerformClick()
+        Assert.Equal(0L, Db.Scalar("SELECT COUNT(*) FROM dbo.FAC_DEMANDE_FACTURATION WHERE DtValidation IS NOT NULL"))
+        Assert.Equal(2L, Db.Scalar("SELECT COUNT(*) FROM dbo.FAC_FACTURE WHERE CdDemandeFact = 1 AND Statut = 'AT' AND DtMiseEnFact IS NULL"))
+    End Sub
+
+    <Fact>
+    Public Sub ValidationStaysOnceAnInvoiceHasItsTitle()
+        Valider(1)
+        Titrer()
+        OuvrirDemande(1)
+        Assert.False(Bouton("Btn_OterValidation").Enabled)
+    End Sub
+
+    <Fact>
+    Public Sub DeletedRequestFreesItsInvoices()
+        OuvrirDemande(2)
+        Bouton("Btn_Supprimer").PerformClick()
+        Application.DoEvents()
+        Assert.Equal(1, Grid.Rows.Count)
+        Assert.Equal(0L, Db.Scalar("SELECT COUNT(*) FROM dbo.FAC_DEMANDE_FACTURATION WHERE IdDemFact = 2"))
+        Assert.Equal(1L, Db.Scalar("SELECT COUNT(*) FROM dbo.V_FAC_A_FACTURER WHERE IDFacture = 4"))
+    End Sub
+
+    <Fact>
+    Public Sub ModifiedRequestIsSaved()
+        OuvrirDemande(1)
+        Ui.Type(_Form, Ui.Find(Of Control)(_Form, "Txt_Observations"), "Envoi groupé")
+        Bouton("Btn_Modifier").PerformClick()
+        Assert.Equal(1L, Db.Scalar("SELECT COUNT(*) FROM dbo.FAC_DEMANDE_FACTURATION WHERE IdDemFact = 1 AND Observations = 'Envoi groupé'"))
+    End Sub
+
+    <Fact>
+    Public Sub InvoiceRemovedFromTheDetailLeavesTheRequest()
+        Ui.WhenDialogShows(Of DetailLot)(
+            Sub(d)
+                Ui.Find(Of Button)(d, "btnRetirerFacture").PerformClick()
+                d.Close()
+            End Sub)
+        OuvrirDemande(1)
+        Bouton("Btn_ViewDetail").PerformClick()
+        Assert.Equal(1L, Db.Scalar("SELECT COUNT(*) FROM dbo.FAC_FACTURE WHERE CdDemandeFact = 1"))
+        Assert.Equal(1L, Db.Scalar("SELECT COUNT(*) FROM dbo.FAC_DEMANDE_FACTURATION WHERE IdDemFact = 1 AND NbFactures = 1"))
+    End Sub
+
+    <Fact>
+    Public Sub RequestIsPrintedWithItsInvoices()
+        Valider(1)
+        Ui.WhenDialogShows(Of Global.Lordaren.Facturation.Winforms.KryptonToolkit.Forms.Editions.PrintEtatDemandeFacturation)(
+            Sub(d)
+                Ui.Find(Of Button)(d, "btnImprimer").PerformClick()
+                d.Close()
+            End Sub)
+        Dim avant = Date.Now.AddSeconds(-1)
+        Bouton("Btn_Imprimer").PerformClick()
+        Dim fichier = New IO.DirectoryInfo(GallaTor.Objets.Editions.BaseEtat.DossierEditions).GetFiles("*", IO.SearchOption.AllDirectories).Where(Function(f) f.LastWriteTime >= avant).OrderByDescending(Function(f) f.LastWriteTime).First
+        Dim html = IO.File.ReadAllText(fichier.FullName)
+        Assert.Contains("Demande de facturation n° CARAE-21-0001", html)
+        Assert.Contains("EARL A", html)
+        Assert.Equal("P", Db.Scalar("SELECT ModeTransmission FROM dbo.FAC_DEMANDE_FACTURATION WHERE IdDemFact = 1"))
+    End Sub
+
+    <Fact>
+    Public Sub TitlesAreEnteredWithF5AndCounted()
+        Valider(1)
+        Ui.WhenDialogShows(Of DetailTitres)(
+            Sub(d)
+                Dim g = Ui.Find(Of DataGridView)(d, "dGrid_Factures")
+                g.CurrentCell = g.Rows(0).Cells("Col_LibelleNumeroTitre")
+                g.BeginEdit(True)
+                g.EditingControl.Text = "700"
+                g.EndEdit()
+                g.Rows(0).Cells("Col_DateTitre").Value = New Date(2021, 2, 10)
+                Ui.Raise(g, "OnKeyDown", New KeyEventArgs(Keys.F5))
+                Ui.Find(Of Button)(d, "Btn_Valider").PerformClick()
+            End Sub)
+        Bouton("Btn_MajTitres").PerformClick()
+        Assert.Equal(2L, Db.Scalar("SELECT COUNT(*) FROM dbo.FAC_FACTURE f JOIN dbo.FAC_MUSE_TITRE t ON t.IdMuseTitre = f.CdMuseTitre WHERE f.CdDemandeFact = 1 AND t.DtTitre = '10/02/2021' AND t.NumeroTitre IN (700, 701)"))
+        Assert.Equal(2, Db.Scalar("SELECT NbTitres FROM dbo.FAC_DEMANDE_FACTURATION WHERE IdDemFact = 1"))
+    End Sub
+
+    <Fact>
+    Public Sub TitleCopiesArePrintedOnceAndRecorded()
+        Valider(1)
+        Titrer()
+        Dim imprimes = 0
+        For tour = 1 To 2
+            Ui.WhenDialogShows(Of DetailFactPrint)(
+                Sub(d)
+                    Dim tous = Ui.Find(Of MultiSelect)(d, "MultiSel_Liste").Controls.OfType(Of LinkLabel).Last
+                    Ui.Raise(tous, "OnLinkClicked", New LinkLabelLinkClickedEventArgs(tous.Links(0)))
+                    Ui.Find(Of Button)(d, "Btn_Print").PerformClick()
+                End Sub)
+            OuvrirDemande(1)
+            Bouton("Btn_PrintFacSimile").PerformClick()
+        Next
+        Assert.Equal(2L, Db.Scalar("SELECT COUNT(*) FROM dbo.FAC_EDI_HISTO WHERE TypeLien = 'FAC' AND CdEdition = 29107"))
     End Sub
 
 End Class

@@ -434,7 +434,7 @@ Namespace Global.Lordaren.Facturation.Objets
                 UserMessage.MessageWarning("Validation impossible", "La demande de facturation ne contient aucune facture.")
                 Return False
             End If
-            If EstDemandePrelevement AndAlso (_DateEcheance = DateOnly.MinValue OrElse _DateReglement = DateOnly.MinValue) Then
+            If EstDemandePrelevement AndAlso _DateReglement = DateOnly.MinValue Then
                 UserMessage.MessageWarning("Validation impossible", "Une demande de prélèvements doit avoir une date d'échéance.")
                 Return False
             End If

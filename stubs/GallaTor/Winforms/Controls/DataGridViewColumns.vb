@@ -24,7 +24,7 @@ Namespace GallaTor.Winforms.KryptonToolkit.Controls
                                                        context As DataGridViewDataErrorContexts) As Object
             If TypeOf value Is Icon Then Return DirectCast(value, Icon).ToBitmap()
             If TypeOf value Is Image Then Return value
-            Return cellStyle.NullValue
+            Return If(TypeOf cellStyle.NullValue Is Image, cellStyle.NullValue, Nothing)
         End Function
 
     End Class

@@ -26,6 +26,13 @@ Namespace Global.Lordaren.Facturation.Objets
     Public Class BilanImputationComptaDictionary
         Inherits Dictionary(Of String, BilanImputationCompta)
 
+        ''' <summary>Les imputations en liste (une source de liaison accepte une liste).</summary>
+        Public Shadows ReadOnly Property Values As List(Of BilanImputationCompta)
+            Get
+                Return MyBase.Values.ToList
+            End Get
+        End Property
+
         Public Sub New(factures As IEnumerable(Of Facture))
             Dim lignes = LignesComptables.Charger(factures)
             For Each g In lignes.GroupBy(Function(l) (l.Budgetaire, l.Analytique, l.Article.TarifArticleTauxTva))

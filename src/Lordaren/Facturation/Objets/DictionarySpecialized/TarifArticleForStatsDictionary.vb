@@ -15,9 +15,31 @@ Namespace Global.Lordaren.Facturation.Objets
 
     End Class
 
+    ''' <summary>Les tarifs d'un bilan, en liste (une source de liaison accepte une liste, pas une énumération).</summary>
+    Public Class TarifArticleForStatsList
+        Inherits List(Of TarifArticleForStats)
+
+        Public Sub New(items As IEnumerable(Of TarifArticleForStats))
+            MyBase.New(items)
+        End Sub
+
+        ''' <summary>Les tarifs triés, en liste.</summary>
+        Public Function OrderBy(Of TKey)(cle As Func(Of TarifArticleForStats, TKey)) As TarifArticleForStatsList
+            Return New TarifArticleForStatsList(Enumerable.OrderBy(Me, cle))
+        End Function
+
+    End Class
+
     ''' <summary>Les lignes d'un lot de factures totalisées par tarif d'article.</summary>
     Public Class TarifArticleForStatsDictionary
         Inherits Dictionary(Of String, TarifArticleForStats)
+
+        ''' <summary>Les tarifs en liste.</summary>
+        Public Shadows ReadOnly Property Values As TarifArticleForStatsList
+            Get
+                Return New TarifArticleForStatsList(MyBase.Values)
+            End Get
+        End Property
 
         Public Sub New(factures As IEnumerable(Of Facture))
             For Each g In LignesComptables.Charger(factures).GroupBy(Function(l) If(l.Article.CodeTarifArticle, 0))
