@@ -121,6 +121,33 @@ Public Class FactAFacturerTests
         Assert.Equal(1, Grid.Rows.Count)
     End Sub
 
+    <Fact>
+    Public Sub RequestNumberFollowsTheLastOneOfTheOrganismeAndYear()
+        ' Outside January a request is billed on the current year.
+        Db.Execute("INSERT INTO dbo.FAC_DEMANDE_FACTURATION (CdOrganisme, Annee, NumeroOrdre, TypeFacture, DtCreation) VALUES " &
+                   "('CARAE',to_char(current_date,'YY'),4,'F',current_date), ('CARAE','20',9,'F',current_date), ('GDS67',to_char(current_date,'YY'),7,'F',current_date)")
+        Commande("comSelectAll", 1)
+        Ui.WhenDialogShows(Of CreerDemFact)(Sub(d) Ui.Find(Of Button)(d, "Btn_Creer").PerformClick())
+        Ui.Find(Of Button)(_Form, "Btn_CreerDemandeFact").PerformClick()
+        Assert.Equal(1L, Db.Scalar("SELECT COUNT(*) FROM dbo.FAC_DEMANDE_FACTURATION d JOIN dbo.FAC_FACTURE f ON f.CdDemandeFact = d.IdDemFact WHERE d.NumeroOrdre = 5 AND d.CdOrganisme = 'CARAE' AND f.IdFacture = 3"))
+        Assert.Contains("CARAE-" & Date.Today.ToString("yy") & "-0005", GallaTor.UI.Core.UserMessage.LastMessage)
+    End Sub
+
+    <Fact>
+    Public Sub DirectDebitRequestTakesTheNextDueDateOfTheSchedule()
+        Ui.Find(Of LabeledComboBox)(_Form, "cmbTypeFacture").SelectedValue = "P"
+        Application.DoEvents()
+        Commande("comSelectAll", 0)
+        Ui.WhenDialogShows(Of CreerDemFact)(Sub(d) Ui.Find(Of Button)(d, "Btn_Creer").PerformClick())
+        Ui.Find(Of Button)(_Form, "Btn_CreerDemandeFact").PerformClick()
+        Dim echeance = CDate(Db.Scalar("SELECT DtEcheance FROM dbo.FAC_DEMANDE_FACTURATION WHERE TypeFacture = 'P'"))
+        Dim jours = (echeance - Date.Today).TotalDays
+        Assert.InRange(jours, 10, 30)
+        Assert.Equal(10, echeance.Day)
+        Assert.Equal(echeance.AddDays(5), CDate(Db.Scalar("SELECT DtReglement FROM dbo.FAC_DEMANDE_FACTURATION WHERE TypeFacture = 'P'")))
+        Assert.Equal(1L, Db.Scalar("SELECT COUNT(*) FROM dbo.FAC_FACTURE WHERE IdFacture = 4 AND CdDemandeFact IS NOT NULL"))
+    End Sub
+
 End Class
 
 ''' <summary>GestDemFact: the billing requests of an organisme and year, and what is done to them.</summary>
@@ -323,6 +350,167 @@ Public Class GestDemFactTests
             Bouton("Btn_PrintFacSimile").PerformClick()
         Next
         Assert.Equal(2L, Db.Scalar("SELECT COUNT(*) FROM dbo.FAC_EDI_HISTO WHERE TypeLien = 'FAC' AND CdEdition = 29107"))
+    End Sub
+
+    <Fact>
+    Public Sub DebitNoticesArePrintedForTitledDirectDebits()
+        Db.Execute("UPDATE dbo.FAC_DEMANDE_FACTURATION SET DtValidation = '01/02/2021', DtEcheance = '10/02/2021', DtReglement = '15/02/2021' WHERE IdDemFact = 2")
+        Db.Execute("INSERT INTO dbo.FAC_MUSE_TITRE (IdMuseTitre, CdOrganisme, AnneeTitre, NumeroTitre, DtTitre) VALUES (9,'CARAE','21',601,'10/02/2021')")
+        Db.Execute("UPDATE dbo.FAC_FACTURE SET CdMuseTitre = 9 WHERE IdFacture = 4")
+        Relire()
+        Ui.WhenDialogShows(Of DetailFactPrint)(
+            Sub(d)
+                Dim tous = Ui.Find(Of MultiSelect)(d, "MultiSel_Liste").Controls.OfType(Of LinkLabel).Last
+                Ui.Raise(tous, "OnLinkClicked", New LinkLabelLinkClickedEventArgs(tous.Links(0)))
+                Ui.Find(Of Button)(d, "Btn_Print").PerformClick()
+            End Sub)
+        OuvrirDemande(2)
+        Bouton("Btn_PrintAvisPrel").PerformClick()
+        Assert.Equal(1L, Db.Scalar("SELECT COUNT(*) FROM dbo.FAC_EDI_HISTO WHERE TypeLien = 'FAC' AND ExtLinkID = 4 AND CdEdition = 29108"))
+    End Sub
+
+End Class
+
+''' <summary>GestDemFact: exports of a validated request (Muse: zip and mail; Octagri: zip).</summary>
+Public Class ExportDemandeFacturationTests
+    Implements IDisposable
+
+    Private ReadOnly _Form As Form
+    Private ReadOnly _Dossier As String = IO.Path.Combine(IO.Path.GetTempPath(), "export-demfact-" & Guid.NewGuid.ToString("N"))
+    Private ReadOnly _Smtp As New SmtpSink
+
+    Public Sub New()
+        Db.Reset()
+        DonneesFacturation.Inserer()
+        Db.Execute("INSERT INTO dbo.FAC_DEMANDE_FACTURATION (IdDemFact, CdOrganisme, Annee, NumeroOrdre, TypeFacture, LibelleObjet, DtCreation, DtValidation, NbFactures, TotalTTC) VALUES " &
+                   "(1,'CARAE','21',1,'F','Boucles',current_date,current_date,2,180), (2,'CARAE','21',2,'O','Octagri',current_date,current_date,1,12)")
+        Db.Execute("UPDATE dbo.FAC_FACTURE SET CdDemandeFact = 1, CodePostal = '67000', Commune = 'Strasbourg' WHERE IdFacture IN (1, 2)")
+        Db.Execute("UPDATE dbo.FAC_FACTURE SET CdDemandeFact = 2, TypeFacture = 'O', CodePostal = '67000', Commune = 'Strasbourg' WHERE IdFacture = 3")
+        Db.Execute("INSERT INTO dbo.FAC_ARTICLE (CdFacture, Libelle, NombreElement, MontantUnitBrutHT, TauxTva, NetHT, NetTva, NetTTC) VALUES (1,'Boucle',10,10,0.2,100,20,120), (2,'Boucle',5,10,0.2,50,10,60), (3,'Conseil',1,10,0.2,10,2,12)")
+        IO.Directory.CreateDirectory(_Dossier)
+        Dim settings As New Global.Lordaren.Facturation.FacturationUserSettings()
+        settings.ExportMuseFolder = _Dossier
+        settings.ExportOctagriFolder = _Dossier
+        _Form = Ui.Open("GestDemFact")
+        Ui.Find(Of AnneeSelector)(_Form, "ctlAnnee").Annee = 2021
+        Ui.Find(Of OrganismeSelector)(_Form, "ctlOrganisme").Organisme = Organisme.GetOrganisme("CARAE")
+        Application.DoEvents()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        _Form.Dispose()
+        _Smtp.Dispose()
+    End Sub
+
+    ''' <summary>Accepts the folder dialog as it is (on the folder of the settings).</summary>
+    Private Shared Sub AccepterDossier()
+        Dim timer As New Timer With {.Interval = 20}
+        AddHandler timer.Tick,
+            Sub()
+                Dim dialog = Application.OpenForms.OfType(Of Form).FirstOrDefault(Function(f) f.Visible AndAlso Not f.GetType.Namespace.StartsWith("Lordaren", StringComparison.Ordinal))
+                If dialog Is Nothing Then Return
+                timer.Dispose()
+                dialog.DialogResult = DialogResult.OK
+            End Sub
+        timer.Start()
+    End Sub
+
+    Private Sub Exporter(ligne As Integer)
+        Ui.Part(Of BindingSource)(_Form, "dBind_Demandes").Position = ligne
+        Ui.Raise(Ui.Find(Of DataGridView)(_Form, "dGrid_DemFact"), "OnDoubleClick", EventArgs.Empty)
+        AccepterDossier()
+        Ui.Find(Of Button)(_Form, "Btn_Exporter").PerformClick()
+        Application.DoEvents()
+    End Sub
+
+    <Fact>
+    Public Sub MuseExportWritesTheZipAndMailsIt()
+        Exporter(1)
+        Dim zip = IO.Directory.GetFiles(_Dossier, "MUSE_CARAE-21-0001_*.zip").Single
+        Using archive = IO.Compression.ZipFile.OpenRead(zip)
+            Using r As New IO.StreamReader(archive.GetEntry("FACTURES.csv").Open())
+                Dim csv = r.ReadToEnd
+                Assert.Contains("CARAE-21-0001;F;;;CARAE-21-000001;00000001;Boucle;10.00;10.00;0.20;100.00;20.00;120.00", csv)
+            End Using
+        End Using
+        Dim mail = _Smtp.Mails.Single
+        Assert.Contains("CARAE-21-0001", mail)
+        Assert.Contains("comptabilite@localhost", mail)
+        Assert.Equal("M", Db.Scalar("SELECT ModeTransmission FROM dbo.FAC_DEMANDE_FACTURATION WHERE IdDemFact = 1"))
+    End Sub
+
+    <Fact>
+    Public Sub OctagriExportStopsOnATiersWithoutCompany()
+        Exporter(0)
+        Assert.Empty(IO.Directory.GetFiles(_Dossier, "OCTAGRI_*.zip"))
+        Assert.Contains("a échoué", GallaTor.UI.Core.UserMessage.LastMessage)
+        Assert.Equal(DBNull.Value, Db.Scalar("SELECT ModeTransmission FROM dbo.FAC_DEMANDE_FACTURATION WHERE IdDemFact = 2"))
+    End Sub
+
+    <Fact>
+    Public Sub OctagriExportWritesOneLinePerArticle()
+        Db.Execute("INSERT INTO dbo.IS_TIERS (IdTiers, TypeTiers, Numero, Nom, CodeOctagri) VALUES (3, 1, '00000003', 'SCEA C', 'E3')")
+        Db.Execute("INSERT INTO dbo.OCT_ENTREPRISE (CodeEntreprise, Nom) VALUES ('E3', 'SCEA C')")
+        Exporter(0)
+        Dim zip = IO.Directory.GetFiles(_Dossier, "OCTAGRI_CARAE-21-0002_*.zip").Single
+        Using archive = IO.Compression.ZipFile.OpenRead(zip)
+            Using r As New IO.StreamReader(archive.GetEntry("COMMANDES.csv").Open())
+                Assert.Contains("CARAE-21-0002;CARAE-21-000003;E3;SCEA C;67000;Strasbourg;Conseil;1.00", r.ReadToEnd)
+            End Using
+        End Using
+        Assert.Equal("O", Db.Scalar("SELECT ModeTransmission FROM dbo.FAC_DEMANDE_FACTURATION WHERE IdDemFact = 2"))
+    End Sub
+
+End Class
+
+''' <summary>A local SMTP server that keeps the mails it receives (the tests' sink, on the port of the SmtpPort setting).</summary>
+Public NotInheritable Class SmtpSink
+    Implements IDisposable
+
+    Private ReadOnly _Listener As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, CInt(Configuration.ConfigurationManager.AppSettings("SmtpPort")))
+    Public ReadOnly Property Mails As New Concurrent.ConcurrentQueue(Of String)
+
+    Public Sub New()
+        _Listener.Start()
+        Dim t As New Threading.Thread(AddressOf Ecouter) With {.IsBackground = True}
+        t.Start()
+    End Sub
+
+    Private Sub Ecouter()
+        Try
+            Do
+                Using client = _Listener.AcceptTcpClient(), stream = client.GetStream(),
+                      r As New IO.StreamReader(stream), w As New IO.StreamWriter(stream) With {.AutoFlush = True, .NewLine = vbCrLf}
+                    w.WriteLine("220 localhost")
+                    Do
+                        Dim l = r.ReadLine()
+                        If l Is Nothing Then Exit Do
+                        Dim cmd = l.ToUpperInvariant
+                        If cmd.StartsWith("DATA") Then
+                            w.WriteLine("354 go")
+                            Dim sb As New Text.StringBuilder
+                            Do
+                                Dim d = r.ReadLine()
+                                If d Is Nothing OrElse d = "." Then Exit Do
+                                sb.AppendLine(d)
+                            Loop
+                            Mails.Enqueue(sb.ToString)
+                            w.WriteLine("250 ok")
+                        ElseIf cmd.StartsWith("QUIT") Then
+                            w.WriteLine("221 bye")
+                            Exit Do
+                        Else
+                            w.WriteLine("250 ok")
+                        End If
+                    Loop
+                End Using
+            Loop
+        Catch ex As Exception When TypeOf ex Is Net.Sockets.SocketException OrElse TypeOf ex Is ObjectDisposedException OrElse TypeOf ex Is IO.IOException OrElse TypeOf ex Is InvalidOperationException
+        End Try
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        _Listener.Stop()
     End Sub
 
 End Class

@@ -19,10 +19,10 @@ Namespace Global.Lordaren.Apps.GestIpg
         ''' <summary>L'utilisateur connecté.</summary>
         Public ReadOnly Property User As User
 
-        ''' <summary>Le serveur SMTP (réglage "SmtpHost", localhost par défaut).</summary>
+        ''' <summary>Le serveur SMTP (réglages "SmtpHost", localhost par défaut, et "SmtpPort", 25 par défaut).</summary>
         Public ReadOnly Property ClientSmtp As Net.Mail.SmtpClient
             Get
-                Return New Net.Mail.SmtpClient(If(ConfigurationManager.AppSettings("SmtpHost"), "localhost"))
+                Return New Net.Mail.SmtpClient(If(ConfigurationManager.AppSettings("SmtpHost"), "localhost"), CInt(If(ConfigurationManager.AppSettings("SmtpPort"), "25")))
             End Get
         End Property
 

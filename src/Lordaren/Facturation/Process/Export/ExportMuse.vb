@@ -112,7 +112,7 @@ Namespace Global.Lordaren.Facturation.Process.Export
             If String.IsNullOrWhiteSpace(dest) Then Return False
             Try
                 Using mail As New MailMessage()
-                    mail.From = New MailAddress(If(settings.MailConcepteur, "facturation@localhost"))
+                    mail.From = New MailAddress(If(String.IsNullOrWhiteSpace(settings.MailConcepteur), "facturation@localhost", settings.MailConcepteur))
                     mail.To.Add(dest)
                     mail.Subject = sujet
                     mail.IsBodyHtml = True
