@@ -7,9 +7,6 @@ Namespace Global.Lordaren.Facturation.Objets
     ' La facture dans une demande de facturation : entrée, retrait, mise en facturation, titre.
     Partial Public Class Facture
 
-        ''' <summary>Le statut d'une facture en cours de facturation (demande validée).</summary>
-        Public Const StatutEnFacturation As String = "EF"
-
         ''' <summary>
         ''' Fait entrer la facture dans la demande (le lien s'écrit quand la demande est enregistrée) : refusé
         ''' pour une facture annulée, déjà dans une demande, ou d'un autre type que la demande.
@@ -43,12 +40,12 @@ Namespace Global.Lordaren.Facturation.Objets
         Friend Sub MettreEnFacturation(jour As Date)
             If _Annule Then Return
             DateMiseFacturation = jour
-            If Statut = StatutAFacturer Then Statut = StatutEnFacturation
+            Statut = StatutCalcule
         End Sub
 
         Friend Sub OterMiseEnFacturation()
             DateMiseFacturation = Nothing
-            If Statut = StatutEnFacturation Then Statut = StatutAFacturer
+            Statut = StatutCalcule
         End Sub
 
         ''' <summary>Le plus fort taux de remise des lignes.</summary>
@@ -63,24 +60,6 @@ Namespace Global.Lordaren.Facturation.Objets
         Public ReadOnly Property HasCvoRetiree As Boolean
             Get
                 Return False
-            End Get
-        End Property
-
-        Private _CommandesOctagri As Global.Lordaren.Octagri.Objets.CommandeOctagriCollection
-
-        ''' <summary>Les commandes Octagri des lignes de la facture (clés OctagriCleRdo).</summary>
-        Public ReadOnly Property CommandesOctagri As Global.Lordaren.Octagri.Objets.CommandeOctagriCollection
-            Get
-                If _CommandesOctagri Is Nothing Then
-                    _CommandesOctagri = Global.Lordaren.Octagri.Objets.CommandeOctagriCollection.Load(Articles.ActiveItems.Select(Function(a) a.OctagriCleRdo))
-                End If
-                Return _CommandesOctagri
-            End Get
-        End Property
-
-        Public ReadOnly Property HasCommandesOctagri As Boolean
-            Get
-                Return CommandesOctagri.Count > 0
             End Get
         End Property
 

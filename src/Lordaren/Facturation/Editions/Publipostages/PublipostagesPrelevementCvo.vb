@@ -2,22 +2,6 @@ Imports Lordaren.Facturation.Objets
 
 Namespace Global.Lordaren.Facturation.Editions.Publipostages
 
-    ''' <summary>La copie du détail d'un titre : le titre, sa date, les lignes de la facture.</summary>
-    Public Class PublipostageDetailTitre
-        Inherits PublipostageDocumentFacture
-
-        Protected Overrides Function ChampsPropres(element As Facture) As IEnumerable(Of KeyValuePair(Of String, String))
-            Dim champs As New List(Of KeyValuePair(Of String, String)) From {
-                Champ("Titre", element.LibelleNumeroTitre),
-                Champ("Date du titre", If(element.DateTitre = Nothing, "", element.DateTitre.ToString("dd/MM/yyyy")))}
-            For Each a In element.Articles.ActiveItems
-                champs.Add(Champ(a.TarifArticleLibelle, a.NombreElement.ToString("0.##") & " x " & a.MontantUnitBrutHT.ToString("0.00##") & " = " & a.LibelleNetTtc))
-            Next
-            Return champs
-        End Function
-
-    End Class
-
     ''' <summary>L'avis de prélèvement d'une facture : le titre, le montant et le jour prélevés.</summary>
     Public Class PublipostageAvisPrelevement
         Inherits PublipostageDocumentFacture
