@@ -13,6 +13,12 @@ Public Module Program
         {"TiersAdhPrelAuto", Function(s) New Forms.CompteTiers.TiersAdhPrelAuto(s, s.GetRequiredService(Of Global.Lordaren.Facturation.UIWorkers.IAdhesionPrelevementAutomatiqueUIWorker)())},
         {"CdeCoursGeneric", Function(s) New Forms.Commandes.CdeCoursGeneric(s)},
         {"LotCommandes", Function(s) New Forms.Commandes.LotCommandes(s)},
+        {"FactAFacturer", Function(s) New Forms.Compta.FactAFacturer(s)},
+        {"GestDemFact", Function(s)
+                            Dim f As New Forms.Compta.GestDemFact(s)
+                            f.Init(New Global.Lordaren.Octagri.Process.AnomalieTiersSet())
+                            Return f
+                        End Function},
         {"FactTiers", Function(s) New Forms.CompteTiers.FactTiers(s, s.GetRequiredService(Of Forms.CompteTiers.BaseMajFormLoader))},
         {"RechNumCompta", Function(s) New Forms.Compta.RechNumCompta(s)},
         {"FactCompTiers", AddressOf NewFactCompTiers},

@@ -41,6 +41,11 @@ Namespace GallaTor.Objets.References
             End Get
         End Property
 
+        ''' <summary>The years from first to the next one.</summary>
+        Public Shared Function GetAnnees(first As Integer) As List(Of Annee)
+            Return GetAnnees(first, Date.Today.Year + 1)
+        End Function
+
         ''' <summary>The years from first to last, both included.</summary>
         Public Shared Function GetAnnees(first As Integer, last As Integer) As List(Of Annee)
             Return Enumerable.Range(first, Math.Max(0, last - first + 1)).Select(Function(y) New Annee(y)).ToList
@@ -103,6 +108,22 @@ Namespace GallaTor.Objets.References
 
         Public Shared Operator <>(a As Annee, b As Annee) As Boolean
             Return Not a = b
+        End Operator
+
+        Public Shared Operator <(a As Annee, b As Integer) As Boolean
+            Return a.Value < b
+        End Operator
+
+        Public Shared Operator >(a As Annee, b As Integer) As Boolean
+            Return a.Value > b
+        End Operator
+
+        Public Shared Operator <=(a As Annee, b As Integer) As Boolean
+            Return a.Value <= b
+        End Operator
+
+        Public Shared Operator >=(a As Annee, b As Integer) As Boolean
+            Return a.Value >= b
         End Operator
 
         Public Shared Operator <(a As Annee, b As Annee) As Boolean

@@ -34,25 +34,6 @@ Namespace Global.Lordaren.Facturation.Objets
             End Get
         End Property
 
-        ''' <summary>Le numéro du tiers tel qu'il s'affiche ("67 123 456").</summary>
-        Public ReadOnly Property IdentifiantTiers As String
-            Get
-                Return Global.Lordaren.Core.Entities.IdentifiantTiers.Formater(NumTiers)
-            End Get
-        End Property
-
-        Public ReadOnly Property DenominationTiers As String
-            Get
-                Return Tiers?.DenominationTiers
-            End Get
-        End Property
-
-        Public ReadOnly Property CommuneTiers As String
-            Get
-                Return Tiers?.CommuneTiers
-            End Get
-        End Property
-
         ''' <summary>
         ''' Rattache la facture au lot, au rang donné ; refusé (False) pour un lot non enregistré ou validé, ou une facture
         ''' déjà dans un autre lot ou annulée.
@@ -78,17 +59,6 @@ Namespace Global.Lordaren.Facturation.Objets
     End Class
 
     Partial Public Class FactureCollection
-
-        Public Sub New()
-        End Sub
-
-        Public Sub New(items As IEnumerable(Of Facture))
-            MyBase.New(items)
-        End Sub
-
-        Public Shared Function NewInstance(items As IEnumerable(Of Facture)) As FactureCollection
-            Return New FactureCollection(items)
-        End Function
 
         ''' <summary>Retirer une facture de la liste la supprime aussi de la base (vrai par défaut).</summary>
         Public Property DeleteOnListRemove As Boolean = True

@@ -61,6 +61,39 @@ Namespace GallaTor.Objets.Core
             Me(j) = item
         End Sub
 
+        ''' <summary>Applies what a dialog did to an object: added, replaced, or removed from the list.</summary>
+        Public Sub UpdateElement(element As T, action As ActionRealiseSurObjet)
+            Dim i = FindObjectIndexByGuid(element.ObjectId)
+            Select Case action
+                Case ActionRealiseSurObjet.Creation
+                    If i = -1 Then Add(element) Else Item(i) = element
+                Case ActionRealiseSurObjet.Suppression
+                    If i <> -1 Then RemoveAt(i)
+                Case ActionRealiseSurObjet.Rien, ActionRealiseSurObjet.Lecture
+                Case Else
+                    If i <> -1 Then Item(i) = element
+            End Select
+        End Sub
+
+        ''' <summary>Reads every object again from the database.</summary>
+        Public Sub ReloadAll()
+            For Each e In Me.ToList
+                e.Reload()
+            Next
+            ResetBindings()
+        End Sub
+
+        Private ReadOnly _Retires As New List(Of T)
+
+        ''' <summary>When set, an object removed from the list is marked deleted and deleted at the next save.</summary>
+        Public Property DeleteOnListRemove As Boolean
+
+        Protected Overrides Sub RemoveItem(index As Integer)
+            Dim e = Item(index)
+            If DeleteOnListRemove AndAlso e.DataState <> DataState.Deleted AndAlso e.DataState <> DataState.Added AndAlso e.Delete() Then _Retires.Add(e)
+            MyBase.RemoveItem(index)
+        End Sub
+
         Public ReadOnly Property ChangedItems As List(Of T)
             Get
                 Return Me.Where(Function(i) i.IsDirty).ToList
@@ -128,6 +161,9 @@ Namespace GallaTor.Objets.Core
         ''' <summary>Saves every changed entity, telling each write (DataSaved) or failure (DataSaveError); deleted ones leave the list.</summary>
         Public Overridable Function SaveToDatabase() As Boolean
             Dim ok = True
+            For Each e In _Retires.ToList
+                If e.SaveToDatabase() Then _Retires.Remove(e) Else ok = False
+            Next
             For Each e In ChangedItems
                 Dim action = If(e.DataState = DataState.Added, SaveAction.Add, If(e.DataState = DataState.Deleted, SaveAction.Delete, SaveAction.Update))
                 If e.SaveToDatabase() Then
