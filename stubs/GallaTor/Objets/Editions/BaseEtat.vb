@@ -31,8 +31,7 @@ Namespace GallaTor.Objets.Editions
         ''' <summary>The folder printed documents are written to.</summary>
         Public Shared ReadOnly Property DossierEditions As String
             Get
-                Dim dossier = ConfigurationManager.AppSettings("DossierEditions")
-                Return If(String.IsNullOrWhiteSpace(dossier), Path.Combine(Path.GetTempPath(), "Editions"), dossier)
+                Return Global.GallaTor.Objets.Editions.DossierEditions.Chemin
             End Get
         End Property
 
@@ -53,14 +52,7 @@ Namespace GallaTor.Objets.Editions
             html.Append(document.Contenu)
             html.AppendLine("</body></html>")
 
-            Directory.CreateDirectory(DossierEditions)
-            Dim nom = Me.GetType.Name & "_" & Date.Now.ToString("yyyyMMdd-HHmmss-fff", CultureInfo.InvariantCulture)
-            Dim fichier = Path.Combine(DossierEditions, nom & ".html")
-            Dim n = 1
-            While File.Exists(fichier)
-                n += 1
-                fichier = Path.Combine(DossierEditions, nom & "_" & n & ".html")
-            End While
+            Dim fichier = Global.GallaTor.Objets.Editions.DossierEditions.NouveauFichier(Me.GetType.Name, ".html")
             File.WriteAllText(fichier, html.ToString, New UTF8Encoding(False))
             Return fichier
         End Function
