@@ -11,7 +11,8 @@ Public Module Program
         {"ParamPrestation", Function(s) New Forms.Parametres.ParamPrestation(s)},
         {"ParamTarif", Function(s) New Forms.Parametres.ParamTarif(s)},
         {"CdeCoursGeneric", Function(s) New Forms.Commandes.CdeCoursGeneric(s)},
-        {"LotCommandes", Function(s) New Forms.Commandes.LotCommandes(s)}
+        {"LotCommandes", Function(s) New Forms.Commandes.LotCommandes(s)},
+        {"EditionMasseCotis", Function(s) New Forms.Editions.EditionMasseCotis(s)}
     }
 
     ''' <summary>Les services que les écrans demandent, pour l'utilisateur du réglage "User" (par défaut le login du système).</summary>
@@ -29,6 +30,7 @@ Public Module Program
         services.AddSingleton(New GestIpgRuntimeSettings(user))
         services.AddSingleton(Of Global.Lordaren.Facturation.FacturationUserSettings)()
         services.AddTransient(Of Global.Lordaren.Facturation.UIWorkers.IEditionFactureUIWorker, Global.Lordaren.Facturation.UIWorkers.EditionFactureUIWorker)()
+        services.AddKeyedTransient(Of Global.Lordaren.Core.UI.IEditionMasseUIWorker, Global.Lordaren.Facturation.UIWorkers.EditionMasseCotisationUIWorker)(Global.Lordaren.Core.UI.LordarenDomainEnum.Facturation)
         Return services.BuildServiceProvider()
     End Function
 

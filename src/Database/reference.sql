@@ -143,3 +143,18 @@ FROM dbo.IS_COMPTABILITE c CROSS JOIN (VALUES
     ('IDEN', 'Identification'),
     ('FORM', 'Formation')) AS a (Code, Libelle)
 ORDER BY c.IdComptabilite, a.Code;
+
+-- Editions de masse des cotisations : les modèles des documents de cotisation (numéros 401, 402, codés comme
+-- les autres modèles) et les types de cotisation de la campagne en cours, avec le type de document qui les édite
+INSERT INTO dbo.FAC_EDI_MODELE (CdEdition, CdOrganisme, TypeDocument, Libelle, ClassePublipostage, EstRelancable)
+SELECT o.Prefixe * 10000 + d.Numero, o.Org, d.Type, d.Libelle, 'Lordaren.Facturation.Editions.Publipostages.' || d.Classe, 0
+FROM (VALUES ('GDS67', 0), ('CARAE', 2), ('CAIAE', 4), ('EDE67', 5)) AS o (Org, Prefixe)
+CROSS JOIN (VALUES
+    (401, 'APPCOT', 'Appel de cotisation', 'PublipostageAppelCotisation'),
+    (402, 'ATTCOT', 'Attestation de cotisation', 'PublipostageAttestationCotisation')
+) AS d (Numero, Type, Libelle, Classe);
+
+INSERT INTO dbo.FAC_TYPE_COTISATION (CdOrganisme, CdCampagne, Espece, Libelle, CompatibleEdition, DepartementSelection) VALUES
+    ('CARAE', to_char(current_date, 'YY'), NULL, 'Cotisation Chambre d''agriculture', 'APPCOT', 1),
+    ('CARAE', to_char(current_date, 'YY'), NULL, 'Attestation de cotisation Chambre', 'ATTCOT', 0),
+    ('GDS67', to_char(current_date, 'YY'), 'BV', 'Cotisation GDS bovins', 'APPCOT', 0);

@@ -421,3 +421,54 @@ CREATE TABLE dbo.FAC_PAIEMENT (
     CdBordereau integer,
     EstIncident smallint NOT NULL DEFAULT 0
 );
+
+-- Editions de masse des cotisations : les types de cotisation d'une campagne (CompatibleEdition : le type de
+-- document de leurs modèles ; DepartementSelection : 0 aucun, 1 facultatif, 2 obligatoire) et leurs articles,
+-- les compléments de cotisation que des factures facturent (CdComplCotisation), les cotisations liées entre
+-- elles (un groupe par IdGroupe), et la vue des cotisations facturées
+CREATE TABLE dbo.FAC_TYPE_COTISATION (
+    IdTypeCotisation serial PRIMARY KEY,
+    CdOrganisme varchar(10) NOT NULL REFERENCES dbo.IS_ORGANISME,
+    CdCampagne varchar(2) NOT NULL,
+    Espece varchar(2),
+    Libelle varchar(150) NOT NULL,
+    CompatibleEdition varchar(10),
+    DepartementSelection smallint NOT NULL DEFAULT 0
+);
+
+CREATE TABLE dbo.FAC_TYPE_COTIS_ARTICLES (
+    IdTypeCotisationArticle serial PRIMARY KEY,
+    CdTypeCotisation integer NOT NULL REFERENCES dbo.FAC_TYPE_COTISATION ON DELETE CASCADE,
+    CdTarifArticle integer REFERENCES dbo.FAC_TARIF_ARTICLE,
+    Rang integer NOT NULL DEFAULT 0
+);
+
+CREATE TABLE dbo.FAC_COMPL_COTISATION (
+    IdComplCotisation serial PRIMARY KEY,
+    CdOrganisme varchar(10) NOT NULL REFERENCES dbo.IS_ORGANISME,
+    CdTypeCotisation integer REFERENCES dbo.FAC_TYPE_COTISATION,
+    Annee varchar(2) NOT NULL,
+    NumeroTiers varchar(8) NOT NULL,
+    SecteurCL varchar(20),
+    DtValeur date,
+    DtCreation timestamp NOT NULL,
+    Commentaire varchar(500),
+    CdComplCotisTrfAtm integer,
+    CdTransfertDetteAtm integer,
+    AvecCvoBovins smallint NOT NULL DEFAULT 0,
+    AvecForfaitCvoBovins smallint NOT NULL DEFAULT 0,
+    AvecCvoOvinsCaprins smallint NOT NULL DEFAULT 0,
+    AvecCvoOvins smallint NOT NULL DEFAULT 0,
+    AvecCvoCaprins smallint NOT NULL DEFAULT 0
+);
+
+CREATE TABLE dbo.FAC_LIAISON_COTISATION (
+    IdLiaison serial PRIMARY KEY,
+    IdGroupe integer NOT NULL,
+    CdCotisation integer NOT NULL REFERENCES dbo.FAC_COMPL_COTISATION ON DELETE CASCADE
+);
+
+CREATE VIEW dbo.V_FAC_FACTURE_COTISATION AS
+SELECT f.*, c.IdComplCotisation, c.CdTypeCotisation, c.CdComplCotisTrfAtm, c.CdTransfertDetteAtm
+FROM dbo.FAC_FACTURE f
+INNER JOIN dbo.FAC_COMPL_COTISATION c ON f.CdComplCotisation = c.IdComplCotisation;

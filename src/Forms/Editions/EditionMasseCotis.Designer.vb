@@ -49,6 +49,7 @@ Partial NotInheritable Class EditionMasseCotis
         GrpboxSelection.Size = New Size(850, 80)
         GrpboxSelection.StateCommon.Border.DrawBorders = CType((((PaletteDrawBorders.Top Or PaletteDrawBorders.Bottom) Or PaletteDrawBorders.Left) Or PaletteDrawBorders.Right), PaletteDrawBorders)
         GrpboxSelection.StateCommon.Border.Rounding = 7F
+        GrpboxSelection.Panel.Controls.AddRange(New Control() {radTous, radTousPrelOK, radPrelevement_TitreRealise, radFacture, radPrelevement_TitreNonRealise, radPrelevement_TitreNonTeste, cmbTypeCotisation})
         ' 
         ' radFacture
         ' 

@@ -1,7 +1,8 @@
 ' Stand-in for the maker's Lordaren.Winforms.KryptonToolkit.Forms.Editions.BaseEditionMasse: the base of
 ' the bulk-edition screens — the search criteria (organisme, year, département, herd categories,
 ' maximum count), the document models, the rows found and their printing — over the domain's
-' IEditionMasseUIWorker. The screen that inherits it searches (OnRechercherClick) and filters the models.
+' IEditionMasseUIWorker. The screen that inherits it searches (OnRechercherClick) and filters the models;
+' its own criteria go in GrpboxSelection, under the common ones.
 Imports System.ComponentModel
 Imports GallaTor.Objets.Editions
 Imports GallaTor.UI.Core
@@ -17,7 +18,9 @@ Namespace Lordaren.Winforms.KryptonToolkit.Forms.Editions
     Public Class BaseEditionMasse
         Inherits GallaTor.Winforms.KryptonToolkit.Forms.BaseForm
 
-        Protected Friend ReadOnly GrpboxSelection As New KryptonGroup With {.Dock = DockStyle.Top, .Height = 140}
+        Private ReadOnly _Criteres As New KryptonGroup With {.Dock = DockStyle.Top, .Height = 108}
+        ''' <summary>The screen's own criteria (empty here).</summary>
+        Protected Friend ReadOnly GrpboxSelection As New KryptonGroup With {.Dock = DockStyle.Top, .Height = 80}
         Protected Friend ReadOnly GrpboxListe As New KryptonGroup With {.Dock = DockStyle.Fill}
 
         Private WithEvents _Organisme As New OrganismeSelector With {.Location = New Point(8, 8), .Width = 300}
@@ -45,7 +48,7 @@ Namespace Lordaren.Winforms.KryptonToolkit.Forms.Editions
             MyBase.New(services)
             _Rechercher.Values.Text = "Rechercher"
             _Imprimer.Values.Text = "Imprimer"
-            GrpboxSelection.Panel.Controls.AddRange(New Control() {_Organisme, _Annee, _Departement, _Hcp, _Cpl, _Cpv, _Cplv, _NombreMax, _Modele, _Rechercher})
+            _Criteres.Panel.Controls.AddRange(New Control() {_Organisme, _Annee, _Departement, _Hcp, _Cpl, _Cpv, _Cplv, _NombreMax, _Modele, _Rechercher})
             _Grille.Columns.Add(New DataGridViewCheckBoxColumn With {.DataPropertyName = NameOf(ITiersInformation.Selected), .HeaderText = "", .Width = 30})
             _Grille.Columns.Add(New DataGridViewTextBoxColumn With {.DataPropertyName = NameOf(ITiersInformation.IdentifiantTiers), .HeaderText = "N° tiers", .ReadOnly = True})
             _Grille.Columns.Add(New DataGridViewTextBoxColumn With {.DataPropertyName = NameOf(ITiersInformation.DenominationTiers), .HeaderText = "Tiers", .ReadOnly = True, .AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill})
@@ -53,6 +56,7 @@ Namespace Lordaren.Winforms.KryptonToolkit.Forms.Editions
             GrpboxListe.Panel.Controls.AddRange(New Control() {_Grille, _MultiSel, _Imprimer})
             Controls.Add(GrpboxListe)
             Controls.Add(GrpboxSelection)
+            Controls.Add(_Criteres)
             If Not IsDesignerHosted Then _Annee.FillAnnees(2000, Date.Today.Year + 1)
         End Sub
 
