@@ -72,7 +72,9 @@ Public Class EditionMasseCotisTests
         Assert.Equal({"Appel de cotisation"}, modeles)
         Ui.Find(Of RadioButton)(_Form, "radTousPrelOK").Checked = True
         Cliquer("Rechercher")
-        Assert.Equal({"67 000 001", "67 000 002"}, Lignes.Cast(Of VisuFactureCotisation).Select(Function(l) l.IdentifiantTiers))
+        Dim grille = Ui.Part(Of DataGridView)(_Form, "Grille")
+        Assert.Equal({"67 000 001", "67 000 002"}, grille.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(1).Value)))
+        Assert.Equal("EARL DU MOULIN", grille.Rows(0).Cells(2).Value)
 
         Dim avant = Date.Now.AddSeconds(-1)
         Cliquer("Imprimer")

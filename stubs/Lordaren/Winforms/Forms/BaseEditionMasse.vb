@@ -34,7 +34,7 @@ Namespace Lordaren.Winforms.KryptonToolkit.Forms.Editions
         Private WithEvents _Modele As New LabeledComboBox With {.Location = New Point(8, 72), .Width = 460, .Titre = "Modèle"}
         Private WithEvents _Rechercher As New KryptonButton With {.Location = New Point(480, 70), .Width = 120}
         Private ReadOnly _Elements As New BindingSource
-        Private ReadOnly _Grille As New GallaTor.Winforms.KryptonToolkit.Controls.DataGridView With {.Dock = DockStyle.Fill, .AutoGenerateColumns = False}
+        Private ReadOnly _Grille As New GallaTor.Winforms.KryptonToolkit.Controls.DataGridView With {.Dock = DockStyle.Fill, .AutoGenerateColumns = False, .AllowUserToAddRows = False}
         Private WithEvents _MultiSel As New MultiSelect With {.Dock = DockStyle.Bottom}
         Private WithEvents _Imprimer As New KryptonButton With {.Dock = DockStyle.Bottom}
         Private _UIWorker As IEditionMasseUIWorker
@@ -52,11 +52,15 @@ Namespace Lordaren.Winforms.KryptonToolkit.Forms.Editions
             _Grille.Columns.Add(New DataGridViewCheckBoxColumn With {.DataPropertyName = NameOf(ITiersInformation.Selected), .HeaderText = "", .Width = 30})
             _Grille.Columns.Add(New DataGridViewTextBoxColumn With {.DataPropertyName = NameOf(ITiersInformation.IdentifiantTiers), .HeaderText = "N° tiers", .ReadOnly = True})
             _Grille.Columns.Add(New DataGridViewTextBoxColumn With {.DataPropertyName = NameOf(ITiersInformation.DenominationTiers), .HeaderText = "Tiers", .ReadOnly = True, .AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill})
+            ' Typed before the grid binds, so its columns find their properties (Mono binds them once).
+            _Elements.DataSource = GetType(ITiersInformation)
             _Grille.DataSource = _Elements
             GrpboxListe.Panel.Controls.AddRange(New Control() {_Grille, _MultiSel, _Imprimer})
             Controls.Add(GrpboxListe)
             Controls.Add(GrpboxSelection)
             Controls.Add(_Criteres)
+            ' Docked last, the list fills what the criteria, the banner and the status strip leave.
+            GrpboxListe.BringToFront()
             If Not IsDesignerHosted Then _Annee.FillAnnees(2000, Date.Today.Year + 1)
         End Sub
 
@@ -170,7 +174,10 @@ Namespace Lordaren.Winforms.KryptonToolkit.Forms.Editions
                 Return _Elements.DataSource
             End Get
             Set(value As Object)
-                _Elements.DataSource = If(value Is Nothing, Nothing, CObj(New BindingList(Of ITiersInformation)(DirectCast(value, IEnumerable).Cast(Of ITiersInformation).ToList)))
+                _Elements.DataSource = If(value Is Nothing, GetType(ITiersInformation), CObj(New BindingList(Of ITiersInformation)(DirectCast(value, IEnumerable).Cast(Of ITiersInformation).ToList)))
+                ' Mono finds a column's property by its place among the rows' properties: bound again for these rows' class.
+                _Grille.DataSource = Nothing
+                _Grille.DataSource = _Elements
                 _MultiSel.LinkedElementsCount = _Elements.Count
             End Set
         End Property
