@@ -422,10 +422,41 @@ CREATE TABLE dbo.FAC_PAIEMENT (
     EstIncident smallint NOT NULL DEFAULT 0
 );
 
+-- Compte tiers : les compléments de cotisation que des factures facturent (CdComplCotisation), les
+-- diminutions de recette portées sur les titres des factures
+CREATE TABLE dbo.FAC_COMPL_COTISATION (
+    IdComplCotisation serial PRIMARY KEY,
+    CdOrganisme varchar(10) NOT NULL REFERENCES dbo.IS_ORGANISME,
+    CdTypeCotisation integer,
+    Annee varchar(2) NOT NULL,
+    NumeroTiers varchar(8) NOT NULL,
+    SecteurCL varchar(20),
+    DtValeur date,
+    DtCreation timestamp NOT NULL,
+    Commentaire varchar(500),
+    CdComplCotisTrfAtm integer,
+    CdTransfertDetteAtm integer,
+    AvecCvoBovins smallint NOT NULL DEFAULT 0,
+    AvecForfaitCvoBovins smallint NOT NULL DEFAULT 0,
+    AvecCvoOvinsCaprins smallint NOT NULL DEFAULT 0,
+    AvecCvoOvins smallint NOT NULL DEFAULT 0,
+    AvecCvoCaprins smallint NOT NULL DEFAULT 0
+);
+
+CREATE TABLE dbo.FAC_DIMINUTION (
+    IdDiminution serial PRIMARY KEY,
+    CdFacture integer NOT NULL REFERENCES dbo.FAC_FACTURE ON DELETE CASCADE,
+    TotalHT numeric(12,2) NOT NULL DEFAULT 0,
+    TotalTva numeric(12,2) NOT NULL DEFAULT 0,
+    TotalTTC numeric(12,2) NOT NULL DEFAULT 0,
+    NombreUbe numeric(10,2) NOT NULL DEFAULT 0,
+    EspeceCVO varchar(2),
+    Commentaire varchar(250)
+);
+
 -- Editions de masse des cotisations : les types de cotisation d'une campagne (CompatibleEdition : le type de
 -- document de leurs modèles ; DepartementSelection : 0 aucun, 1 facultatif, 2 obligatoire) et leurs articles,
--- les compléments de cotisation que des factures facturent (CdComplCotisation), les cotisations liées entre
--- elles (un groupe par IdGroupe), et la vue des cotisations facturées
+-- les cotisations liées entre elles (un groupe par IdGroupe), et la vue des cotisations facturées
 CREATE TABLE dbo.FAC_TYPE_COTISATION (
     IdTypeCotisation serial PRIMARY KEY,
     CdOrganisme varchar(10) NOT NULL REFERENCES dbo.IS_ORGANISME,
@@ -441,25 +472,6 @@ CREATE TABLE dbo.FAC_TYPE_COTIS_ARTICLES (
     CdTypeCotisation integer NOT NULL REFERENCES dbo.FAC_TYPE_COTISATION ON DELETE CASCADE,
     CdTarifArticle integer REFERENCES dbo.FAC_TARIF_ARTICLE,
     Rang integer NOT NULL DEFAULT 0
-);
-
-CREATE TABLE dbo.FAC_COMPL_COTISATION (
-    IdComplCotisation serial PRIMARY KEY,
-    CdOrganisme varchar(10) NOT NULL REFERENCES dbo.IS_ORGANISME,
-    CdTypeCotisation integer REFERENCES dbo.FAC_TYPE_COTISATION,
-    Annee varchar(2) NOT NULL,
-    NumeroTiers varchar(8) NOT NULL,
-    SecteurCL varchar(20),
-    DtValeur date,
-    DtCreation timestamp NOT NULL,
-    Commentaire varchar(500),
-    CdComplCotisTrfAtm integer,
-    CdTransfertDetteAtm integer,
-    AvecCvoBovins smallint NOT NULL DEFAULT 0,
-    AvecForfaitCvoBovins smallint NOT NULL DEFAULT 0,
-    AvecCvoOvinsCaprins smallint NOT NULL DEFAULT 0,
-    AvecCvoOvins smallint NOT NULL DEFAULT 0,
-    AvecCvoCaprins smallint NOT NULL DEFAULT 0
 );
 
 CREATE TABLE dbo.FAC_LIAISON_COTISATION (
