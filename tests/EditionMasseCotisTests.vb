@@ -141,3 +141,32 @@ Public Class EditionMasseCotisTests
     End Sub
 
 End Class
+
+''' <summary>The grouped unpaid list: the unpaid invoices of several tiers, one section each.</summary>
+Public Class ListeFactureImpayeGroupeTests
+
+    Private Shared Function Facture(org As String, numTiers As String, nom As String, codePostal As String, reste As Decimal, Optional annulee As Boolean = False) As Facture
+        Return New Facture With {.CodeOrganisme = org, .NumTiers = numTiers, .Destinataire1 = nom, .CodePostal = codePostal, .TotalTtc = 100, .TotalPaye = 100 - reste,
+                                 .RestePayer = reste, .DateMiseFacturation = New Date(2026, 3, 1), .Annule = annulee}
+    End Function
+
+    <Fact>
+    Public Sub EachTiersHasItsSectionOfUnpaidInvoicesOfTheChosenOrganismesWithItsDepartement()
+        Db.Reset()
+        Dim suivi As New SuiviImpayeCollection From {
+            Facture("CARAE", "68000002", "GAEC DES PRES", "68000", 40),
+            Facture("CARAE", "67000001", "EARL DU MOULIN", "67200", 30),
+            Facture("CARAE", "67000001", "EARL DU MOULIN", "67200", 20),
+            Facture("GDS67", "67000001", "EARL DU MOULIN", "67200", 50),
+            Facture("CARAE", "67000003", "PAYE", "67100", 0),
+            Facture("CARAE", "67000004", "ANNULEE", "67100", 10, annulee:=True)}
+        Dim organismes As New OrganismeCollection From {Organisme.GetOrganisme("CARAE")}
+
+        Dim texte = File.ReadAllText(New Lordaren.Facturation.Editions.Etats.ListeFactureImpayeTiers(suivi, organismes, Lordaren.Facturation.Editions.Etats.ModeleListeFactureImpaye.ImpayeStandard, "", 1, True).Imprimer())
+
+        Dim sections = Text.RegularExpressions.Regex.Matches(texte, "<h2>(.*?)</h2>").Cast(Of Text.RegularExpressions.Match).Select(Function(m) Net.WebUtility.HtmlDecode(m.Groups(1).Value))
+        Assert.Equal({"67 000 001 - EARL DU MOULIN (département 67)", "68 000 002 - GAEC DES PRES (département 68)"}, sections)
+        Assert.Contains("Total des impayés : " & 90D.ToString("C2") & " (3 facture(s), 2 tiers)", Net.WebUtility.HtmlDecode(texte))
+    End Sub
+
+End Class

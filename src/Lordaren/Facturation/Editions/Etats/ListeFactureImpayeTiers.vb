@@ -21,7 +21,7 @@ Namespace Global.Lordaren.Facturation.Editions.Etats
     ''' une section par organisme, chaque facture avec ses dates et ses montants, le total de l'organisme puis
     ''' le total général quand les totaux sont demandés.
     ''' </summary>
-    Public Class ListeFactureImpayeTiers
+    Partial Public Class ListeFactureImpayeTiers
         Inherits BaseEtat
 
         Private ReadOnly _Factures As FactureCollection
@@ -49,13 +49,13 @@ Namespace Global.Lordaren.Facturation.Editions.Etats
         End Property
 
         Protected Overrides Sub Composer(document As EtatDocument)
+            If _Suivi IsNot Nothing Then ComposerGroupe(document) : Return
             If _Tiers IsNot Nothing Then document.Paragraphe(_Tiers.AdresseCompleteAvecPaysTelFaxFormatted.Replace(Environment.NewLine, " - "))
             If _Mode = ModeleListeFactureImpaye.ImpayeStandardFlagPasseports Then
                 document.Paragraphe("Cheptel flagué : les passeports des animaux ne seront délivrés qu'après le règlement des factures ci-dessous.")
             End If
 
-            Dim impayees = _Factures.Where(Function(f) f.EstImpayee AndAlso
-                                               (_Organismes Is Nothing OrElse _Organismes.Any(Function(o) o IsNot Nothing AndAlso o.IdOrganisme = f.CodeOrganisme))).ToList
+            Dim impayees = Retenues(_Factures)
             If impayees.Count = 0 Then
                 document.Paragraphe("Aucune facture impayée.")
                 Return
