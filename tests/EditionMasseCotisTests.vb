@@ -65,8 +65,11 @@ Public Class EditionMasseCotisTests
         Dim f2 = Cotisation("Cotisation Chambre d'agriculture", "67000002", "GAEC DES PRES", "P", titre:=12)
         Cotisation("Cotisation Chambre d'agriculture", "67000003", "SCEA SANS TITRE", "P")
         Cotisation("Attestation de cotisation Chambre", "67000004", "AUTRE TYPE", "F")
+        Db.Execute("INSERT INTO dbo.FAC_TYPE_COTISATION (CdOrganisme, CdCampagne, Libelle, CompatibleEdition) VALUES ('CARAE', '00', 'Campagne passée', 'APPCOT')")
         Ouvrir()
 
+        Dim types = Ui.Find(Of LabeledComboBox)(_Form, "cmbTypeCotisation").Controls.OfType(Of ComboBox).Single.Items.Cast(Of ComboItem).Select(Function(i) i.Text)
+        Assert.Equal({"Attestation de cotisation Chambre", "Cotisation Chambre d'agriculture"}, types)
         ChoisirType("Cotisation Chambre d'agriculture")
         Dim modeles = Ui.Part(Of LabeledComboBox)(_Form, "_Modele").Controls.OfType(Of ComboBox).Single.Items.Cast(Of ComboItem).Select(Function(i) i.Text)
         Assert.Equal({"Appel de cotisation"}, modeles)
