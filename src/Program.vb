@@ -22,7 +22,8 @@ Public Module Program
         {"FactTiers", Function(s) New Forms.CompteTiers.FactTiers(s, s.GetRequiredService(Of Forms.CompteTiers.BaseMajFormLoader))},
         {"RechNumCompta", Function(s) New Forms.Compta.RechNumCompta(s)},
         {"FactCompTiers", AddressOf NewFactCompTiers},
-        {"GestLotsPaiements", Function(s) New Forms.Compta.GestLotsPaiements(s)}
+        {"GestLotsPaiements", Function(s) New Forms.Compta.GestLotsPaiements(s)},
+        {"EditionMasseCotis", Function(s) New Forms.Editions.EditionMasseCotis(s)}
     }
 
     ''' <summary>Les services que les écrans demandent, pour l'utilisateur du réglage "User" (par défaut le login du système).</summary>
@@ -42,6 +43,7 @@ Public Module Program
         services.AddTransient(Of Global.Lordaren.Facturation.UIWorkers.IAdhesionPrelevementAutomatiqueUIWorker, Global.Lordaren.Facturation.UIWorkers.AdhesionPrelevementAutomatiqueUIWorker)()
         services.AddTransient(Of Global.Lordaren.Facturation.UIWorkers.IEditionFactureUIWorker, Global.Lordaren.Facturation.UIWorkers.EditionFactureUIWorker)()
         services.AddSingleton(Of Forms.CompteTiers.BaseMajFormLoader)(Function(p) New Forms.CompteTiers.MajFormLoader(p))
+        services.AddKeyedTransient(Of Global.Lordaren.Core.UI.IEditionMasseUIWorker, Global.Lordaren.Facturation.UIWorkers.EditionMasseCotisationUIWorker)(Global.Lordaren.Core.UI.LordarenDomainEnum.Facturation)
         Return services.BuildServiceProvider()
     End Function
 

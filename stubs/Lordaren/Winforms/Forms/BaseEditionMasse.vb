@@ -1,7 +1,8 @@
 ' Stand-in for the maker's Lordaren.Winforms.KryptonToolkit.Forms.Editions.BaseEditionMasse: the base of
 ' the bulk-edition screens — the search criteria (organisme, year, département, herd categories,
 ' maximum count), the document models, the rows found and their printing — over the domain's
-' IEditionMasseUIWorker. The screen that inherits it searches (OnRechercherClick) and filters the models.
+' IEditionMasseUIWorker. The screen that inherits it searches (OnRechercherClick) and filters the models;
+' its own criteria go in GrpboxSelection, under the common ones.
 Imports System.ComponentModel
 Imports GallaTor.Objets.Editions
 Imports GallaTor.UI.Core
@@ -17,7 +18,9 @@ Namespace Lordaren.Winforms.KryptonToolkit.Forms.Editions
     Public Class BaseEditionMasse
         Inherits GallaTor.Winforms.KryptonToolkit.Forms.BaseForm
 
-        Protected Friend ReadOnly GrpboxSelection As New KryptonGroup With {.Dock = DockStyle.Top, .Height = 140}
+        Private ReadOnly _Criteres As New KryptonGroup With {.Dock = DockStyle.Top, .Height = 108}
+        ''' <summary>The screen's own criteria (empty here).</summary>
+        Protected Friend ReadOnly GrpboxSelection As New KryptonGroup With {.Dock = DockStyle.Top, .Height = 80}
         Protected Friend ReadOnly GrpboxListe As New KryptonGroup With {.Dock = DockStyle.Fill}
 
         Private WithEvents _Organisme As New OrganismeSelector With {.Location = New Point(8, 8), .Width = 300}
@@ -31,7 +34,7 @@ Namespace Lordaren.Winforms.KryptonToolkit.Forms.Editions
         Private WithEvents _Modele As New LabeledComboBox With {.Location = New Point(8, 72), .Width = 460, .Titre = "Modèle"}
         Private WithEvents _Rechercher As New KryptonButton With {.Location = New Point(480, 70), .Width = 120}
         Private ReadOnly _Elements As New BindingSource
-        Private ReadOnly _Grille As New GallaTor.Winforms.KryptonToolkit.Controls.DataGridView With {.Dock = DockStyle.Fill, .AutoGenerateColumns = False}
+        Private ReadOnly _Grille As New GallaTor.Winforms.KryptonToolkit.Controls.DataGridView With {.Dock = DockStyle.Fill, .AutoGenerateColumns = False, .AllowUserToAddRows = False}
         Private WithEvents _MultiSel As New MultiSelect With {.Dock = DockStyle.Bottom}
         Private WithEvents _Imprimer As New KryptonButton With {.Dock = DockStyle.Bottom}
         Private _UIWorker As IEditionMasseUIWorker
@@ -45,14 +48,19 @@ Namespace Lordaren.Winforms.KryptonToolkit.Forms.Editions
             MyBase.New(services)
             _Rechercher.Values.Text = "Rechercher"
             _Imprimer.Values.Text = "Imprimer"
-            GrpboxSelection.Panel.Controls.AddRange(New Control() {_Organisme, _Annee, _Departement, _Hcp, _Cpl, _Cpv, _Cplv, _NombreMax, _Modele, _Rechercher})
+            _Criteres.Panel.Controls.AddRange(New Control() {_Organisme, _Annee, _Departement, _Hcp, _Cpl, _Cpv, _Cplv, _NombreMax, _Modele, _Rechercher})
             _Grille.Columns.Add(New DataGridViewCheckBoxColumn With {.DataPropertyName = NameOf(ITiersInformation.Selected), .HeaderText = "", .Width = 30})
             _Grille.Columns.Add(New DataGridViewTextBoxColumn With {.DataPropertyName = NameOf(ITiersInformation.IdentifiantTiers), .HeaderText = "N° tiers", .ReadOnly = True})
             _Grille.Columns.Add(New DataGridViewTextBoxColumn With {.DataPropertyName = NameOf(ITiersInformation.DenominationTiers), .HeaderText = "Tiers", .ReadOnly = True, .AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill})
+            ' Typed before the grid binds, so its columns find their properties (Mono binds them once).
+            _Elements.DataSource = GetType(ITiersInformation)
             _Grille.DataSource = _Elements
             GrpboxListe.Panel.Controls.AddRange(New Control() {_Grille, _MultiSel, _Imprimer})
             Controls.Add(GrpboxListe)
             Controls.Add(GrpboxSelection)
+            Controls.Add(_Criteres)
+            ' Docked last, the list fills what the criteria, the banner and the status strip leave.
+            GrpboxListe.BringToFront()
             If Not IsDesignerHosted Then _Annee.FillAnnees(2000, Date.Today.Year + 1)
         End Sub
 
@@ -166,7 +174,10 @@ Namespace Lordaren.Winforms.KryptonToolkit.Forms.Editions
                 Return _Elements.DataSource
             End Get
             Set(value As Object)
-                _Elements.DataSource = If(value Is Nothing, Nothing, CObj(New BindingList(Of ITiersInformation)(DirectCast(value, IEnumerable).Cast(Of ITiersInformation).ToList)))
+                _Elements.DataSource = If(value Is Nothing, GetType(ITiersInformation), CObj(New BindingList(Of ITiersInformation)(DirectCast(value, IEnumerable).Cast(Of ITiersInformation).ToList)))
+                ' Mono finds a column's property by its place among the rows' properties: bound again for these rows' class.
+                _Grille.DataSource = Nothing
+                _Grille.DataSource = _Elements
                 _MultiSel.LinkedElementsCount = _Elements.Count
             End Set
         End Property
