@@ -11,7 +11,14 @@ Public Module Program
         {"ParamPrestation", Function(s) New Forms.Parametres.ParamPrestation(s)},
         {"ParamTarif", Function(s) New Forms.Parametres.ParamTarif(s)},
         {"CdeCoursGeneric", Function(s) New Forms.Commandes.CdeCoursGeneric(s)},
-        {"LotCommandes", Function(s) New Forms.Commandes.LotCommandes(s)}
+        {"LotCommandes", Function(s) New Forms.Commandes.LotCommandes(s)},
+        {"CommandesMasse", Function(s) New Forms.Commandes.CommandesMasse(s)},
+        {"ExtractCommandes", Function(s)
+                                 ' The shell handed the screen the extraction of the milk-recording prestation.
+                                 Dim f As New Forms.Commandes.ExtractCommandes(s)
+                                 f.Init(Global.Lordaren.Facturation.Process.Extractions.CommandeExtractor.ControleLaitier(s.GetRequiredService(Of GestIpgRuntimeSettings)().User))
+                                 Return f
+                             End Function}
     }
 
     ''' <summary>Les services que les écrans demandent, pour l'utilisateur du réglage "User" (par défaut le login du système).</summary>

@@ -391,7 +391,7 @@ Public NotInheritable Class CommandesMasse
         If txtDateValeur.Value <> Nothing Then
             ' The year always follows the value date. It is not chosen separately while the date
             ' is set.
-            ctlAnnee.Annee = New Annee(txtDateValeur.Value)
+            ctlAnnee.Annee = New GallaTor.Objets.References.Annee(txtDateValeur.Value).ToRenewedAnnee()
         End If
     End Sub
 #End Region

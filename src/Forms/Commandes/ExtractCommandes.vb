@@ -217,7 +217,7 @@ Public NotInheritable Class ExtractCommandes
 
             'REM :   --- Infos sur le processus ---
             Me.StatusSetInfo(FormIcons.Information,
-                            "Nb prestations totales : {0}  -  Nb prestations s�lect. : {1}",
+                            "Nb prestations totales : {0}  -  Nb prestations sélect. : {1}",
                             Me._PrsExtract.NombreTotal,
                             Me._PrsExtract.NombreSelectionne)
 
@@ -229,7 +229,7 @@ Public NotInheritable Class ExtractCommandes
 
             'REM :   --- Infos sur le processus ---
             Me.StatusSetInfo(FormIcons.Information,
-                            "Nb prestations totales : {0}  -  Nb prestations s�lect. : {1}",
+                            "Nb prestations totales : {0}  -  Nb prestations sélect. : {1}",
                             0, 0)
 
             'REM :   --- Bouton de création de prestations ---
@@ -245,13 +245,13 @@ Public NotInheritable Class ExtractCommandes
     Protected Overrides Sub BeginExecQueryAction(e As BeginExecQueryEventArgs)
         MyBase.BeginExecQueryAction(e)
 
-        Me.StatusSetInfo(FormIcons.Loupe, "Recherche des prestations � faire ...")
+        Me.StatusSetInfo(FormIcons.Loupe, "Recherche des prestations à faire ...")
     End Sub
 
     Protected Overrides Sub BeginLoadDataAction(e As BeginLoadDataEventArgs)
         MyBase.BeginLoadDataAction(e)
 
-        Me.StatusSetInfo(FormIcons.Import, "Chargement des prestations � faire ...")
+        Me.StatusSetInfo(FormIcons.Import, "Chargement des prestations à faire ...")
     End Sub
 
     Private Sub dBindData_CurrentChanged(sender As Object, e As EventArgs) Handles dBindData.CurrentChanged
@@ -293,7 +293,7 @@ Public NotInheritable Class ExtractCommandes
         Me.ResetGrid()
     End Sub
 
-    Private Sub ctlPeriode_PeriodeChanged(sender As Object, e As EventArgs)
+    Private Sub ctlPeriode_PeriodeChanged(sender As Object, e As EventArgs) Handles ctlPeriode.PeriodeChanged
         Me.ResetGrid()
     End Sub
 End Class

@@ -27,7 +27,7 @@ Namespace Global.Lordaren.Facturation.Objets
         Private _DetailPaiement As String
         Private _BonCommandeUid As String
         Private _DateValeur As DateOnly
-        Private _DateRealisationPrestation As DateOnly
+        Private _DateRealisationPrestation As Date
         Private _TypeTiers As Integer?
         Private _NumTiers As String
         Private _NumDetenteur As String
@@ -126,11 +126,11 @@ Namespace Global.Lordaren.Facturation.Objets
         End Property
 
         <Column("DtRealisationPrestation")>
-        Public Property DateRealisationPrestation As DateOnly
+        Public Property DateRealisationPrestation As Date
             Get
                 Return _DateRealisationPrestation
             End Get
-            Set(value As DateOnly)
+            Set(value As Date)
                 SetValue(_DateRealisationPrestation, value)
             End Set
         End Property

@@ -171,7 +171,7 @@ Namespace Global.Lordaren.Facturation.Objets
     End Class
 
     ''' <summary>Une liste de prestations.</summary>
-    Public Class PrestationCollection
+    Partial Public Class PrestationCollection
         Inherits BaseEntityCollection(Of Prestation)
 
         ''' <summary>Les prestations d'une catégorie.</summary>

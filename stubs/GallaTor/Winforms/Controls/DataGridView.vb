@@ -57,12 +57,14 @@ Namespace GallaTor.Winforms.KryptonToolkit.Controls
             If _Source IsNot Nothing Then
                 RemoveHandler _Source.PositionChanged, AddressOf Source_PositionChanged
                 RemoveHandler _Source.CurrentChanged, AddressOf Source_CurrentChanged
+                RemoveHandler _Source.ListChanged, AddressOf Source_ListChanged
             End If
             _Source = TryCast(DataSource, BindingSource)
             If _Source IsNot Nothing Then
                 _SourceHadCurrent = _Source.Position <> -1
                 AddHandler _Source.PositionChanged, AddressOf Source_PositionChanged
                 AddHandler _Source.CurrentChanged, AddressOf Source_CurrentChanged
+                AddHandler _Source.ListChanged, AddressOf Source_ListChanged
             End If
         End Sub
 
@@ -73,6 +75,36 @@ Namespace GallaTor.Winforms.KryptonToolkit.Controls
         ''' <summary>The bound list emptied: Mono tells only the position, .NET tells the current item too; it is told here.</summary>
         Private Sub Source_PositionChanged(sender As Object, e As EventArgs)
             If _Source.Position = -1 AndAlso _SourceHadCurrent AndAlso RaiseCurrentChanged IsNot Nothing Then RaiseCurrentChanged.Invoke(_Source, {EventArgs.Empty})
+        End Sub
+
+        ''' <summary>
+        ''' A click that toggles a check box cell: .NET marks the current cell dirty and raises CurrentCellDirtyStateChanged
+        ''' (where screens commit the check at once); Mono never does (its NotifyCurrentCellDirty only redraws). It is raised here.
+        ''' </summary>
+        Protected Overrides Sub OnCellContentClick(e As DataGridViewCellEventArgs)
+            MyBase.OnCellContentClick(e)
+            Dim cell = TryCast(CurrentCell, DataGridViewCheckBoxCell)
+            If cell IsNot Nothing AndAlso cell.EditingCellValueChanged Then OnCurrentCellDirtyStateChanged(EventArgs.Empty)
+        End Sub
+
+        Private _Rebinding As Boolean
+
+        ''' <summary>
+        ''' A BindingSource given a list of another type (after none): .NET maps the columns to the new list's properties,
+        ''' Mono leaves the columns it could not map before unbound, their cells empty. The grid is bound again to map them.
+        ''' </summary>
+        Private Sub Source_ListChanged(sender As Object, e As ListChangedEventArgs)
+            If e.ListChangedType <> ListChangedType.Reset OrElse _Rebinding OrElse _Source Is Nothing Then Return
+            Dim props = _Source.GetItemProperties(Nothing)
+            If Not Columns.Cast(Of DataGridViewColumn).Any(Function(c) Not c.IsDataBound AndAlso Not String.IsNullOrEmpty(c.DataPropertyName) AndAlso props.Find(c.DataPropertyName, True) IsNot Nothing) Then Return
+            _Rebinding = True
+            Try
+                Dim source = DataSource
+                DataSource = Nothing
+                DataSource = source
+            Finally
+                _Rebinding = False
+            End Try
         End Sub
 
         Private Shared ReadOnly ListPosition As Reflection.FieldInfo = GetType(CurrencyManager).GetField("listposition", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
