@@ -6,7 +6,7 @@ Namespace Global.Lordaren.Facturation.Objets
 
     ''' <summary>Une ligne d'une commande : un tarif d'article, une quantité, une remise et des observations.</summary>
     <Table("dbo.FAC_CDE_ARTICLE", "IdCdeArticle")>
-    Public Class CdeArticle
+    Partial Public Class CdeArticle
         Inherits BaseEntity
 
         Private _IdCdeArticle As Integer
