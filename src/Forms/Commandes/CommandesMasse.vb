@@ -102,7 +102,7 @@ Public NotInheritable Class CommandesMasse
             ' one further down.
             Dim tiersLus As ImportTiersCollection = ImportTiersCollection.Load(ctlOpenFile.Fichier.FullName, txtNomFeuille.Text, Core.Entities.TypeTiersEnum.Expediteur, AddressOf HandleBaseFormEvents)
             If tiersLus Is Nothing Then
-                UserMessage.MessageCritical("Importation d'une liste de tiers", "L'importation n'a pas pu être réalisée suite à une erreur." & vbNewLine & "RAPPEL : Le fichier Excel doit contenir la liste des tiers dans la première colonne à partir de la première ligne.")
+                UserMessage.MessageCritical("Importation d'une liste de tiers", "L'importation n'a pas pu être réalisée suite à une erreur." & vbNewLine & "RAPPEL : Le fichier Excel doit contenir la liste des tiers dans la première colonne, sous le titre « id » de la première ligne.")
             Else
                 CursorSetHourglass()
                 ' Stops the status bar and button refresh on every AddTiers during a bulk import.
