@@ -151,7 +151,7 @@ Namespace Global.Lordaren.Facturation.Process.Extractions
 
 #Region "Recherche"
 
-        Public Sub Rechercher(annee As Annee, periode As String, departement As Departement, maximum As Integer,
+        Public Sub Rechercher(annee As Annee, periode As String, choix As Departement, maximum As Integer,
                               hcp As Boolean, cpl As Boolean, cpv As Boolean, cplv As Boolean) Implements ICommandeExtractor.Rechercher
             ClearData()
             If Prestation Is Nothing OrElse annee Is Nothing Then Return
@@ -171,7 +171,7 @@ Namespace Global.Lordaren.Facturation.Process.Extractions
             Dim table As DataTable
             Using db As New DataWorker
                 table = db.GetDataTable(AddressOf OnDataProcessing, CommandType.Text, sql,
-                                        New SqlParameter("@deps", NumerosDepartements(If(departement = Departement.Aucun, Organisme.Departement, departement))),
+                                        New SqlParameter("@deps", NumerosDepartements(If(choix = Departement.Aucun, Organisme.Departement, choix))),
                                         New SqlParameter("@cats", categories.ToArray),
                                         New SqlParameter("@debut", debut), New SqlParameter("@fin", debut.AddYears(1).AddDays(-1)),
                                         New SqlParameter("@prest", Prestation.IdPrestation), New SqlParameter("@an", annee.Notation2Chiffres),
@@ -188,8 +188,8 @@ Namespace Global.Lordaren.Facturation.Process.Extractions
         End Sub
 
         ''' <summary>Les deux premiers chiffres des numéros des tiers d'un département, ou des deux départements de la région.</summary>
-        Private Shared Function NumerosDepartements(departement As Departement) As String()
-            If departement = Departement.BasRhin OrElse departement = Departement.HautRhin Then Return {CInt(departement).ToString(CultureInfo.InvariantCulture)}
+        Private Shared Function NumerosDepartements(d As Departement) As String()
+            If d = Departement.BasRhin OrElse d = Departement.HautRhin Then Return {CInt(d).ToString(CultureInfo.InvariantCulture)}
             Return {CInt(Departement.BasRhin).ToString(CultureInfo.InvariantCulture), CInt(Departement.HautRhin).ToString(CultureInfo.InvariantCulture)}
         End Function
 
