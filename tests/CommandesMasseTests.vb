@@ -10,14 +10,17 @@ Imports Lordaren.Winforms.KryptonToolkit.Controls
 Imports Xunit
 
 ''' <summary>The data the bulk order and extraction tests share, and an Excel file writer.</summary>
-Public Module Masse
+Public NotInheritable Class Masse
+
+    Private Sub New()
+    End Sub
 
     ''' <summary>
     ''' A milk-recording service of CARAE (group CL) whose article category holds a subscription (120 € HT) and an extra
     ''' weighing (140 € HT), both VAT 20 %; holders of each département with herds of several categories (KOCH has no
     ''' address); two shippers.
     ''' </summary>
-    Public Sub Charger()
+    Public Shared Sub Charger()
         Db.Reset()
         Db.Execute("INSERT INTO dbo.FAC_CATEGORIE_PRESTATION (CdOrganisme, IdCategorie, LibelleCategorie) VALUES ('CARAE','CL','Contrôle laitier')")
         Db.Execute("INSERT INTO dbo.FAC_PRESTATIONS (CdOrganisme, CdCategorie, CodePrestation, LibellePrestation, Groupe, DtDebValidite) VALUES ('CARAE','CL','CLA','Contrôle laitier officiel','CL','01/01/2020')")
@@ -36,7 +39,7 @@ Public Module Masse
     End Sub
 
     ''' <summary>Writes an .xlsx file whose sheets hold the given cells in their first column (numbers as numbers, text as text).</summary>
-    Public Function Classeur(ParamArray feuilles As (Nom As String, Cellules As Object())()) As String
+    Public Shared Function Classeur(ParamArray feuilles As (Nom As String, Cellules As Object())()) As String
         Dim chemin = Path.Combine(Path.GetTempPath(), "tiers-" & Guid.NewGuid.ToString("N") & ".xlsx")
         Const Ns = "http://schemas.openxmlformats.org/spreadsheetml/2006/main"
         Const Rel = "http://schemas.openxmlformats.org/officeDocument/2006/relationships"
@@ -66,13 +69,13 @@ Public Module Masse
         Return chemin
     End Function
 
-    Private Sub Ecrire(zip As ZipArchive, nom As String, contenu As String)
+    Private Shared Sub Ecrire(zip As ZipArchive, nom As String, contenu As String)
         Using w As New StreamWriter(zip.CreateEntry(nom).Open(), New UTF8Encoding(False))
             w.Write("<?xml version=""1.0"" encoding=""UTF-8"" standalone=""yes""?>" & contenu)
         End Using
     End Sub
 
-    Public Sub Cliquer(f As Control, nom As String)
+    Public Shared Sub Cliquer(f As Control, nom As String)
         Dim b = Ui.Find(Of Button)(f, nom)
         Assert.True(b.Enabled, nom & " n'est pas actif.")
         b.PerformClick()
@@ -80,13 +83,13 @@ Public Module Masse
     End Sub
 
     ''' <summary>Chooses the entry of that value in a labelled combo.</summary>
-    Public Sub Choisir(f As Form, nom As String, valeur As Object)
+    Public Shared Sub Choisir(f As Form, nom As String, valeur As Object)
         Dim combo = Ui.Find(Of Control)(f, nom).Controls.OfType(Of ComboBox).Single
         combo.SelectedIndex = combo.Items.Cast(Of ComboItem).ToList.FindIndex(Function(i) Object.Equals(i.Value, valeur))
         Application.DoEvents()
     End Sub
 
-End Module
+End Class
 
 ''' <summary>CommandesMasse: a model order copied to each selected tiers, the tiers typed in or imported from Excel.</summary>
 Public Class CommandesMasseTests
@@ -123,22 +126,22 @@ Public Class CommandesMasseTests
 
     Private Sub AjouterArticle(quantite As Decimal, idTarif As Integer, commentaire As String)
         Ui.Type(_Form, Ui.Find(Of Control)(_Form, "txtQuantiteArticle"), quantite.ToString(Globalization.CultureInfo.CurrentCulture))
-        Choisir(_Form, "cmbTarifsArticle", idTarif)
+        Masse.Choisir(_Form, "cmbTarifsArticle", idTarif)
         Ui.Type(_Form, Ui.Find(Of Control)(_Form, "txtCommentaireArticle"), commentaire)
-        Cliquer(_Form, "btnAjouterArticle")
+        Masse.Cliquer(_Form, "btnAjouterArticle")
     End Sub
 
     Private Sub AjouterTiers(numero As String)
         Ui.Type(_Form, Ui.Find(Of Control)(_Form, "ctlTiers"), numero)
-        Cliquer(_Form, "btnAjouterTiers")
+        Masse.Cliquer(_Form, "btnAjouterTiers")
     End Sub
 
     Private Sub Importer(feuille As String, ParamArray feuilles As (Nom As String, Cellules As Object())())
-        Dim chemin = Classeur(feuilles)
+        Dim chemin = Masse.Classeur(feuilles)
         _Fichiers.Add(chemin)
         Ui.Type(_Form, Ui.Find(Of Control)(_Form, "ctlOpenFile"), chemin)
         Ui.Type(_Form, Ui.Find(Of Control)(_Form, "txtNomFeuille"), feuille)
-        Cliquer(_Form, "btnLoadTiers")
+        Masse.Cliquer(_Form, "btnLoadTiers")
     End Sub
 
     Private Function NumerosListes() As List(Of String)
@@ -147,8 +150,8 @@ Public Class CommandesMasseTests
 
     <Fact>
     Public Sub ModelOrderIsCreatedForEachSelectedTiersTypedOrImported()
-        Choisir(_Form, "cmbPrestations", CInt(Db.Scalar("SELECT IdPrestation FROM dbo.FAC_PRESTATIONS")))
-        Choisir(_Form, "cmbTypeFacture", "F")
+        Masse.Choisir(_Form, "cmbPrestations", CInt(Db.Scalar("SELECT IdPrestation FROM dbo.FAC_PRESTATIONS")))
+        Masse.Choisir(_Form, "cmbTypeFacture", "F")
         Ui.Type(_Form, Ui.Find(Of Control)(_Form, "txtObservations"), "Campagne de printemps")
         AjouterArticle(2, 1, "Deux visites")
         Assert.Equal(120D, CDec(Ui.Find(Of DataGridView)(_Form, "dGridArticles").Rows(0).Cells("TarifArticleMontantUnitHT").Value))
@@ -160,7 +163,7 @@ Public Class CommandesMasseTests
         Assert.Equal({"67000001", "67100010", "67100011"}, NumerosListes())
         Tiers.Cast(Of Tiers).ToList.ForEach(Sub(t) t.Selected = True)
 
-        Cliquer(_Form, "btnCreerCommandes")
+        Masse.Cliquer(_Form, "btnCreerCommandes")
 
         Assert.Equal(0, Tiers.Count)
         Assert.Contains("préparation de 3 factures", UserMessage.LastMessage)
@@ -173,14 +176,14 @@ Public Class CommandesMasseTests
 
     <Fact>
     Public Sub OnlySelectedTiersGetAnOrderAndTheOthersStayListed()
-        Choisir(_Form, "cmbPrestations", CInt(Db.Scalar("SELECT IdPrestation FROM dbo.FAC_PRESTATIONS")))
-        Choisir(_Form, "cmbTypeFacture", "P")
+        Masse.Choisir(_Form, "cmbPrestations", CInt(Db.Scalar("SELECT IdPrestation FROM dbo.FAC_PRESTATIONS")))
+        Masse.Choisir(_Form, "cmbTypeFacture", "P")
         AjouterArticle(1, 2, "")
         AjouterTiers("67000001")
         AjouterTiers("68000002")
         DirectCast(Tiers(1), Tiers).Selected = True
 
-        Cliquer(_Form, "btnCreerCommandes")
+        Masse.Cliquer(_Form, "btnCreerCommandes")
 
         Assert.Equal({"67000001"}, NumerosListes())
         Assert.Equal("68000002", Db.Scalar("SELECT NumTiers FROM dbo.FAC_CDE_COMMANDE WHERE TypeFacture = 'P'"))
@@ -197,7 +200,7 @@ Public Class CommandesMasseTests
 
     <Fact>
     Public Sub ImportFlagsNumbersThatAreNoTiersOfTheKindAsked()
-        Dim chemin = Classeur(("Tiers", New Object() {"id", "67 100 011", 99999999, 67000001}))
+        Dim chemin = Masse.Classeur(("Tiers", New Object() {"id", "67 100 011", 99999999, 67000001}))
         _Fichiers.Add(chemin)
 
         Dim lus = ImportTiersCollection.Load(chemin, "Tiers", Lordaren.Core.Entities.TypeTiersEnum.Expediteur, Nothing)
@@ -223,14 +226,14 @@ Public Class CommandesMasseTests
         AjouterTiers("68000002")
 
         Articles.Position = 0
-        Cliquer(_Form, "btnSupprimerArticle")
+        Masse.Cliquer(_Form, "btnSupprimerArticle")
         Tiers.Position = 1
-        Cliquer(_Form, "btnSupprimerTiers")
+        Masse.Cliquer(_Form, "btnSupprimerTiers")
 
         Assert.Equal({3D}, Articles.Cast(Of CdeArticle).Select(Function(a) a.NombreElement).ToArray)
         Assert.Equal({"67000001"}, NumerosListes())
-        Cliquer(_Form, "btnEffacerArticles")
-        Cliquer(_Form, "btnEffacerTiers")
+        Masse.Cliquer(_Form, "btnEffacerArticles")
+        Masse.Cliquer(_Form, "btnEffacerTiers")
         Assert.Equal(0, Articles.Count)
         Assert.Equal(0, Tiers.Count)
         Assert.False(Ui.Find(Of Button)(_Form, "btnCreerCommandes").Enabled)
