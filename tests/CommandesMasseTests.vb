@@ -2,14 +2,13 @@ Imports System.IO
 Imports System.IO.Compression
 Imports System.Text
 Imports GallaTor.UI.Core
-Imports GallaTor.UI.Specialized
 Imports Lordaren.Facturation.Objets
 Imports Lordaren.Facturation.Winforms.KryptonToolkit.Forms.Commandes
 Imports Lordaren.InterServices.Objets
 Imports Lordaren.Winforms.KryptonToolkit.Controls
 Imports Xunit
 
-''' <summary>The data the bulk order and extraction tests share, and an Excel file writer.</summary>
+''' <summary>The data the bulk order and extraction tests share, and an Excel file writer (the screens are worked with the Commandes helpers).</summary>
 Public NotInheritable Class Masse
 
     Private Sub New()
@@ -75,20 +74,6 @@ Public NotInheritable Class Masse
         End Using
     End Sub
 
-    Public Shared Sub Cliquer(f As Control, nom As String)
-        Dim b = Ui.Find(Of Button)(f, nom)
-        Assert.True(b.Enabled, nom & " n'est pas actif.")
-        b.PerformClick()
-        Application.DoEvents()
-    End Sub
-
-    ''' <summary>Chooses the entry of that value in a labelled combo.</summary>
-    Public Shared Sub Choisir(f As Form, nom As String, valeur As Object)
-        Dim combo = Ui.Find(Of Control)(f, nom).Controls.OfType(Of ComboBox).Single
-        combo.SelectedIndex = combo.Items.Cast(Of ComboItem).ToList.FindIndex(Function(i) Object.Equals(i.Value, valeur))
-        Application.DoEvents()
-    End Sub
-
 End Class
 
 ''' <summary>CommandesMasse: a model order copied to each selected tiers, the tiers typed in or imported from Excel.</summary>
@@ -126,14 +111,14 @@ Public Class CommandesMasseTests
 
     Private Sub AjouterArticle(quantite As Decimal, idTarif As Integer, commentaire As String)
         Ui.Type(_Form, Ui.Find(Of Control)(_Form, "txtQuantiteArticle"), quantite.ToString(Globalization.CultureInfo.CurrentCulture))
-        Masse.Choisir(_Form, "cmbTarifsArticle", idTarif)
+        Choisir(_Form, "cmbTarifsArticle", idTarif)
         Ui.Type(_Form, Ui.Find(Of Control)(_Form, "txtCommentaireArticle"), commentaire)
-        Masse.Cliquer(_Form, "btnAjouterArticle")
+        Cliquer(_Form, "btnAjouterArticle")
     End Sub
 
     Private Sub AjouterTiers(numero As String)
         Ui.Type(_Form, Ui.Find(Of Control)(_Form, "ctlTiers"), numero)
-        Masse.Cliquer(_Form, "btnAjouterTiers")
+        Cliquer(_Form, "btnAjouterTiers")
     End Sub
 
     Private Sub Importer(feuille As String, ParamArray feuilles As (Nom As String, Cellules As Object())())
@@ -141,7 +126,7 @@ Public Class CommandesMasseTests
         _Fichiers.Add(chemin)
         Ui.Type(_Form, Ui.Find(Of Control)(_Form, "ctlOpenFile"), chemin)
         Ui.Type(_Form, Ui.Find(Of Control)(_Form, "txtNomFeuille"), feuille)
-        Masse.Cliquer(_Form, "btnLoadTiers")
+        Cliquer(_Form, "btnLoadTiers")
     End Sub
 
     Private Function NumerosListes() As List(Of String)
@@ -150,8 +135,8 @@ Public Class CommandesMasseTests
 
     <Fact>
     Public Sub ModelOrderIsCreatedForEachSelectedTiersTypedOrImported()
-        Masse.Choisir(_Form, "cmbPrestations", CInt(Db.Scalar("SELECT IdPrestation FROM dbo.FAC_PRESTATIONS")))
-        Masse.Choisir(_Form, "cmbTypeFacture", "F")
+        Choisir(_Form, "cmbPrestations", CInt(Db.Scalar("SELECT IdPrestation FROM dbo.FAC_PRESTATIONS")))
+        Choisir(_Form, "cmbTypeFacture", "F")
         Ui.Type(_Form, Ui.Find(Of Control)(_Form, "txtObservations"), "Campagne de printemps")
         AjouterArticle(2, 1, "Deux visites")
         Assert.Equal(120D, CDec(Ui.Find(Of DataGridView)(_Form, "dGridArticles").Rows(0).Cells("TarifArticleMontantUnitHT").Value))
@@ -163,7 +148,7 @@ Public Class CommandesMasseTests
         Assert.Equal({"67000001", "67100010", "67100011"}, NumerosListes())
         Tiers.Cast(Of Tiers).ToList.ForEach(Sub(t) t.Selected = True)
 
-        Masse.Cliquer(_Form, "btnCreerCommandes")
+        Cliquer(_Form, "btnCreerCommandes")
 
         Assert.Equal(0, Tiers.Count)
         Assert.Contains("préparation de 3 factures", UserMessage.LastMessage)
@@ -176,14 +161,14 @@ Public Class CommandesMasseTests
 
     <Fact>
     Public Sub OnlySelectedTiersGetAnOrderAndTheOthersStayListed()
-        Masse.Choisir(_Form, "cmbPrestations", CInt(Db.Scalar("SELECT IdPrestation FROM dbo.FAC_PRESTATIONS")))
-        Masse.Choisir(_Form, "cmbTypeFacture", "P")
+        Choisir(_Form, "cmbPrestations", CInt(Db.Scalar("SELECT IdPrestation FROM dbo.FAC_PRESTATIONS")))
+        Choisir(_Form, "cmbTypeFacture", "P")
         AjouterArticle(1, 2, "")
         AjouterTiers("67000001")
         AjouterTiers("68000002")
         DirectCast(Tiers(1), Tiers).Selected = True
 
-        Masse.Cliquer(_Form, "btnCreerCommandes")
+        Cliquer(_Form, "btnCreerCommandes")
 
         Assert.Equal({"67000001"}, NumerosListes())
         Assert.Equal("68000002", Db.Scalar("SELECT NumTiers FROM dbo.FAC_CDE_COMMANDE WHERE TypeFacture = 'P'"))
@@ -226,14 +211,14 @@ Public Class CommandesMasseTests
         AjouterTiers("68000002")
 
         Articles.Position = 0
-        Masse.Cliquer(_Form, "btnSupprimerArticle")
+        Cliquer(_Form, "btnSupprimerArticle")
         Tiers.Position = 1
-        Masse.Cliquer(_Form, "btnSupprimerTiers")
+        Cliquer(_Form, "btnSupprimerTiers")
 
         Assert.Equal({3D}, Articles.Cast(Of CdeArticle).Select(Function(a) a.NombreElement).ToArray)
         Assert.Equal({"67000001"}, NumerosListes())
-        Masse.Cliquer(_Form, "btnEffacerArticles")
-        Masse.Cliquer(_Form, "btnEffacerTiers")
+        Cliquer(_Form, "btnEffacerArticles")
+        Cliquer(_Form, "btnEffacerTiers")
         Assert.Equal(0, Articles.Count)
         Assert.Equal(0, Tiers.Count)
         Assert.False(Ui.Find(Of Button)(_Form, "btnCreerCommandes").Enabled)

@@ -33,8 +33,8 @@ Public Class ExtractCommandesTests
     End Function
 
     Private Sub Rechercher(Optional mois As String = Nothing)
-        If mois IsNot Nothing Then Masse.Choisir(_Form, "cmbPeriode", mois)
-        Masse.Cliquer(_Form, "Btn_Rechercher")
+        If mois IsNot Nothing Then Choisir(_Form, "cmbPeriode", mois)
+        Cliquer(_Form, "Btn_Rechercher")
     End Sub
 
     Private Sub ToutChoisir()
@@ -56,7 +56,7 @@ Public Class ExtractCommandesTests
 
         ToutChoisir()
         Assert.Contains("sélect. : 2", Ui.Status(_Form))
-        Masse.Cliquer(_Form, "Btn_CreerCde")
+        Cliquer(_Form, "Btn_CreerCde")
 
         Assert.Equal({"67000003"}, Numeros())
         Assert.Equal(2L, Db.Scalar("SELECT COUNT(*) FROM dbo.FAC_CDE_COMMANDE WHERE MoisCL = '03' AND CdAnnee = @p0 AND BonCommandeUid = 'CARAE.CLA' AND NumTiers IN ('67000001','68000002')",
@@ -81,7 +81,7 @@ Public Class ExtractCommandesTests
         Ouvrir()
         Rechercher("03")
         ToutChoisir()
-        Masse.Cliquer(_Form, "Btn_CreerCde")
+        Cliquer(_Form, "Btn_CreerCde")
 
         Rechercher("03")
         Assert.Equal({"67000003"}, Numeros())
@@ -108,7 +108,7 @@ Public Class ExtractCommandesTests
         Rechercher("03")
         ToutChoisir()
 
-        Masse.Choisir(_Form, "cmbPeriode", "04")
+        Choisir(_Form, "cmbPeriode", "04")
 
         Assert.Empty(Lignes)
         Assert.False(Ui.Find(Of Button)(_Form, "Btn_CreerCde").Enabled)
@@ -119,13 +119,13 @@ Public Class ExtractCommandesTests
         Ouvrir()
         Rechercher()
         ToutChoisir()
-        Masse.Cliquer(_Form, "Btn_CreerCde")
+        Cliquer(_Form, "Btn_CreerCde")
         Assert.Equal(2, Lignes.Where(Function(l) l.Errors.Any(Function(e) e.ErrorNumber = CommandeExtractor.ErreurPeriode)).Count)
 
         Db.Execute("DELETE FROM dbo.FAC_TARIF_ARTICLE")
         Rechercher("03")
         ToutChoisir()
-        Masse.Cliquer(_Form, "Btn_CreerCde")
+        Cliquer(_Form, "Btn_CreerCde")
         Assert.Equal(3, Lignes.Count)
         Assert.Equal(2, Lignes.Where(Function(l) l.Errors.Any(Function(e) e.ErrorNumber = CommandeExtractor.ErreurBonCommande)).Count)
         Assert.Equal(0L, Db.Scalar("SELECT COUNT(*) FROM dbo.FAC_CDE_COMMANDE"))

@@ -91,12 +91,13 @@ Namespace GallaTor.Winforms.KryptonToolkit.Controls
 
         ''' <summary>
         ''' A BindingSource given a list of another type (after none): .NET maps the columns to the new list's properties,
-        ''' Mono leaves the columns it could not map before unbound, their cells empty. The grid is bound again to map them.
+        ''' Mono leaves the columns it could not map before unbound, their cells empty. The grid is bound again to map the
+        ''' generated columns (those GenerateColumns made before there was a list).
         ''' </summary>
         Private Sub Source_ListChanged(sender As Object, e As ListChangedEventArgs)
             If e.ListChangedType <> ListChangedType.Reset OrElse _Rebinding OrElse _Source Is Nothing Then Return
             Dim props = _Source.GetItemProperties(Nothing)
-            If Not Columns.Cast(Of DataGridViewColumn).Any(Function(c) Not c.IsDataBound AndAlso Not String.IsNullOrEmpty(c.DataPropertyName) AndAlso props.Find(c.DataPropertyName, True) IsNot Nothing) Then Return
+            If Not Columns.Cast(Of DataGridViewColumn).Any(Function(c) c.Tag Is GeneratedTag AndAlso Not c.IsDataBound AndAlso props.Find(c.DataPropertyName, True) IsNot Nothing) Then Return
             _Rebinding = True
             Try
                 Dim source = DataSource
