@@ -23,7 +23,14 @@ Public Module Program
         {"RechNumCompta", Function(s) New Forms.Compta.RechNumCompta(s)},
         {"FactCompTiers", AddressOf NewFactCompTiers},
         {"GestLotsPaiements", Function(s) New Forms.Compta.GestLotsPaiements(s)},
-        {"EditionMasseCotis", Function(s) New Forms.Editions.EditionMasseCotis(s)}
+        {"EditionMasseCotis", Function(s) New Forms.Editions.EditionMasseCotis(s)},
+        {"CommandesMasse", Function(s) New Forms.Commandes.CommandesMasse(s)},
+        {"ExtractCommandes", Function(s)
+                                 ' The shell handed the screen the extraction of the milk-recording prestation.
+                                 Dim f As New Forms.Commandes.ExtractCommandes(s)
+                                 f.Init(Global.Lordaren.Facturation.Process.Extractions.CommandeExtractor.ControleLaitier(s.GetRequiredService(Of GestIpgRuntimeSettings)().User))
+                                 Return f
+                             End Function}
     }
 
     ''' <summary>Les services que les écrans demandent, pour l'utilisateur du réglage "User" (par défaut le login du système).</summary>
