@@ -30,7 +30,19 @@ Public Module Program
                                  Dim f As New Forms.Commandes.ExtractCommandes(s)
                                  f.Init(Global.Lordaren.Facturation.Process.Extractions.CommandeExtractor.ControleLaitier(s.GetRequiredService(Of GestIpgRuntimeSettings)().User))
                                  Return f
-                             End Function}
+                             End Function},
+        {"MajRestesMuse", Function(s) New Forms.Compta.MajRestesMuse(s)},
+        {"ValidePaiementMuse", Function(s)
+                                   ' The shell opened it to validate payments (not only to list them).
+                                   Dim f As New Forms.Compta.ValidePaiementMuse(s)
+                                   f.Init(True)
+                                   Return f
+                               End Function},
+        {"ValidePaiementQualiac", Function(s)
+                                      Dim f As New Forms.Compta.ValidePaiementQualiac(s)
+                                      f.Init(True)
+                                      Return f
+                                  End Function}
     }
 
     ''' <summary>Les services que les écrans demandent, pour l'utilisateur du réglage "User" (par défaut le login du système).</summary>

@@ -603,3 +603,23 @@ CREATE VIEW dbo.V_FAC_FACTURE_COTISATION AS
 SELECT f.*, c.IdComplCotisation, c.CdTypeCotisation, c.CdComplCotisTrfAtm, c.CdTransfertDetteAtm
 FROM dbo.FAC_FACTURE f
 INNER JOIN dbo.FAC_COMPL_COTISATION c ON f.CdComplCotisation = c.IdComplCotisation;
+
+-- Comptabilité : titres Muse et restes Muse (MajRestesMuse, ValidePaiementMuse). Le titre tel que Muse le tient :
+-- son client Muse (nature et code), sa relance (niveau 0 : aucune) ; les restes du fichier des restes intégrés
+-- aux titres (Lettrage : celui du fichier ; ResteAPayer : le montant restant dû)
+CREATE TABLE IF NOT EXISTS dbo.FAC_MUSE_TITRE (
+    IdMuseTitre serial PRIMARY KEY
+);
+ALTER TABLE dbo.FAC_MUSE_TITRE ADD COLUMN IF NOT EXISTS NatureTiers varchar(10);
+ALTER TABLE dbo.FAC_MUSE_TITRE ADD COLUMN IF NOT EXISTS CodeTiers varchar(20);
+ALTER TABLE dbo.FAC_MUSE_TITRE ADD COLUMN IF NOT EXISTS DtDerniereRelance date;
+ALTER TABLE dbo.FAC_MUSE_TITRE ADD COLUMN IF NOT EXISTS NiveauRelance smallint NOT NULL DEFAULT 0;
+CREATE TABLE IF NOT EXISTS dbo.FAC_MUSE_RESTE (
+    IdMuseReste serial PRIMARY KEY
+);
+ALTER TABLE dbo.FAC_MUSE_RESTE ADD COLUMN IF NOT EXISTS CdMuseTitre integer;
+ALTER TABLE dbo.FAC_MUSE_RESTE ADD COLUMN IF NOT EXISTS CdComptabilite varchar(3);
+ALTER TABLE dbo.FAC_MUSE_RESTE ADD COLUMN IF NOT EXISTS Lettrage varchar(30);
+ALTER TABLE dbo.FAC_MUSE_RESTE ADD COLUMN IF NOT EXISTS NatureTiers varchar(10);
+ALTER TABLE dbo.FAC_MUSE_RESTE ADD COLUMN IF NOT EXISTS CodeTiers varchar(20);
+ALTER TABLE dbo.FAC_MUSE_RESTE ADD COLUMN IF NOT EXISTS ResteAPayer numeric(12,2) NOT NULL DEFAULT 0;

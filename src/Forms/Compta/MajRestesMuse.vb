@@ -322,7 +322,7 @@ Public NotInheritable Class MajRestesMuse
             If blnMauvaiseComptabilite Then
                 MessageCritical("BLOCAGE DE SECURITE !", "Effectuez une resynchronisation MUSE avant de relancer ce traitement.")
 
-            ElseIf (NbRestesIntegres / ColRestesImp.Count) <= 0.10 Then
+            ElseIf ColRestesImp.Count = 0 OrElse (NbRestesIntegres / ColRestesImp.Count) <= 0.10 Then
                 If ActiveUser.IsVelbeTro Then
                     Select Case MessageQuestion(GallaTor.UI.Core.MessageQuestionType.YesNo,
                                             "ATTENTION !",

@@ -33,7 +33,7 @@ Namespace Forms.Editions
                              GallaTor.Objets.Editions.ModeTraitementEtat.MTETInitialisationParametres, _
                              comboElements, "Tri de la liste")
 
-            System.ArgumentNullException.ThrowIfNull(entity, NameOf(entity))
+            ArgumentNullException.ThrowIfNull(entity, NameOf(entity))
 
             _entity = entity
 

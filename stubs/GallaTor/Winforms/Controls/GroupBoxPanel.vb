@@ -1,77 +1,18 @@
-' Stand-in for the maker's GallaTor framework, GallaTor.Winforms.KryptonToolkit.Controls: GroupBoxPanel, a group box with a caption
+' Stand-in for the maker's GallaTor framework, GallaTor.Winforms.KryptonToolkit.Controls: GroupBoxPanel, a Krypton group box with a caption
 ' (heading and description) around a panel that holds its controls.
 Imports System.ComponentModel
 
 Namespace GallaTor.Winforms.KryptonToolkit.Controls
 
     Public Class GroupBoxPanel
-        Inherits GroupBox
+        Inherits Krypton.Toolkit.KryptonGroupBox
         Implements ISupportInitialize
-
-        ''' <summary>The panel inside the group box.</summary>
-        Public NotInheritable Class ContentPanel
-            Inherits Panel
-            Implements ISupportInitialize
-
-            Public Sub BeginInit() Implements ISupportInitialize.BeginInit
-                SuspendLayout()
-            End Sub
-
-            Public Sub EndInit() Implements ISupportInitialize.EndInit
-                ResumeLayout(True)
-            End Sub
-        End Class
-
-        ''' <summary>The caption texts.</summary>
-        <TypeConverter(GetType(ExpandableObjectConverter))>
-        Public NotInheritable Class CaptionValues
-            Private ReadOnly _Owner As GroupBoxPanel
-            Private _Heading As String = String.Empty
-            Private _Description As String = String.Empty
-
-            Friend Sub New(owner As GroupBoxPanel)
-                _Owner = owner
-            End Sub
-
-            Public Property Heading As String
-                Get
-                    Return _Heading
-                End Get
-                Set(value As String)
-                    _Heading = If(value, String.Empty)
-                    _Owner.ShowCaption()
-                End Set
-            End Property
-
-            Public Property Description As String
-                Get
-                    Return _Description
-                End Get
-                Set(value As String)
-                    _Description = If(value, String.Empty)
-                    _Owner.ShowCaption()
-                End Set
-            End Property
-        End Class
 
         Private _BackStyleType As BackStyleType
         Private _CaptionStyle As Krypton.Toolkit.LabelStyle
 
         Public Sub New()
             SetStyle(ControlStyles.SupportsTransparentBackColor, True)
-            Values = New CaptionValues(Me)
-            Panel = New ContentPanel With {.Dock = DockStyle.Fill}
-            Controls.Add(Panel)
-        End Sub
-
-        <DesignerSerializationVisibility(DesignerSerializationVisibility.Content)>
-        Public ReadOnly Property Panel As ContentPanel
-
-        <DesignerSerializationVisibility(DesignerSerializationVisibility.Content)>
-        Public ReadOnly Property Values As CaptionValues
-
-        Private Sub ShowCaption()
-            Text = If(Values.Description.Length = 0, Values.Heading, Values.Heading & " - " & Values.Description)
         End Sub
 
         <DefaultValue(BackStyleType.NotSet)>
@@ -86,7 +27,7 @@ Namespace GallaTor.Winforms.KryptonToolkit.Controls
         End Property
 
         ''' <summary>The caption's look: bold for titles and group-box captions, italic for the italic styles.</summary>
-        Public Property CaptionStyle As Krypton.Toolkit.LabelStyle
+        Public Shadows Property CaptionStyle As Krypton.Toolkit.LabelStyle
             Get
                 Return _CaptionStyle
             End Get
