@@ -122,6 +122,19 @@ Public Class MajRestesMuseTests
     End Sub
 
     <Fact>
+    Public Sub ASettledTitleOwedAgainLosesItsPayment()
+        ' Title 501 was settled (invoice 2 paid through it); Muse owes it again.
+        Db.Execute("UPDATE dbo.FAC_MUSE_TITRE SET ResteAPayer = 0 WHERE IdMuseTitre = 7")
+        Db.Execute("INSERT INTO dbo.FAC_PAIEMENT (CdFacture, DtPaiement, MontantPaye, CdTypePaiement) VALUES (2, '01/03/2021', 60, 'T')")
+        Db.Execute("UPDATE dbo.FAC_FACTURE SET Statut = 'PA', TotalPaye = 60, ResteAPayer = 0, NbPaiements = 1 WHERE IdFacture = 2")
+        Confronter("CAR", "CAR;T21-000501;C;00000002;60.00", "CAR;T21-000502;C;00000001;120.00")
+        Assert.Equal({"T21-000501 Impayé : relance à lancer"}, Titres.Select(Function(t) t.Lettrage & " " & t.LibelleAction))
+        ToutValider()
+        Assert.Equal("EF 0.00 60.00 0", Paiements(2))
+        Assert.Equal(60D, CDec(Db.Scalar("SELECT ResteAPayer FROM dbo.FAC_MUSE_TITRE WHERE IdMuseTitre = 7")))
+    End Sub
+
+    <Fact>
     Public Sub AFileOfAnotherLedgerIsRefused()
         Confronter("CAR", "GDS;T21-000900;C;00000050;15.00", "GDS;T21-000901;C;00000051;25.00")
         Assert.StartsWith("Un faible nombre de reste", UserMessage.LastMessage)
