@@ -89,8 +89,12 @@ Public Class MajRestesMuseTests
 
     ''' <summary>Writes a remains file of those lines (after the header) and confronts it with the titles of the ledger.</summary>
     Private Sub Confronter(compta As String, ParamArray lignes As String())
+        ConfronterFichier(compta, String.Join(vbLf, {"Comptabilite;Lettrage;NatureTiers;CodeTiers;ResteAPayer"}.Concat(lignes)))
+    End Sub
+
+    Private Sub ConfronterFichier(compta As String, contenu As String)
         Dim fichier = Path.Combine(_Dossier, "restes.csv")
-        File.WriteAllLines(fichier, If(lignes.Length = 0, lignes, {"Comptabilite;Lettrage;NatureTiers;CodeTiers;ResteAPayer"}.Concat(lignes)))
+        File.WriteAllText(fichier, contenu)
         Ui.Find(Of LabeledOpenFileTextBox)(_Form, "ctlFichierMuse").Fichier = New FileInfo(fichier)
         Ui.Find(Of ComptabiliteSelector)(_Form, "ctlComptabilite").Comptabilite = Comptabilite.GetComptabilite(compta)
         Cliquer(_Form, "btnConfronter")
@@ -143,8 +147,11 @@ Public Class MajRestesMuseTests
     End Sub
 
     <Fact>
-    Public Sub AnEmptyFileIsRefused()
-        Confronter("CAR")
+    Public Sub AnEmptyOrUnrelatedFileIsRefused()
+        ConfronterFichier("CAR", "")
+        Assert.StartsWith("Un faible nombre de reste", UserMessage.LastMessage)
+        UserMessage.LastMessage = Nothing
+        ConfronterFichier("CAR", "Liste des adhérents" & vbLf & "MARTIN;Paul;Strasbourg")
         Assert.StartsWith("Un faible nombre de reste", UserMessage.LastMessage)
         Assert.Empty(Titres)
     End Sub

@@ -1,7 +1,7 @@
 ' Stand-in for the maker's Lordaren.ComptaMuse.Objets: the remains file Muse (the accounting software)
-' exports. Here it is a text file, one remain a line after a header line, fields separated by ";":
-' ledger code; lettrage (the title's matching key); nature of the tiers; code of the tiers; amount left
-' to pay (decimal point or comma).
+' exports. Here it is a text file, one remain a line after the header line
+' "Comptabilite;Lettrage;NatureTiers;CodeTiers;ResteAPayer", fields separated by ";": ledger code; lettrage
+' (the title's matching key); nature of the tiers; code of the tiers; amount left to pay (decimal point or comma).
 Imports System.Globalization
 Imports System.IO
 Imports GallaTor.Data
@@ -23,13 +23,19 @@ Namespace Lordaren.ComptaMuse.Objets
     Public Class ResteMuseImportCollection
         Inherits List(Of ResteMuseImport)
 
-        ''' <summary>Reads the file (the handler is told before); blank lines are skipped, a malformed line throws FormatException.</summary>
+        Private Const Entete As String = "Comptabilite;Lettrage;NatureTiers;CodeTiers;ResteAPayer"
+
+        ''' <summary>
+        ''' Reads the file (the handler is told before): a file without the header holds no remain; blank lines are
+        ''' skipped, a malformed line throws FormatException.
+        ''' </summary>
         Public Shared Function Load(fichier As FileInfo, handler As DataWorkerEventHandler) As ResteMuseImportCollection
             handler?.Invoke(Nothing, New BeginLoadDataEventArgs(fichier.FullName))
             Dim l As New ResteMuseImportCollection
             Dim numero = 0
             For Each ligne In File.ReadLines(fichier.FullName)
                 numero += 1
+                If numero = 1 AndAlso Not String.Equals(ligne.Replace(" ", ""), Entete, StringComparison.OrdinalIgnoreCase) Then Exit For
                 If numero = 1 OrElse String.IsNullOrWhiteSpace(ligne) Then Continue For
                 Dim champs = ligne.Split(";"c)
                 Dim montant As Decimal
