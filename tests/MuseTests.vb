@@ -89,15 +89,15 @@ Public Class MajRestesMuseTests
 
     ''' <summary>Writes a remains file of those lines (after the header) and confronts it with the titles of the ledger.</summary>
     Private Sub Confronter(compta As String, ParamArray lignes As String())
-        ConfronterFichier(compta, String.Join(vbLf, {"Comptabilite;Lettrage;NatureTiers;CodeTiers;ResteAPayer"}.Concat(lignes)))
+        ConfronterFichier(_Form, compta, String.Join(vbLf, {"Comptabilite;Lettrage;NatureTiers;CodeTiers;ResteAPayer"}.Concat(lignes)))
     End Sub
 
-    Private Sub ConfronterFichier(compta As String, contenu As String)
+    Private Sub ConfronterFichier(f As Form, compta As String, contenu As String)
         Dim fichier = Path.Combine(_Dossier, "restes.csv")
         File.WriteAllText(fichier, contenu)
-        Ui.Find(Of LabeledOpenFileTextBox)(_Form, "ctlFichierMuse").Fichier = New FileInfo(fichier)
-        Ui.Find(Of ComptabiliteSelector)(_Form, "ctlComptabilite").Comptabilite = Comptabilite.GetComptabilite(compta)
-        Cliquer(_Form, "btnConfronter")
+        Ui.Find(Of LabeledOpenFileTextBox)(f, "ctlFichierMuse").Fichier = New FileInfo(fichier)
+        Ui.Find(Of ComptabiliteSelector)(f, "ctlComptabilite").Comptabilite = Comptabilite.GetComptabilite(compta)
+        Cliquer(f, "btnConfronter")
     End Sub
 
     ''' <summary>Ticks every title ("Tout sélectionner") and validates them.</summary>
@@ -148,10 +148,10 @@ Public Class MajRestesMuseTests
 
     <Fact>
     Public Sub AnEmptyOrUnrelatedFileIsRefused()
-        ConfronterFichier("CAR", "")
+        ConfronterFichier(_Form, "CAR", "")
         Assert.StartsWith("Un faible nombre de reste", UserMessage.LastMessage)
         UserMessage.LastMessage = Nothing
-        ConfronterFichier("CAR", "Liste des adhérents" & vbLf & "MARTIN;Paul;Strasbourg")
+        ConfronterFichier(_Form, "CAR", "Liste des adhérents" & vbLf & "MARTIN;Paul;Strasbourg")
         Assert.StartsWith("Un faible nombre de reste", UserMessage.LastMessage)
         Assert.Empty(Titres)
     End Sub
@@ -169,6 +169,16 @@ Public Class MajRestesMuseTests
         Assert.Contains("Le traitement est annul", UserMessage.LastMessage)
         Assert.Equal("00000003", Db.Scalar("SELECT CodeTiers FROM dbo.FAC_MUSE_TITRE WHERE IdMuseTitre = 9"))
         Assert.Empty(Titres)
+    End Sub
+
+    <Fact>
+    Public Sub ForAVelbeTroUserAMismatchAsksForANewSynchronisation()
+        Db.Execute("UPDATE dbo.IS_USER SET EstVelbeTro = -1")
+        Using f = Ui.Open("MajRestesMuse")
+            ConfronterFichier(f, "CAI", "Comptabilite;Lettrage;NatureTiers;CodeTiers;ResteAPayer" & vbLf & "CAI;T21-000601;C;00000077;12.00")
+        End Using
+        Assert.StartsWith("Effectuez une resynchronisation MUSE", UserMessage.LastMessage)
+        Assert.Equal(CShort(0), Db.Scalar("SELECT IndicateurSynchroMuse FROM dbo.FAC_MUSE_TITRE WHERE IdMuseTitre = 9"))
     End Sub
 
     <Fact>
