@@ -23,6 +23,7 @@ Public Module Program
         {"RechNumCompta", Function(s) New Forms.Compta.RechNumCompta(s)},
         {"FactCompTiers", AddressOf NewFactCompTiers},
         {"GestLotsPaiements", Function(s) New Forms.Compta.GestLotsPaiements(s)},
+        {"EncaisBordereaux", Function(s) New Forms.Compta.EncaisBordereaux(s)},
         {"EditionMasseCotis", Function(s) New Forms.Editions.EditionMasseCotis(s)},
         {"CommandesMasse", Function(s) New Forms.Commandes.CommandesMasse(s)},
         {"ExtractCommandes", Function(s)

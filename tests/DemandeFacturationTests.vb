@@ -402,23 +402,10 @@ Public Class ExportDemandeFacturationTests
         _Smtp.Dispose()
     End Sub
 
-    ''' <summary>Accepts the folder dialog as it is (on the folder of the settings).</summary>
-    Private Shared Sub AccepterDossier()
-        Dim timer As New Timer With {.Interval = 20}
-        AddHandler timer.Tick,
-            Sub()
-                Dim dialog = Application.OpenForms.OfType(Of Form).FirstOrDefault(Function(f) f.Visible AndAlso Not f.GetType.Namespace.StartsWith("Lordaren", StringComparison.Ordinal))
-                If dialog Is Nothing Then Return
-                timer.Dispose()
-                dialog.DialogResult = DialogResult.OK
-            End Sub
-        timer.Start()
-    End Sub
-
     Private Sub Exporter(ligne As Integer)
         Ui.Part(Of BindingSource)(_Form, "dBind_Demandes").Position = ligne
         Ui.Raise(Ui.Find(Of DataGridView)(_Form, "dGrid_DemFact"), "OnDoubleClick", EventArgs.Empty)
-        AccepterDossier()
+        Ui.AcceptFolderDialog()
         Ui.Find(Of Button)(_Form, "Btn_Exporter").PerformClick()
         Application.DoEvents()
     End Sub

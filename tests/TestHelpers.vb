@@ -85,6 +85,19 @@ Public Module Ui
         timer.Start()
     End Sub
 
+    ''' <summary>Accepts the next folder dialog as it is (on the folder it proposes).</summary>
+    Public Sub AcceptFolderDialog()
+        Dim timer As New Timer With {.Interval = 20}
+        AddHandler timer.Tick,
+            Sub()
+                Dim dialog = Application.OpenForms.OfType(Of Form).FirstOrDefault(Function(f) f.Visible AndAlso Not f.GetType.Namespace.StartsWith("Lordaren", StringComparison.Ordinal))
+                If dialog Is Nothing Then Return
+                timer.Dispose()
+                dialog.DialogResult = DialogResult.OK
+            End Sub
+        timer.Start()
+    End Sub
+
     ''' <summary>The text of the status strip.</summary>
     Public Function Status(form As Form) As String
         Return String.Join(" ", form.Controls.OfType(Of StatusStrip).SelectMany(Function(s) s.Items.Cast(Of ToolStripItem)).Select(Function(i) i.Text))

@@ -169,3 +169,13 @@ INSERT INTO dbo.FAC_TYPE_COTISATION (CdOrganisme, CdCampagne, Espece, Libelle, C
     ('CARAE', to_char(current_date, 'YY'), NULL, 'Cotisation Chambre d''agriculture', 'APPCOT', 1),
     ('CARAE', to_char(current_date, 'YY'), NULL, 'Attestation de cotisation Chambre', 'ATTCOT', 0),
     ('GDS67', to_char(current_date, 'YY'), 'BV', 'Cotisation GDS bovins', 'APPCOT', 0);
+
+-- Comptabilité : bordereaux d'encaissement (issue 10) : espèces des types de cotisation, ordres des paiements d'un
+-- bordereau (celui de ValRef 'O' ne se propose pas)
+INSERT INTO dbo.FAC_REF_DIVERS (TypeRef, Code, Libelle, LibelleCourt, ValRef, Ordre) VALUES
+    ('FAESPE', 'BO', 'Bovins', 'Bovins', 'BO', 1),
+    ('FAESPE', 'OC', 'Ovins / caprins', 'Ovins', 'OC', 2),
+    ('FAMTBO', 'V', 'Ordre des paiements', 'Paiements', 'V', 1),
+    ('FAMTBO', 'T', 'Numéro de tiers', 'N° tiers', 'T', 2),
+    ('FAMTBO', 'N', 'Nom du tiers', 'Nom', 'N', 3),
+    ('FAMTBO', 'O', 'Code Octagri', 'Octagri', 'O', 4);

@@ -603,3 +603,39 @@ CREATE VIEW dbo.V_FAC_FACTURE_COTISATION AS
 SELECT f.*, c.IdComplCotisation, c.CdTypeCotisation, c.CdComplCotisTrfAtm, c.CdTransfertDetteAtm
 FROM dbo.FAC_FACTURE f
 INNER JOIN dbo.FAC_COMPL_COTISATION c ON f.CdComplCotisation = c.IdComplCotisation;
+
+-- Comptabilité : bordereaux d'encaissement (issue 10). Un bordereau regroupe les paiements d'un mode (TypeBordereau,
+-- FATYPA) des cotisations d'un type, numéroté dans l'exercice comptable (AnneeCompta) de l'organisme ; ModeTri
+-- (FAMTBO) : l'ordre de ses paiements ; NbTitres : ses factures qui ont reçu leur titre ; DtEnvoiFichierCompta : la
+-- transmission de ses factures à la comptabilité ; DtEncaissementCompta : son archivage (encaissé en comptabilité).
+-- Les bordereaux ATM et de transfert de dette ATM sont numérotés de même dans l'exercice.
+CREATE TABLE IF NOT EXISTS dbo.FAC_BORDEREAU (
+    IdBordereau serial PRIMARY KEY,
+    CdOrganisme varchar(10) REFERENCES dbo.IS_ORGANISME,
+    NumeroOrdre integer NOT NULL DEFAULT 0,
+    DtValidation date,
+    NbPaiements integer NOT NULL DEFAULT 0,
+    Total numeric(12,2) NOT NULL DEFAULT 0
+);
+ALTER TABLE dbo.FAC_BORDEREAU ADD COLUMN IF NOT EXISTS AnneeCompta varchar(2);
+ALTER TABLE dbo.FAC_BORDEREAU ADD COLUMN IF NOT EXISTS CdTypeCotisation integer REFERENCES dbo.FAC_TYPE_COTISATION;
+ALTER TABLE dbo.FAC_BORDEREAU ADD COLUMN IF NOT EXISTS TypeBordereau varchar(1);
+ALTER TABLE dbo.FAC_BORDEREAU ADD COLUMN IF NOT EXISTS ModeTri varchar(1);
+ALTER TABLE dbo.FAC_BORDEREAU ADD COLUMN IF NOT EXISTS DtEmission date;
+ALTER TABLE dbo.FAC_BORDEREAU ADD COLUMN IF NOT EXISTS NbTitres integer NOT NULL DEFAULT 0;
+ALTER TABLE dbo.FAC_BORDEREAU ADD COLUMN IF NOT EXISTS DtEnvoiFichierCompta timestamp;
+ALTER TABLE dbo.FAC_BORDEREAU ADD COLUMN IF NOT EXISTS UserEnvoiFichierCompta varchar(50);
+ALTER TABLE dbo.FAC_BORDEREAU ADD COLUMN IF NOT EXISTS DtEncaissementCompta timestamp;
+ALTER TABLE dbo.FAC_BORDEREAU ADD COLUMN IF NOT EXISTS UserEncaissementCompta varchar(50);
+CREATE TABLE IF NOT EXISTS dbo.FAC_BORDEREAU_ATM (
+    IdBordereauAtm serial PRIMARY KEY,
+    CdOrganisme varchar(10) REFERENCES dbo.IS_ORGANISME,
+    NumeroOrdre integer NOT NULL DEFAULT 0
+);
+ALTER TABLE dbo.FAC_BORDEREAU_ATM ADD COLUMN IF NOT EXISTS AnneeCompta varchar(2);
+CREATE TABLE IF NOT EXISTS dbo.FAC_TRANSFERT_DETTE_ATM (
+    IdTransfertDetteAtm serial PRIMARY KEY,
+    CdOrganisme varchar(10) REFERENCES dbo.IS_ORGANISME,
+    NumeroOrdre integer NOT NULL DEFAULT 0
+);
+ALTER TABLE dbo.FAC_TRANSFERT_DETTE_ATM ADD COLUMN IF NOT EXISTS AnneeCompta varchar(2);

@@ -44,7 +44,7 @@ Namespace Forms.Compta
             ' Initialisation des annees
             Me.ctlAnnee.FillAnnees(2011, DateTime.Now.Year + 1)
             ' Years run from 2011 to next year, and the current year is selected by default.
-            Me.ctlAnnee.Annee = New Annee(DateTime.Now.Year)
+            Me.ctlAnnee.Annee = New GallaTor.TimeDateHelpers.Annee(DateTime.Now.Year)
 
             ' Lien entre les events de Cette forme et ceux de la fiche de reglement
             Me.ConnectBaseFormEvents(DirectCast(Me.ucBordereau, IUserInterfaceComplientEvents))
@@ -54,6 +54,10 @@ Namespace Forms.Compta
 
             Me.ucBordereau.Reset()
 
+        End Sub
+
+        Private Sub For_FormLoaded(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.FormLoaded
+            Me.LoadBordereaux()
         End Sub
 
         Private Sub GestBordereaux_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
@@ -275,7 +279,7 @@ Namespace Forms.Compta
             Me.LoadBordereaux()
         End Sub
 
-        Private Sub ctlComptabilite_ComptabiliteChanged(ByVal sender As Object, ByVal e As EventArgs)
+        Private Sub ctlComptabilite_ComptabiliteChanged(ByVal sender As Object, ByVal e As EventArgs) Handles ctlComptabilite.ComptabiliteChanged
             Me.ucBordereau.Reset()
             Me.LoadBordereaux()
         End Sub

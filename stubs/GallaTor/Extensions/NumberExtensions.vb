@@ -18,6 +18,12 @@ Namespace GallaTor.Extensions
             Return value.ToString(CultureInfo.InvariantCulture)
         End Function
 
+        ''' <summary>The whole number zero-padded to that many digits ("007").</summary>
+        <Extension>
+        Public Function ToNumberFixedString(value As Integer, digits As Integer) As String
+            Return value.ToString(New String("0"c, digits), CultureInfo.InvariantCulture)
+        End Function
+
         ''' <summary>The amount as currency with that many decimals, in the current culture ("12,50 €").</summary>
         <Extension>
         Public Function ToCurrencyString(value As Decimal, decimals As Integer) As String

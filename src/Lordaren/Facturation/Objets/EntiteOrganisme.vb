@@ -1,5 +1,7 @@
+Imports GallaTor.Data
 Imports GallaTor.Objets.Core
 Imports Lordaren.InterServices.Objets
+Imports Microsoft.Data.SqlClient
 
 Namespace Global.Lordaren.Facturation.Objets
 
@@ -57,6 +59,35 @@ Namespace Global.Lordaren.Facturation.Objets
         Protected Overrides Sub ValidateRules(errors As List(Of String))
             If String.IsNullOrEmpty(_CodeOrganisme) Then errors.Add("L'organisme est obligatoire.")
         End Sub
+
+        ''' <summary>
+        ''' Enregistre l'objet en une transaction : nouveau et sans numéro, il prend le numéro suivant de ceux de son
+        ''' organisme et de son année dans la table (numeroter) ; supprimé, ses liens sont d'abord défaits (detacher, une
+        ''' requête sur @id) ; ensuite fait le reste de l'enregistrement.
+        ''' </summary>
+        Protected Function EnregistrerNumeroteDansAnnee(table As String, colonneNumero As String, colonneAnnee As String, codeAnnee As String,
+                                                        numero As Integer, numeroter As Action(Of Integer), id As Integer, detacher As String,
+                                                        Optional ensuite As Func(Of Boolean) = Nothing) As Boolean
+            If DataState <> DataState.Deleted AndAlso Not Validate() Then Return False
+            Return Transaction.Executer(
+                Function()
+                    Using db As New DataWorker
+                        If DataState = DataState.Added AndAlso numero = 0 Then
+                            numeroter(CInt(db.ExecuteScalar(CommandType.Text, "SELECT COALESCE(MAX(" & colonneNumero & "), 0) + 1 FROM " & table & " WHERE CdOrganisme = @org AND " & colonneAnnee & " = @an",
+                                                            New SqlParameter("@org", CodeOrganisme), New SqlParameter("@an", codeAnnee))))
+                        End If
+                        If DataState = DataState.Deleted AndAlso id > 0 Then
+                            Dim r = db.ExecuteNonQuery(CommandType.Text, detacher, New SqlParameter("@id", id))
+                            If Not r.Success Then
+                                LastError = r.Exception
+                                Return False
+                            End If
+                        End If
+                    End Using
+                    If Not MyBase.SaveToDatabase() Then Return False
+                    Return ensuite Is Nothing OrElse ensuite()
+                End Function)
+        End Function
 
         ''' <summary>Les objets liés, lus une fois par code (une grille les relit à chaque affichage).</summary>
         Private ReadOnly _Lies As New Dictionary(Of String, Object)

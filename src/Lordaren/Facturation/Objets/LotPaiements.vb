@@ -211,26 +211,9 @@ Namespace Global.Lordaren.Facturation.Objets
         ''' factures en sont d'abord détachées, dans la même transaction.
         ''' </summary>
         Public Overrides Function SaveToDatabase() As Boolean
-            If DataState <> DataState.Deleted AndAlso Not Validate() Then Return False
-            Return Transaction.Executer(
-                Function()
-                    Using db As New DataWorker
-                        If DataState = DataState.Added AndAlso _NumeroLot = 0 Then
-                            NumeroLot = CInt(db.ExecuteScalar(CommandType.Text, "SELECT COALESCE(MAX(NumeroLot), 0) + 1 FROM dbo.FAC_LOT_PAIEMENTS WHERE CdOrganisme = @org AND CdAnnee = @an",
-                                                              New SqlParameter("@org", CodeOrganisme), New SqlParameter("@an", _CodeAnnee)))
-                        End If
-                        If DataState = DataState.Deleted AndAlso _IdLotPaiements > 0 Then
-                            Dim r = db.ExecuteNonQuery(CommandType.Text, "UPDATE dbo.FAC_FACTURE SET CdLotPaiements = NULL, OrdreLotPaiements = NULL WHERE CdLotPaiements = @lot",
-                                                       New SqlParameter("@lot", _IdLotPaiements))
-                            If Not r.Success Then
-                                LastError = r.Exception
-                                Return False
-                            End If
-                            _Factures = Nothing
-                        End If
-                    End Using
-                    Return MyBase.SaveToDatabase()
-                End Function)
+            If DataState = DataState.Deleted Then _Factures = Nothing
+            Return EnregistrerNumeroteDansAnnee("dbo.FAC_LOT_PAIEMENTS", "NumeroLot", "CdAnnee", _CodeAnnee, _NumeroLot, Sub(n) NumeroLot = n, _IdLotPaiements,
+                                                "UPDATE dbo.FAC_FACTURE SET CdLotPaiements = NULL, OrdreLotPaiements = NULL WHERE CdLotPaiements = @id")
         End Function
 
         Public Overrides Sub Reload()

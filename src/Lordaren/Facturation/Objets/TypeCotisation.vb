@@ -93,7 +93,7 @@ Namespace Global.Lordaren.Facturation.Objets
     End Class
 
     ''' <summary>Des types de cotisation.</summary>
-    Public Class TypeCotisationCollection
+    Partial Public Class TypeCotisationCollection
         Inherits BaseEntityCollection(Of TypeCotisation)
 
         ''' <summary>Les types de cotisation de l'organisme pour la campagne de cette année, par libellé.</summary>

@@ -25,7 +25,7 @@ Namespace Global.Lordaren.Facturation.Process.Export
     ''' L'interface des factures d'une demande validée vers la comptabilité Muse : un fichier des tiers et un fichier
     ''' des lignes de facture (séparés par des points-virgules), réunis dans un zip, que l'on envoie par courriel.
     ''' </summary>
-    Public Class ExportMuse
+    Partial Public Class ExportMuse
 
         Private ReadOnly _Demande As DemandeFacturation
 
@@ -40,7 +40,7 @@ Namespace Global.Lordaren.Facturation.Process.Export
         ''' <summary>Chaque facture doit avoir un numéro de tiers, un destinataire et une adresse complète ; dit à l'utilisateur ce qui manque.</summary>
         Public Function ValiderTiers() As Boolean
             Erreurs.Clear()
-            For Each f In _Demande.Factures
+            For Each f In FacturesExport
                 Dim manque As New List(Of String)
                 If String.IsNullOrWhiteSpace(f.NumTiers) Then manque.Add("numéro de tiers")
                 If String.IsNullOrWhiteSpace(f.Destinataire1) Then manque.Add("destinataire")
@@ -55,7 +55,7 @@ Namespace Global.Lordaren.Facturation.Process.Export
         ''' <summary>Écrit le zip de l'interface dans le dossier ; nombreMax limite le nombre de factures (0 : toutes).</summary>
         Public Function ExporterInterfaceFacture(dossier As String, nombreMax As Integer) As ExportFactureResult
             Dim r As New ExportFactureResult
-            Dim factures = _Demande.Factures.OrderBy(Function(f) f.NumTiers).ThenBy(Function(f) f.IdFacture).ToList
+            Dim factures = FacturesExport.OrderBy(Function(f) f.NumTiers).ThenBy(Function(f) f.IdFacture).ToList
             If nombreMax > 0 Then factures = factures.Take(nombreMax).ToList
             If factures.Count = 0 Then
                 r.Erreurs.Add("La demande ne contient aucune facture.")
@@ -67,16 +67,16 @@ Namespace Global.Lordaren.Facturation.Process.Export
                 r.TiersExternes.Add(f.NumTiers & " " & f.Destinataire1)
             Next
             Dim lignes As New StringBuilder("Demande;TypeFacture;Regroupement;Echeance;Facture;NumTiers;Libelle;Nombre;MontantUnitHT;TauxTva;HT;TVA;TTC" & vbCrLf)
-            Dim echeance = If(_Demande.DateEcheance = DateOnly.MinValue, "", _Demande.DateEcheance.ToString("dd/MM/yyyy"))
+            Dim echeance = If(_Demande Is Nothing OrElse _Demande.DateEcheance = DateOnly.MinValue, "", _Demande.DateEcheance.ToString("dd/MM/yyyy"))
             For Each f In factures
                 For Each a In f.Articles.ActiveItems
-                    lignes.AppendLine(Ligne(_Demande.LibelleNumeroDemandeComplet, _Demande.TypeFacture, _Demande.ModeRegroupementFactures, echeance,
+                    lignes.AppendLine(Ligne(LibellePiece, _Demande?.TypeFacture, _Demande?.ModeRegroupementFactures, echeance,
                                             f.LibelleNumeroFactureComplet, f.NumTiers, a.TarifArticleLibelle, Nombre(a.NombreElement), Nombre(a.MontantUnitBrutHT),
                                             Nombre(a.TarifArticleTauxTva), Nombre(a.NetHT), Nombre(a.NetTva), Nombre(a.NetTTC)))
                 Next
             Next
             Directory.CreateDirectory(dossier)
-            Dim nom = "MUSE_" & _Demande.LibelleNumeroDemandeComplet & "_" & Date.Now.ToString("yyyyMMddHHmmss") & ".zip"
+            Dim nom = "MUSE_" & LibellePiece & "_" & Date.Now.ToString("yyyyMMddHHmmss") & ".zip"
             Dim chemin = Path.Combine(dossier, nom)
             Using fs = File.Create(chemin), zip As New ZipArchive(fs, ZipArchiveMode.Create)
                 Ecrire(zip, "TIERS.csv", tiers.ToString)
