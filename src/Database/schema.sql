@@ -639,3 +639,6 @@ CREATE TABLE IF NOT EXISTS dbo.FAC_TRANSFERT_DETTE_ATM (
     NumeroOrdre integer NOT NULL DEFAULT 0
 );
 ALTER TABLE dbo.FAC_TRANSFERT_DETTE_ATM ADD COLUMN IF NOT EXISTS AnneeCompta varchar(2);
+-- Les bilans C.V.O des bordereaux (la maintenance les lit par bordereau)
+ALTER TABLE dbo.FAC_BILAN_CVO ADD COLUMN IF NOT EXISTS CdBordereau integer;
+ALTER TABLE dbo.FAC_BILAN_CVO ADD COLUMN IF NOT EXISTS CdBordereauATM integer;
