@@ -24,8 +24,11 @@ Namespace GallaTor.Winforms.KryptonToolkit.Controls
                                                        context As DataGridViewDataErrorContexts) As Object
             If TypeOf value Is Icon Then Return DirectCast(value, Icon).ToBitmap()
             If TypeOf value Is Image Then Return value
-            Return If(TypeOf cellStyle.NullValue Is Image, cellStyle.NullValue, Nothing)
+            ' No image shows an empty cell (Mono draws its error cross for Nothing).
+            Return If(TypeOf cellStyle.NullValue Is Image, cellStyle.NullValue, Aucune)
         End Function
+
+        Private Shared ReadOnly Aucune As New Bitmap(1, 1)
 
     End Class
 
