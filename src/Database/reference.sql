@@ -168,7 +168,7 @@ CROSS JOIN (VALUES
 INSERT INTO dbo.FAC_TYPE_COTISATION (CdOrganisme, CdCampagne, Espece, Libelle, CompatibleEdition, DepartementSelection) VALUES
     ('CARAE', to_char(current_date, 'YY'), NULL, 'Cotisation Chambre d''agriculture', 'APPCOT', 1),
     ('CARAE', to_char(current_date, 'YY'), NULL, 'Attestation de cotisation Chambre', 'ATTCOT', 0),
-    ('GDS67', to_char(current_date, 'YY'), 'BV', 'Cotisation GDS bovins', 'APPCOT', 0);
+    ('GDS67', to_char(current_date, 'YY'), 'BO', 'Cotisation GDS bovins', 'APPCOT', 0);
 
 -- Comptabilité : bordereaux d'encaissement (issue 10) : espèces des types de cotisation, ordres des paiements d'un
 -- bordereau (celui de ValRef 'O' ne se propose pas)
