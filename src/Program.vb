@@ -43,7 +43,9 @@ Public Module Program
                                       Dim f As New Forms.Compta.ValidePaiementQualiac(s)
                                       f.Init(True)
                                       Return f
-                                  End Function}
+                                  End Function},
+        {"DiversTraitements", Function(s) New Forms.Maintenance.DiversTraitements(s)},
+        {"FactRecalculStatut", Function(s) New Forms.Maintenance.FactRecalculStatut(s)}
     }
 
     ''' <summary>Les services que les écrans demandent, pour l'utilisateur du réglage "User" (par défaut le login du système).</summary>

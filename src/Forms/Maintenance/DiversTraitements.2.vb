@@ -11,6 +11,7 @@ Imports GallaTor.Objets.References
 Imports GallaTor.Winforms.KryptonToolkit.Forms
 Imports GallaTor.Extensions
 Imports GallaTor.TimeDateHelpers
+Imports Annee = GallaTor.Objets.References.Annee
 Imports GallaTor.UI.Core
 
 Namespace Forms.Maintenance

@@ -85,8 +85,8 @@ Partial Public NotInheritable Class DiversTraitements
                         d_p.Add(p.IdPaiement, p)
                     End If
                     If p.Bordereau IsNot Nothing Then
-                        If Not d_bo.ContainsKey(p.CodeBordereau) Then
-                            d_bo.Add(p.CodeBordereau, p.Bordereau)
+                        If Not d_bo.ContainsKey(p.CodeBordereau.GetValueOrDefault) Then
+                            d_bo.Add(p.CodeBordereau.GetValueOrDefault, p.Bordereau)
                         End If
                     End If
                 Next
@@ -133,7 +133,7 @@ Partial Public NotInheritable Class DiversTraitements
             ' Ordering by id keeps the articles of the new type in the same order as the old one.
             For Each a As TypeCotisationArticle In tcAncien.Articles.OrderBy(Function(a1) a1.IdTypeCotisationArticle)
                 Dim code_categorie As String = a.TarifArticle.CodeCategorie
-                Dim code_reference As String = a.TarifArticle.CodeReference
+                Dim code_reference As String = CStr(a.TarifArticle.CodeReference)
 
                 ' For bovine species, the IPGOC/FORF_ELEV tariff is swapped for IPGBO/FORF_ELEVA
                 ' under CARAE. The same swap appears at 202 and 324, and all three must stay
@@ -174,7 +174,7 @@ Partial Public NotInheritable Class DiversTraitements
             boNouveau.TypeBordereau = boAncien.TypeBordereau
             boNouveau.DateEmission = boAncien.DateEmission
             boNouveau.Organisme = Organisme.GetOrganisme("CARAE")
-            boNouveau.TypeCotisation = d_tc.Item(boAncien.CodeTypeCotisation)
+            boNouveau.TypeCotisation = d_tc.Item(boAncien.CodeTypeCotisation.GetValueOrDefault)
             boNouveau.ModeTri = boAncien.ModeTri
             ' Each payment of the old slip is detached (CodeBordereau = 0) and moved to the new
             ' slip. This leaves the old slip empty, so it is deleted at 234.
@@ -189,7 +189,7 @@ Partial Public NotInheritable Class DiversTraitements
             ' Totals are computed between two saves. Only the second save stores them.
             boNouveau.CalculerTotaux()
             If Not boNouveau.SaveToDatabase Then GoTo error_retour
-            If Not boNouveau.Reload Then GoTo error_retour
+            boNouveau.Reload()
 
             ' The keys of d_bo stay the old slip ids. The cleanup at 231 loads and deletes by
             ' those old ids.
@@ -221,7 +221,7 @@ Partial Public NotInheritable Class DiversTraitements
             Dim fac As Facture = co.Facture
             For Each a As Article In fac.Articles
                 Dim code_categorie As String = a.TarifArticle.CodeCategorie
-                Dim code_reference As String = a.TarifArticle.CodeReference
+                Dim code_reference As String = CStr(a.TarifArticle.CodeReference)
 
                 If tco.Espece.ValRef = "BO" And code_categorie = "IPGOC" And code_reference = "FORF_ELEV" Then
                     '!!ATTENTION DONNEE EN DUR!!
@@ -361,7 +361,7 @@ fin:
             Dim fac As Facture = co.Facture
             For Each a As Article In fac.Articles
                 Dim code_categorie As String = a.TarifArticle.CodeCategorie
-                Dim code_reference As String = a.TarifArticle.CodeReference
+                Dim code_reference As String = CStr(a.TarifArticle.CodeReference)
 
                 If tco.Espece.ValRef = "BO" And code_categorie = "IPGOC" And code_reference = "FORF_ELEV" Then
                     '!!ATTENTION DONNEE EN DUR!!

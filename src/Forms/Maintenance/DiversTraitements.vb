@@ -367,8 +367,9 @@ Namespace Forms.Maintenance
             If lstDemFac IsNot Nothing AndAlso lstDemFac.Count <> 0 Then
 
                 Me.CursorSetHourglass()
-                ' The progress bar is re-sized to the request count of each year.
+                ' The progress bar is re-sized to the request count of each year, and counts again from 0.
                 Me.ProgressBarInitialize(lstDemFac.Count)
+                intCpt2 = 0
                 For Each objDemande As DemandeFacturation In lstDemFac
                     intCpt2 += 1
                     Me.ProgressBarSetValue(intCpt2)

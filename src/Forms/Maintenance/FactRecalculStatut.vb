@@ -186,10 +186,9 @@ Public NotInheritable Class FactRecalculStatut
         _Factures = Nothing
 
         '-- Sécurité - Contrôles des filtres
-        If (ctlAnnee.Annee Is Nothing) OrElse (cmbTypePrestation.SelectedModel Is Nothing) Then
+        If (ctlAnnee.Annee Is Nothing) OrElse (radPrestation.Checked AndAlso cmbTypePrestation.SelectedModel Is Nothing) Then
             ' Leaves _Factures as Nothing. The click handler's CompteElements then shows 0 and
-            ' disables the start button. A service type must be selected here even when "Toutes
-            ' les prestations" is checked.
+            ' disables the start button. A service type is needed only when "Prestation" is checked.
             Exit Sub
         End If
 

@@ -142,9 +142,9 @@ Namespace GallaTor.Data
             Return If(dt.Rows.Count = 0, Nothing, dt.Rows(0))
         End Function
 
-        ''' <summary>A date as a literal of the given SQL ('dd/MM/yyyy', read under DateStyle DMY).</summary>
+        ''' <summary>A date (and its time) as the given SQL writes it between quotes: ISO, read alike under any DateStyle.</summary>
         Public Function FormatSqlDate(d As Date) As String
-            Return "'" & d.ToString("dd/MM/yyyy", Globalization.CultureInfo.InvariantCulture) & "'"
+            Return d.ToString("yyyy-MM-dd HH:mm:ss", Globalization.CultureInfo.InvariantCulture)
         End Function
 
         Private Function Run(Of TResult)(sql As String, parameters As SqlParameter(), work As Func(Of NpgsqlCommand, TResult)) As TResult

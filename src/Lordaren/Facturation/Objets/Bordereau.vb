@@ -222,7 +222,7 @@ Namespace Global.Lordaren.Facturation.Objets
 
         Public ReadOnly Property CodeEspece As String
             Get
-                Return TypeCotisation?.Espece
+                Return TypeCotisation?.CodeEspece
             End Get
         End Property
 
@@ -423,7 +423,7 @@ Namespace Global.Lordaren.Facturation.Objets
             End If
             Return EnregistrerNumeroteDansAnnee("dbo.FAC_BORDEREAU", "NumeroOrdre", "AnneeCompta", _CodeAnnee, _NumeroOrdre, Sub(n) NumeroOrdre = n, _IdBordereau,
                                                 "UPDATE dbo.FAC_PAIEMENT SET CdBordereau = NULL, DtValidation = NULL WHERE CdBordereau = @id",
-                                                AddressOf EnregistrerPaiements)
+                                                Function() EnregistrerPaiements() AndAlso EnregistrerBilanCvo())
         End Function
 
         ''' <summary>Fait entrer dans le bordereau enregistré les paiements qu'on y a mis.</summary>

@@ -740,11 +740,6 @@ Namespace Global.Lordaren.Facturation.Objets
             Next
         End Sub
 
-        ''' <summary>Ajoute une commande par ligne de la table.</summary>
-        Public Overloads Sub Fill(modifiable As Boolean, dt As DataTable)
-            Fill(dt)
-        End Sub
-
         ''' <summary>Lit les lignes, factures et éditions de chaque commande.</summary>
         Public Sub ForceLoadItemsRelatedElements()
             For Each c In Me

@@ -10,7 +10,7 @@ Namespace Global.Lordaren.Facturation.Objets
         Inherits EntiteOrganisme
 
         Private _IdComplementCotisation As Integer
-        Private _CodeTypeCotisation As Integer?
+        Private _CodeTypeCotisation As Integer
         Private _CodeAnnee As String
         Private _NumeroTiers As String
         Private _SecteurCL As String
@@ -29,11 +29,11 @@ Namespace Global.Lordaren.Facturation.Objets
         End Property
 
         <Column("CdTypeCotisation")>
-        Public Property CodeTypeCotisation As Integer?
+        Public Property CodeTypeCotisation As Integer
             Get
                 Return _CodeTypeCotisation
             End Get
-            Set(value As Integer?)
+            Set(value As Integer)
                 SetValue(_CodeTypeCotisation, value)
             End Set
         End Property
@@ -100,10 +100,13 @@ Namespace Global.Lordaren.Facturation.Objets
             End Set
         End Property
 
-        Public ReadOnly Property Annee As Annee
+        Public Property Annee As Annee
             Get
                 Return If(String.IsNullOrEmpty(_CodeAnnee), Nothing, New Annee(_CodeAnnee))
             End Get
+            Set(value As Annee)
+                CodeAnnee = value?.Notation2Chiffres
+            End Set
         End Property
 
         Public ReadOnly Property LibelleAnnee As String

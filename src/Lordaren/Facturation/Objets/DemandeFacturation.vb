@@ -27,7 +27,7 @@ Namespace Global.Lordaren.Facturation.Objets
         Private _ModeRegroupementFactures As String
         Private _DateCreation As DateOnly
         Private _UserCreation As String
-        Private _DateValidation As Date
+        Private _DateValidation As DateOnly
         Private _UserValidation As String
         Private _DateEcheance As DateOnly
         Private _DateReglement As DateOnly
@@ -140,11 +140,11 @@ Namespace Global.Lordaren.Facturation.Objets
         End Property
 
         <Column("DtValidation")>
-        Public Property DateValidation As Date
+        Public Property DateValidation As DateOnly
             Get
                 Return _DateValidation
             End Get
-            Set(value As Date)
+            Set(value As DateOnly)
                 SetValue(_DateValidation, value)
             End Set
         End Property
@@ -438,7 +438,7 @@ Namespace Global.Lordaren.Facturation.Objets
                 UserMessage.MessageWarning("Validation impossible", "Une demande de prélèvements doit avoir une date d'échéance.")
                 Return False
             End If
-            DateValidation = Date.Today
+            DateValidation = DateOnly.FromDateTime(Date.Today)
             UserValidation = UtilisateurCourant()
             Return True
         End Function
@@ -458,7 +458,7 @@ Namespace Global.Lordaren.Facturation.Objets
         Public Sub EvaluateStatutFactures()
             For Each f In Factures
                 If HasValidation Then
-                    f.MettreEnFacturation(_DateValidation)
+                    f.MettreEnFacturation(_DateValidation.ToDateTime(TimeOnly.MinValue))
                 Else
                     f.OterMiseEnFacturation()
                 End If

@@ -103,6 +103,11 @@ Namespace Global.Lordaren.Facturation.Objets
             Return DirectCast(valeur, T)
         End Function
 
+        ''' <summary>L'objet lié <paramref name="nom"/> de ce code sera relu à la prochaine demande.</summary>
+        Protected Sub OublierLie(nom As String, code As Object)
+            _Lies.Remove(nom & "|" & Convert.ToString(code, Globalization.CultureInfo.InvariantCulture))
+        End Sub
+
     End Class
 
 End Namespace

@@ -909,6 +909,7 @@ Namespace Global.Lordaren.Facturation.Objets
                         Next
                         If Not _Paiements.SaveToDatabase() Then Return False
                     End If
+                    If Not EnregistrerBilanCvo() Then Return False
                     Return True
                 End Function)
         End Function
@@ -955,7 +956,7 @@ Namespace Global.Lordaren.Facturation.Objets
     End Class
 
     ''' <summary>Une liste de factures.</summary>
-    Public Class FactureCollection
+    Partial Public Class FactureCollection
         Inherits BaseEntityCollection(Of Facture)
 
         Public Shared Function NewInstance() As FactureCollection

@@ -10,12 +10,12 @@ Namespace Global.Lordaren.Facturation.Objets
     ''' recherche de ces cotisations se restreint à un département.
     ''' </summary>
     <Table("dbo.FAC_TYPE_COTISATION", "IdTypeCotisation")>
-    Public Class TypeCotisation
+    Partial Public Class TypeCotisation
         Inherits EntiteOrganisme
 
         Private _IdTypeCotisation As Integer
         Private _CodeCampagne As String
-        Private _Espece As String
+        Private _CodeEspece As String
         Private _Libelle As String
         Private _CompatibleEdition As String
         Private _DepartementSelectionEnum As DepartementSelectionEnum
@@ -41,13 +41,14 @@ Namespace Global.Lordaren.Facturation.Objets
             End Set
         End Property
 
+        ''' <summary>Le code de l'espèce ("BO", "OC"…).</summary>
         <Column("Espece")>
-        Public Property Espece As String
+        Public Property CodeEspece As String
             Get
-                Return _Espece
+                Return _CodeEspece
             End Get
             Set(value As String)
-                SetValue(_Espece, value)
+                SetValue(_CodeEspece, value)
             End Set
         End Property
 

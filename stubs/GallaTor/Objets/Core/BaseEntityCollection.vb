@@ -158,6 +158,16 @@ Namespace GallaTor.Objets.Core
             ResetBindings()
         End Sub
 
+        ''' <summary>Adds the entities themselves; with updatable, their changes are told to the list's bindings.</summary>
+        Public Sub Fill(updatable As Boolean, items As IEnumerable(Of T))
+            Fill(updatable, False, items)
+        End Sub
+
+        ''' <summary>Adds one entity per row of the table.</summary>
+        Public Sub Fill(updatable As Boolean, dt As DataTable)
+            Fill(dt)
+        End Sub
+
         ''' <summary>Saves every changed entity, telling each write (DataSaved) or failure (DataSaveError); deleted ones leave the list.</summary>
         Public Overridable Function SaveToDatabase() As Boolean
             Dim ok = True
