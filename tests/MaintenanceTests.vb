@@ -249,6 +249,21 @@ Public Class DiversTraitementsTests
     End Sub
 
     <Fact>
+    Public Sub Treatment22CancelsTheCieInvoiceOfACancelledInvoice()
+        Maintenance.Cotisations("23")
+        Db.Execute("UPDATE dbo.FAC_FACTURE SET Annule = -1, Statut = 'AN', DtAnnulation = '2023-06-01', UserAnnulation = 'compta', MotifAnnulation = 'Doublon' WHERE IdFacture = 401")
+
+        Maintenance.Traiter(22)
+
+        Dim cie = CInt(Valeur("SELECT f.IdFacture FROM dbo.FAC_FACTURE f JOIN dbo.FAC_COMPL_COTISATION c ON c.IdComplCotisation = f.CdComplCotisation WHERE c.CdTypeCotisation <> 5"))
+        Assert.Equal(-1, CInt(Valeur("SELECT Annule FROM dbo.FAC_FACTURE WHERE IdFacture = @p0", cie)))
+        Assert.Equal("Doublon", Valeur("SELECT MotifAnnulation FROM dbo.FAC_FACTURE WHERE IdFacture = @p0", cie))
+        Assert.Equal("AN", Valeur("SELECT Statut FROM dbo.FAC_FACTURE WHERE IdFacture = 401"))
+        Assert.Equal("compta", Valeur("SELECT UserAnnulation FROM dbo.FAC_FACTURE WHERE IdFacture = 401"))
+        Assert.Equal(40D, CDec(Valeur("SELECT NetHT FROM dbo.FAC_FACTURE WHERE IdFacture = 401")))
+    End Sub
+
+    <Fact>
     Public Sub Treatment22RunAgainSkipsTheTypesAlreadySplit()
         Maintenance.Cotisations("23")
         Maintenance.Traiter(22)
@@ -258,16 +273,25 @@ Public Class DiversTraitementsTests
     End Sub
 
     <Fact>
-    Public Sub Treatment24SplitsThe2024CotisationsWithTheExistingCiePrestations()
+    Public Sub Treatment24SplitsThe2024CotisationsIntoTheirBillingRequest()
         Maintenance.Cotisations("24")
         Db.Execute("INSERT INTO dbo.FAC_PRESTATIONS (IdPrestation, CdOrganisme, CdCategorie, CodePrestation, LibellePrestation, DtDebValidite) VALUES " &
                    "(12, 'CAIAE', 'IPGBO', 'CIE_BOV', 'Cotisation CIE Bovine', '2023-01-01'), (13, 'CAIAE', 'IPGOC', 'CIE_OC', 'Cotisation CIE Ovine/Caprine', '2023-01-01')")
+
+        Db.Execute("INSERT INTO dbo.FAC_DEMANDE_FACTURATION (IdDemFact, CdOrganisme, Annee, NumeroOrdre, TypeFacture, DtCreation, DtValidation, NbFactures, TotalTTC) VALUES (3, 'CAIAE', '24', 1, 'F', '2024-03-01', '2024-03-05', 1, 58)")
+        Db.Execute("UPDATE dbo.FAC_FACTURE SET CdDemandeFact = 3 WHERE IdFacture = 401")
+        Db.Execute("UPDATE dbo.FAC_ARTICLE SET OctagriCleRdo = 'RDO-9' WHERE CdFacture = 401")
 
         Assert.Contains("avec succ", Maintenance.Traiter(24))
 
         Assert.Equal(12, CInt(Valeur("SELECT CdPrestation FROM dbo.FAC_TYPE_COTISATION WHERE Libelle = 'Bovins (CIE)'")))
         Assert.Equal(40D, CDec(Valeur("SELECT NetHT FROM dbo.FAC_FACTURE WHERE IdFacture = 401")))
-        Assert.Equal(18D, CDec(Valeur("SELECT f.NetHT FROM dbo.FAC_FACTURE f JOIN dbo.FAC_COMPL_COTISATION c ON c.IdComplCotisation = f.CdComplCotisation WHERE c.CdTypeCotisation <> 5")))
+        Dim cie = CInt(Valeur("SELECT f.IdFacture FROM dbo.FAC_FACTURE f JOIN dbo.FAC_COMPL_COTISATION c ON c.IdComplCotisation = f.CdComplCotisation WHERE c.CdTypeCotisation <> 5"))
+        Assert.Equal(18D, CDec(Valeur("SELECT NetHT FROM dbo.FAC_FACTURE WHERE IdFacture = @p0", cie)))
+        Assert.Equal(3, CInt(Valeur("SELECT CdDemandeFact FROM dbo.FAC_FACTURE WHERE IdFacture = @p0", cie)))
+        Assert.Equal("RDO-9_CVO", Valeur("SELECT OctagriCleRdo FROM dbo.FAC_ARTICLE WHERE CdFacture = @p0", cie))
+        Assert.Equal(2, CInt(Valeur("SELECT NbFactures FROM dbo.FAC_DEMANDE_FACTURATION WHERE IdDemFact = 3")))
+        Assert.Equal(58D, CDec(Valeur("SELECT TotalTTC FROM dbo.FAC_DEMANDE_FACTURATION WHERE IdDemFact = 3")))
     End Sub
 
     <Fact>

@@ -60,11 +60,15 @@ Namespace GallaTor.Data
             End Get
         End Property
 
+        ''' <summary>The transaction this worker began, rolled back if it is still open when the worker is disposed.</summary>
+        Private _Begun As Guid
+
         Public Function BeginTransaction() As Guid
             If _Current IsNot Nothing Then Throw New InvalidOperationException("A transaction is already open.")
             Dim t As New OpenTransaction With {.Id = Guid.NewGuid, .Connection = OpenConnection()}
             t.Transaction = t.Connection.BeginTransaction()
             _Current = t
+            _Begun = t.Id
             Return t.Id
         End Function
 
@@ -189,6 +193,7 @@ Namespace GallaTor.Data
 #End Region
 
         Public Overridable Sub Dispose() Implements IDisposable.Dispose
+            If _Current IsNot Nothing AndAlso _Current.Id = _Begun Then EndTransaction(_Begun, False)
         End Sub
 
     End Class
