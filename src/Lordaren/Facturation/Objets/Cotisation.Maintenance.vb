@@ -417,12 +417,12 @@ Namespace Global.Lordaren.Facturation.Objets
 
         ''' <summary>
         ''' Refait la facture de la cotisation (la crée au besoin) : une ligne par article du type dont la quantité
-        ''' n'est pas nulle, au tarif de l'article ; les autres lignes sont supprimées. Enregistre la facture (rien à faire sans type).
+        ''' n'est pas nulle, au tarif de l'article ; les autres lignes sont supprimées. Enregistre la facture (rien à faire sans type ni sans articles du type).
         ''' </summary>
         Public Function RegenererFacture() As Boolean
             If _VerrouRegenerer OrElse IdComplementCotisation = 0 Then Return True
             Dim type = TypeCotisation
-            If type Is Nothing Then Return True
+            If type Is Nothing OrElse type.Articles.Count = 0 Then Return True
             Dim f = Facture
             If f Is Nothing Then
                 f = New Facture With {.CodeComplementCotisation = IdComplementCotisation, .DateCreation = Date.Now,
