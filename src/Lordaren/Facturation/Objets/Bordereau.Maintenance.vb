@@ -218,15 +218,4 @@ Namespace Global.Lordaren.Facturation.Objets
 
     End Class
 
-    Partial Public Class Paiement
-
-        ''' <summary>Le bordereau du paiement, ou Nothing.</summary>
-        Public ReadOnly Property Bordereau As Bordereau
-            Get
-                Return If(CodeBordereau.GetValueOrDefault = 0, Nothing, Global.Lordaren.Facturation.Objets.Bordereau.Load(CodeBordereau.Value))
-            End Get
-        End Property
-
-    End Class
-
 End Namespace
