@@ -956,7 +956,7 @@ Namespace Global.Lordaren.Facturation.Objets
     End Class
 
     ''' <summary>Une liste de factures.</summary>
-    Partial Public Class FactureCollection
+    Public Class FactureCollection
         Inherits BaseEntityCollection(Of Facture)
 
         Public Shared Function NewInstance() As FactureCollection

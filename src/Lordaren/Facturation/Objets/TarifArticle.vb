@@ -9,7 +9,7 @@ Namespace Global.Lordaren.Facturation.Objets
 
     ''' <summary>Un tarif d'une référence d'article : son prix unitaire HT et son imputation, valables entre deux dates.</summary>
     <Table("dbo.FAC_TARIF_ARTICLE", "IdTarifArticle")>
-    Partial Public Class TarifArticle
+    Public Class TarifArticle
         Inherits EntiteOrganisme
 
         ''' <summary>Un tarif (un élément comptable) est valable à @date (sa fin vide : sans fin).</summary>

@@ -10,7 +10,7 @@ Namespace Global.Lordaren.Facturation.Objets
     ''' recherche de ces cotisations se restreint à un département.
     ''' </summary>
     <Table("dbo.FAC_TYPE_COTISATION", "IdTypeCotisation")>
-    Partial Public Class TypeCotisation
+    Public Class TypeCotisation
         Inherits EntiteOrganisme
 
         Private _IdTypeCotisation As Integer
