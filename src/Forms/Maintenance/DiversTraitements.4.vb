@@ -189,7 +189,7 @@ Partial Public NotInheritable Class DiversTraitements
             ' Totals are computed between two saves. Only the second save stores them.
             boNouveau.CalculerTotaux()
             If Not boNouveau.SaveToDatabase Then GoTo error_retour
-            boNouveau.Reload()
+            If Not boNouveau.Reload Then GoTo error_retour
 
             ' The keys of d_bo stay the old slip ids. The cleanup at 231 loads and deletes by
             ' those old ids.

@@ -199,10 +199,11 @@ Namespace Global.Lordaren.Facturation.Editions
         End Function
 
         ''' <summary>Relit l'édition ; ses impressions seront relues à la demande.</summary>
-        Public Overrides Sub Reload()
-            MyBase.Reload()
+        Public Overrides Function Reload() As Boolean
+            Dim ok = MyBase.Reload()
             _Suivis = Nothing
-        End Sub
+            Return ok
+        End Function
 
         ''' <summary>Enregistre l'édition puis ses nouvelles impressions, dans une transaction (celle en cours s'il y en a une).</summary>
         Public Overrides Function SaveToDatabase() As Boolean

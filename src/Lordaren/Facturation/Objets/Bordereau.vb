@@ -437,11 +437,12 @@ Namespace Global.Lordaren.Facturation.Objets
             Return _Paiements.SaveToDatabase()
         End Function
 
-        Public Overrides Sub Reload()
-            MyBase.Reload()
+        Public Overrides Function Reload() As Boolean
+            Dim ok = MyBase.Reload()
             _Factures = Nothing
             _Paiements = Nothing
-        End Sub
+            Return ok
+        End Function
 
         Public Overrides Sub Fill(row As DataRow)
             MyBase.Fill(row)

@@ -667,13 +667,14 @@ Namespace Global.Lordaren.Facturation.Objets
         End Sub
 
         ''' <summary>Relit la commande ; ses lignes, sa facture et ses éditions seront relues à la demande.</summary>
-        Public Overrides Sub Reload()
-            MyBase.Reload()
+        Public Overrides Function Reload() As Boolean
+            Dim ok = MyBase.Reload()
             _Articles = Nothing
             _Facture = Nothing
             _FactureLue = False
             ReloadRelatedEditions()
-        End Sub
+            Return ok
+        End Function
 
         Public Overrides Sub Fill(row As DataRow)
             MyBase.Fill(row)

@@ -495,11 +495,10 @@ Namespace Global.Lordaren.Facturation.Objets
         End Function
 
         ''' <summary>Relit la cotisation ; vrai si elle existe encore.</summary>
-        Public Shadows Function Reload() As Boolean
+        Public Overrides Function Reload() As Boolean
             _BilanCvo = Nothing
             OublierLie("Facture", IdComplementCotisation)
-            MyBase.Reload()
-            Return Load(IdComplementCotisation) IsNot Nothing
+            Return MyBase.Reload()
         End Function
 
         ''' <summary>Reporte sur une autre cotisation (celle de l'ATM) le recensement et la CVO de celle-ci.</summary>

@@ -534,12 +534,13 @@ Namespace Global.Lordaren.Facturation.Objets
             End Select
         End Function
 
-        Public Overrides Sub Reload()
-            MyBase.Reload()
+        Public Overrides Function Reload() As Boolean
+            Dim ok = MyBase.Reload()
             _Factures = Nothing
             _Imputations = Nothing
             _Tarifications = Nothing
-        End Sub
+            Return ok
+        End Function
 
         Public Shadows Function Copy() As DemandeFacturation
             Dim c = DirectCast(MyBase.Copy(), DemandeFacturation)

@@ -915,12 +915,13 @@ Namespace Global.Lordaren.Facturation.Objets
         End Function
 
         ''' <summary>Relit la facture ; ses lignes, paiements et objets liés seront relus à la demande.</summary>
-        Public Overrides Sub Reload()
-            MyBase.Reload()
+        Public Overrides Function Reload() As Boolean
+            Dim ok = MyBase.Reload()
             _Articles = Nothing
             _Paiements = Nothing
             InvalidateRelatedEditions()
-        End Sub
+            Return ok
+        End Function
 
         Public Overrides Sub Fill(row As DataRow)
             MyBase.Fill(row)

@@ -118,11 +118,12 @@ Namespace Global.Lordaren.Facturation.Objets
             Return ok
         End Function
 
-        Public Overrides Sub Reload()
-            MyBase.Reload()
+        Public Overrides Function Reload() As Boolean
+            Dim ok = MyBase.Reload()
             OublierTitre()
             _Saisie = False
-        End Sub
+            Return ok
+        End Function
 
     End Class
 

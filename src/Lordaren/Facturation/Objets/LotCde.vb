@@ -200,10 +200,11 @@ Namespace Global.Lordaren.Facturation.Objets
                 End Function)
         End Function
 
-        Public Overrides Sub Reload()
-            MyBase.Reload()
+        Public Overrides Function Reload() As Boolean
+            Dim ok = MyBase.Reload()
             _Commandes = Nothing
-        End Sub
+            Return ok
+        End Function
 
         Public Overrides Sub Fill(row As DataRow)
             MyBase.Fill(row)

@@ -216,10 +216,11 @@ Namespace Global.Lordaren.Facturation.Objets
                                                 "UPDATE dbo.FAC_FACTURE SET CdLotPaiements = NULL, OrdreLotPaiements = NULL WHERE CdLotPaiements = @id")
         End Function
 
-        Public Overrides Sub Reload()
-            MyBase.Reload()
+        Public Overrides Function Reload() As Boolean
+            Dim ok = MyBase.Reload()
             _Factures = Nothing
-        End Sub
+            Return ok
+        End Function
 
         Public Overrides Sub Fill(row As DataRow)
             MyBase.Fill(row)

@@ -293,11 +293,12 @@ Namespace Global.Lordaren.Facturation.Objets
                 End Function)
         End Function
 
-        Public Overrides Sub Reload()
-            MyBase.Reload()
+        Public Overrides Function Reload() As Boolean
+            Dim ok = MyBase.Reload()
             _Restes = Nothing
             _Factures = Nothing
-        End Sub
+            Return ok
+        End Function
 
         ''' <summary>Le titre part sans restes gardés.</summary>
         Friend Sub OublierRestes()

@@ -335,10 +335,9 @@ Namespace Global.Lordaren.Facturation.Objets
         End Function
 
         ''' <summary>Relit le type ; vrai s'il existe encore.</summary>
-        Public Shadows Function Reload() As Boolean
+        Public Overrides Function Reload() As Boolean
             _Articles = Nothing
-            MyBase.Reload()
-            Return Load(IdTypeCotisation) IsNot Nothing
+            Return MyBase.Reload()
         End Function
 
         ''' <summary>Le type d'une campagne, d'une espèce, d'un organisme, d'un département et d'un sous-type, ou Nothing (gardé en mémoire jusqu'à <see cref="ResetDictionary"/>).</summary>

@@ -232,15 +232,17 @@ Namespace GallaTor.Objets.Core
             Return r.Success
         End Function
 
-        ''' <summary>Reads the object again from the database.</summary>
-        Public Overrides Sub Reload()
-            If HasNoKey Then Return
+        ''' <summary>Reads the object again from the database; False when it is no longer there.</summary>
+        Public Overrides Function Reload() As Boolean
+            If HasNoKey Then Return False
             Using db As New DataWorker
                 Dim ps As New List(Of SqlParameter)
                 Dim row = db.GetDataRow(CommandType.Text, "SELECT * FROM " & Map.Table & " WHERE " & KeyClause(ps), ps.ToArray)
-                If row IsNot Nothing Then Fill(row)
+                If row Is Nothing Then Return False
+                Fill(row)
+                Return True
             End Using
-        End Sub
+        End Function
 
 #End Region
 

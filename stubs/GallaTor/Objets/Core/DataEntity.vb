@@ -5,8 +5,8 @@ Namespace GallaTor.Objets.Core
     ''' <summary>An object read from the database.</summary>
     Public MustInherit Class DataEntity
 
-        ''' <summary>Reads the object again from the database.</summary>
-        Public MustOverride Sub Reload()
+        ''' <summary>Reads the object again from the database; False when it is no longer there.</summary>
+        Public MustOverride Function Reload() As Boolean
 
     End Class
 
