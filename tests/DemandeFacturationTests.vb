@@ -115,7 +115,7 @@ Public Class FactAFacturerTests
                 Ui.Find(Of Button)(d, "Btn_Creer").PerformClick()
             End Sub)
         Ui.Find(Of Button)(_Form, "Btn_CreerDemandeFact").PerformClick()
-        Assert.Equal(1L, Db.Scalar("SELECT COUNT(*) FROM dbo.FAC_DEMANDE_FACTURATION WHERE CdOrganisme = 'CARAE' AND NumeroOrdre = 1 AND TypeFacture = 'F' AND NbFactures = 2 AND TotalTTC = 180 AND LibelleObjet = 'Boucles 2021'"))
+        Assert.Equal(1L, Db.Scalar("SELECT COUNT(*) FROM dbo.FAC_DEMANDE_FACTURATION WHERE CdOrganisme = 'CARAE' AND NumeroOrdre = 1 AND TypeFacture = 'F' AND NbFactures = 2 AND TotalTTC = 180 AND LibelleObjet = 'Boucles 2021' AND ModeRegroupement = 'F'"))
         Assert.Equal(2L, Db.Scalar("SELECT COUNT(*) FROM dbo.FAC_FACTURE f JOIN dbo.FAC_DEMANDE_FACTURATION d ON d.IdDemFact = f.CdDemandeFact"))
         Assert.Contains("Elle regroupe 2 factures", GallaTor.UI.Core.UserMessage.LastMessage)
         Assert.Equal(1, Grid.Rows.Count)

@@ -87,6 +87,9 @@ Namespace GallaTor.Winforms.KryptonToolkit.Controls
             If _ComboBox.Items.Count > 0 Then
                 _WantedValue = DirectCast(_ComboBox.Items(0), ComboItem).Value
                 SelectIndex(0)
+                ' The screen's own choice is written to the bound object as WinForms does on the next EndEdit
+                ' (which Mono's binding manager does not pull).
+                PushUserEdit(NameOf(SelectedValue))
             End If
         End Sub
 
