@@ -31,6 +31,19 @@ Namespace GallaTor.Winforms.KryptonToolkit.Controls
             If content IsNot Nothing Then Clipboard.SetDataObject(content)
         End Sub
 
+        ''' <summary>A function key pressed while a cell is edited is told to the grid's KeyDown (Mono's editing
+        ''' control keeps it, and a grid in EditOnEnter mode is always editing).</summary>
+        Protected Overrides Function ProcessKeyPreview(ByRef m As Message) As Boolean
+            Const WM_KEYDOWN As Integer = &H100
+            Dim key = CType(CInt(m.WParam) And Keys.KeyCode, Keys)
+            If m.Msg = WM_KEYDOWN AndAlso EditingControl IsNot Nothing AndAlso key >= Keys.F1 AndAlso key <= Keys.F24 Then
+                Dim e As New KeyEventArgs(key Or ModifierKeys)
+                OnKeyDown(e)
+                If e.Handled Then Return True
+            End If
+            Return MyBase.ProcessKeyPreview(m)
+        End Function
+
         Protected Overrides Sub OnCellMouseClick(e As DataGridViewCellMouseEventArgs)
             MyBase.OnCellMouseClick(e)
             Dim where = PointToClient(Cursor.Position)
@@ -56,6 +69,49 @@ Namespace GallaTor.Winforms.KryptonToolkit.Controls
                 e.Value = String.Empty
                 e.FormattingApplied = True
             End If
+            ' A list column shows the DisplayMember of the choice whose ValueMember is the cell's value (Mono shows the value).
+            Dim choice = ComboChoice(e.ColumnIndex, e.Value, True)
+            If choice IsNot Nothing Then
+                e.Value = ComboMember(choice, DirectCast(Columns(e.ColumnIndex), DataGridViewComboBoxColumn).DisplayMember)
+                e.FormattingApplied = True
+            End If
+        End Sub
+
+        ' Mono's list cells (DataGridViewComboBoxColumn bound to a list, with ValueMember and DisplayMember) open their
+        ' editor on the first choice and write the chosen DisplayMember to the row. As in .NET, the editor opens on the
+        ' cell's choice and the row gets the choice's ValueMember.
+
+        ''' <summary>The choice of the list column at columnIndex whose ValueMember (or DisplayMember) is value.</summary>
+        Private Function ComboChoice(columnIndex As Integer, value As Object, byValue As Boolean) As Object
+            Dim col = If(columnIndex >= 0 AndAlso columnIndex < Columns.Count, TryCast(Columns(columnIndex), DataGridViewComboBoxColumn), Nothing)
+            Dim list = If(col Is Nothing, Nothing, TryCast(col.DataSource, IList))
+            If list Is Nothing OrElse value Is Nothing OrElse String.IsNullOrEmpty(col.ValueMember) OrElse String.IsNullOrEmpty(col.DisplayMember) Then Return Nothing
+            Dim member = If(byValue, col.ValueMember, col.DisplayMember)
+            Return list.Cast(Of Object).FirstOrDefault(Function(x) Object.Equals(ComboMember(x, member), value))
+        End Function
+
+        Private Shared Function ComboMember(item As Object, member As String) As Object
+            Return TypeDescriptor.GetProperties(item).Find(member, True)?.GetValue(item)
+        End Function
+
+        Protected Overrides Sub OnEditingControlShowing(e As DataGridViewEditingControlShowingEventArgs)
+            MyBase.OnEditingControlShowing(e)
+            Dim combo = TryCast(e.Control, ComboBox)
+            If combo IsNot Nothing AndAlso CurrentCell IsNot Nothing AndAlso ComboChoice(CurrentCell.ColumnIndex, CurrentCell.Value, True) IsNot Nothing Then
+                combo.SelectedValue = CurrentCell.Value
+            End If
+        End Sub
+
+        Protected Overrides Sub OnCellValueChanged(e As DataGridViewCellEventArgs)
+            If e.RowIndex >= 0 AndAlso ComboChoice(e.ColumnIndex, Rows(e.RowIndex).Cells(e.ColumnIndex).Value, True) Is Nothing Then
+                Dim choice = ComboChoice(e.ColumnIndex, Rows(e.RowIndex).Cells(e.ColumnIndex).Value, False)
+                If choice IsNot Nothing Then
+                    ' Setting the value raises this again, with the ValueMember.
+                    Rows(e.RowIndex).Cells(e.ColumnIndex).Value = ComboMember(choice, DirectCast(Columns(e.ColumnIndex), DataGridViewComboBoxColumn).ValueMember)
+                    Return
+                End If
+            End If
+            MyBase.OnCellValueChanged(e)
         End Sub
 
         Private Shared ReadOnly RaiseCurrentChanged As Reflection.MethodInfo = GetType(BindingSource).GetMethod("OnCurrentChanged", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
