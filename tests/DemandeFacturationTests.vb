@@ -296,6 +296,7 @@ Public Class GestDemFactTests
         Bouton("Btn_ViewDetail").PerformClick()
         Assert.Equal(1L, Db.Scalar("SELECT COUNT(*) FROM dbo.FAC_FACTURE WHERE CdDemandeFact = 1"))
         Assert.Equal(1L, Db.Scalar("SELECT COUNT(*) FROM dbo.FAC_DEMANDE_FACTURATION WHERE IdDemFact = 1 AND NbFactures = 1"))
+        Assert.Equal(3L, Db.Scalar("SELECT COUNT(*) FROM dbo.FAC_FACTURE WHERE CdOrganisme = 'CARAE' AND Annee = '21' AND TypeFacture = 'F'"))
     End Sub
 
     <Fact>

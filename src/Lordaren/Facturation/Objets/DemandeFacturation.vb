@@ -199,6 +199,7 @@ Namespace Global.Lordaren.Facturation.Objets
             End Get
             Set(value As String)
                 SetValue(_ModeTransmission, value)
+                OnPropertyChanged(NameOf(LibelleModeTransmission))
             End Set
         End Property
 
@@ -289,7 +290,8 @@ Namespace Global.Lordaren.Facturation.Objets
         Public ReadOnly Property Factures As FactureCollection
             Get
                 If _Factures Is Nothing Then
-                    _Factures = New FactureCollection
+                    ' An invoice taken out of the request leaves it; it is not deleted.
+                    _Factures = New FactureCollection With {.DeleteOnListRemove = False}
                     If _IdDemFact <> 0 Then _Factures.FillWhere("CdDemandeFact = @id ORDER BY IdFacture", New SqlParameter("@id", _IdDemFact))
                 End If
                 Return _Factures

@@ -776,13 +776,13 @@ Namespace Global.Lordaren.Facturation.Objets
 
         Public ReadOnly Property LibelleNumeroDemandeComplet As String
             Get
-                Return If(HasDemandeFacturation, LibelleNumero(_CodeDemandeFacturation.Value), Nothing)
+                Return If(HasDemandeFacturation, DemandeFacturation.Load(_CodeDemandeFacturation.Value)?.LibelleNumeroDemandeComplet, Nothing)
             End Get
         End Property
 
         Public ReadOnly Property LibelleLotPaiementsComplet As String
             Get
-                Return If(HasLotPaiements, LibelleNumero(_CodeLotPaiements.Value), Nothing)
+                Return If(HasLotPaiements, LotPaiements.Load(_CodeLotPaiements.Value)?.LibelleNumeroLotComplet, Nothing)
             End Get
         End Property
 
