@@ -407,17 +407,25 @@ Namespace GallaTor.Winforms.KryptonToolkit.Forms
                 Case InitialFormPosition.CenterScreen
                     StartPosition = FormStartPosition.CenterScreen
                 Case InitialFormPosition.CenterParent
-                    StartPosition = If(owner Is Nothing, FormStartPosition.CenterScreen, FormStartPosition.CenterParent)
+                    ' Centred on the owner and kept on its screen, as WinForms does (Mono lets a wider dialog leave the screen).
+                    If owner Is Nothing Then
+                        StartPosition = FormStartPosition.CenterScreen
+                    Else
+                        PlaceOnScreen(owner, owner.Left + (owner.Width - Width) \ 2, owner.Top + (owner.Height - Height) \ 2)
+                    End If
                 Case InitialFormPosition.ParentRight
                     If owner Is Nothing Then
                         StartPosition = FormStartPosition.CenterScreen
                     Else
-                        Dim area As Rectangle = Screen.FromControl(owner).WorkingArea
-                        StartPosition = FormStartPosition.Manual
-                        Location = New Point(Math.Max(area.Left, Math.Min(owner.Right, area.Right - Width)),
-                                             Math.Max(area.Top, Math.Min(owner.Top, area.Bottom - Height)))
+                        PlaceOnScreen(owner, owner.Right, owner.Top)
                     End If
             End Select
+        End Sub
+
+        Private Sub PlaceOnScreen(owner As Form, left As Integer, top As Integer)
+            Dim area As Rectangle = Screen.FromControl(owner).WorkingArea
+            StartPosition = FormStartPosition.Manual
+            Location = New Point(Math.Max(area.Left, Math.Min(left, area.Right - Width)), Math.Max(area.Top, Math.Min(top, area.Bottom - Height)))
         End Sub
 
         Private Shared Function OwnerForm(owner As IWin32Window) As Form
