@@ -100,6 +100,13 @@ Namespace GallaTor.Winforms.KryptonToolkit.Controls
             End Set
         End Property
 
+        ''' <summary>The inner panel takes the new size at once, even while the designer holds the layout, so the
+        ''' anchors of its controls are measured against their final container.</summary>
+        Protected Overrides Sub OnClientSizeChanged(e As EventArgs)
+            MyBase.OnClientSizeChanged(e)
+            If Panel IsNot Nothing Then Panel.Bounds = DisplayRectangle
+        End Sub
+
         Public Sub BeginInit() Implements ISupportInitialize.BeginInit
             SuspendLayout()
         End Sub
