@@ -20,8 +20,19 @@ Namespace GallaTor.Winforms.KryptonToolkit.Controls
             AddHandler _TextBox.Validating, Sub(sender, e) OnValidating(e)
         End Sub
 
+        Private _Typing As Boolean
+
         Private Sub TextBox_TextChanged(sender As Object, e As EventArgs)
-            OnTextChanged(EventArgs.Empty)
+            ' A binding updated on property change writes what is typed; the bound object's value told back
+            ' (formatted) does not replace the text being typed, and a half-typed value that does not read yet
+            ' is left for later, as in WinForms (Mono's binding throws).
+            _Typing = Not _Setting
+            Try
+                OnTextChanged(EventArgs.Empty)
+            Catch ex As ArgumentException When _Typing
+            Finally
+                _Typing = False
+            End Try
             If Not _Setting Then PushUserEdit(NameOf(Text))
         End Sub
 
@@ -32,7 +43,7 @@ Namespace GallaTor.Winforms.KryptonToolkit.Controls
                 Return _TextBox.Text
             End Get
             Set(value As String)
-                If IsPushing OrElse _TextBox.Text = If(value, String.Empty) Then Return
+                If IsPushing OrElse _Typing OrElse _TextBox.Text = If(value, String.Empty) Then Return
                 _Setting = True
                 Try
                     _TextBox.Text = value
