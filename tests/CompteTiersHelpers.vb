@@ -30,7 +30,7 @@ Public NotInheritable Class CompteTiers
         Db.Execute("INSERT INTO dbo.OCT_ENTREPRISE (CodeEntreprise, NumeroComptabilite, Civilite, Nom, Adresse1, CodePostal, Commune, Pays) VALUES " &
                    "('E123', 'C0042', 'M.', 'DUPONT JEAN', '2 RTE DE LA FERME', '67100', 'STRASBOURG', 'FRANCE')")
         Db.Execute("INSERT INTO dbo.OCT_COMMANDE (CleRdo, CodeEntreprise, Titre, EnCours, LibelleStatut, MontantHT, MontantTVA, MontantTTC) VALUES " &
-                   "('RDO-1', 'E123', 'Conseil cultures', -1, 'En cours', 100, 20, 120), ('RDO-2', 'E123', 'Formation', 0, 'Terminée', 40, 8, 48)")
+                   "('RDO-1', 'E123', 'Conseil cultures', 120, 'En cours', 100, 20, 120), ('RDO-2', 'E123', 'Formation', 0, 'Terminée', 40, 8, 48)")
         Db.Execute("INSERT INTO dbo.FAC_COMPL_COTISATION (IdComplCotisation, CdOrganisme, Annee, NumeroTiers, SecteurCL, DtValeur, DtCreation, Commentaire) VALUES " &
                    "(7, 'CAIAE', '24', '67123456', 'S12', '2024-03-01', '2024-03-01 10:00', 'Cotisation bovine')")
         Db.Execute("INSERT INTO dbo.FAC_CATEGORIE_PRESTATION VALUES ('CARAE','IDEN','Identification',0,NULL)")

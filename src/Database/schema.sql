@@ -123,12 +123,12 @@ CREATE TABLE dbo.OCT_ENTREPRISE (
     Pays varchar(50)
 );
 
--- CleRdo: the key the invoices and their articles hold (OctagriCleRdo)
+-- CleRdo: the key the invoices and their articles hold (OctagriCleRdo); EnCours: what is still to pay
 CREATE TABLE dbo.OCT_COMMANDE (
     CleRdo varchar(30) PRIMARY KEY,
     CodeEntreprise varchar(20) REFERENCES dbo.OCT_ENTREPRISE,
     Titre varchar(150) NOT NULL,
-    EnCours smallint NOT NULL DEFAULT 0,
+    EnCours numeric(12,2) NOT NULL DEFAULT 0,
     LibelleStatut varchar(50),
     MontantHT numeric(12,2) NOT NULL DEFAULT 0,
     MontantTVA numeric(12,2) NOT NULL DEFAULT 0,

@@ -55,7 +55,7 @@ Namespace Lordaren.Octagri.Objets
         Public Property CleRdo As String
         Public Property CodeEntreprise As String
         Public Property Titre As String
-        Public Property EnCours As Boolean
+        Public Property EnCours As Decimal
         Public Property LibelleStatut As String
         Public Property MontantHT As Decimal
         Public Property MontantTVA As Decimal
@@ -71,7 +71,7 @@ Namespace Lordaren.Octagri.Objets
         Friend Shared Function FromRow(r As DataRow) As CommandeOctagri
             Return New CommandeOctagri With {
                 .CleRdo = CStr(r("CleRdo")), .CodeEntreprise = Texte(r("CodeEntreprise")),
-                .Titre = Texte(r("Titre")), .EnCours = CInt(r("EnCours")) <> 0,
+                .Titre = Texte(r("Titre")), .EnCours = CDec(r("EnCours")),
                 .LibelleStatut = Texte(r("LibelleStatut")),
                 .MontantHT = CDec(r("MontantHT")), .MontantTVA = CDec(r("MontantTVA")), .MontantTtc = CDec(r("MontantTTC"))}
         End Function
