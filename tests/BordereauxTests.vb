@@ -125,7 +125,7 @@ Public Class EncaisBordereauxTests
 
     <Fact>
     Public Sub DetailAndTitlesOfTheSlipAreShown()
-        Dim factures As Integer = -1, titres As String() = Nothing, lectureSeule As Boolean
+        Dim factures As Integer = -1, titres As String() = Nothing, lectureSeule As Boolean, facture As String = Nothing
         Ui.WhenDialogShows(Of DetailLot)(
             Sub(d)
                 factures = Ui.Find(Of DataGridView)(d, "dGrid_Factures").Rows.Count
@@ -141,11 +141,19 @@ Public Class EncaisBordereauxTests
                 Dim g = d.Controls.Find("dGrid_Factures", True).OfType(Of DataGridView).Single
                 titres = g.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("Col_LibelleNumeroTitre").FormattedValue)).OrderBy(Function(t) t).ToArray
                 lectureSeule = g.Columns("Col_LibelleNumeroTitre").ReadOnly
+                ' An invoice of the titles opens with the program's services.
+                Ui.WhenDialogShows(Of Global.Lordaren.Facturation.Winforms.KryptonToolkit.Forms.MajFacture)(
+                    Sub(m)
+                        facture = m.Text
+                        m.Close()
+                    End Sub)
+                Ui.Find(Of Button)(d, "Btn_ViewDetail").PerformClick()
                 d.Close()
             End Sub)
         Cliquer("Btn_MajTitres")
         Assert.Equal({"501", "502"}, titres)
         Assert.True(lectureSeule)
+        Assert.NotNull(facture)
     End Sub
 
     <Fact>

@@ -44,7 +44,8 @@ Namespace GallaTor.Winforms.KryptonToolkit.Forms
         ''' <summary>A screen that resolves what it needs from <paramref name="services"/>.</summary>
         Public Sub New(services As IServiceProvider)
             MyBase.New()
-            Me.Services = services
+            ' A screen built from data alone resolves from the services the program's screens were built with.
+            Me.Services = If(services, Global.GallaTor.Winforms.KryptonToolkit.Controls.KryptonUserControl.AmbientServices)
             ' Controls that load while the designer builds them (before they have a parent) find the services here.
             If services IsNot Nothing Then Global.GallaTor.Winforms.KryptonToolkit.Controls.KryptonUserControl.AmbientServices = services
 
@@ -80,7 +81,7 @@ Namespace GallaTor.Winforms.KryptonToolkit.Forms
 
 #Region "Services and life cycle"
 
-        ''' <summary>The service provider the screen was built with (Nothing for the parameterless constructor).</summary>
+        ''' <summary>The service provider the screen was built with (for the parameterless constructor, the program's).</summary>
         <Browsable(False), DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)>
         Public ReadOnly Property Services As IServiceProvider
 
