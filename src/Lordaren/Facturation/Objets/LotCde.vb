@@ -174,30 +174,28 @@ Namespace Global.Lordaren.Facturation.Objets
         ''' commandes, dans une même transaction ; supprimé, ses commandes redeviennent en cours.
         ''' </summary>
         Public Overrides Function SaveToDatabase() As Boolean
-            Return Transaction.Executer(
-                Function()
-                    Using db As New DataWorker
-                        If DataState = DataState.Added AndAlso _NumeroLot = 0 Then
-                            NumeroLot = CInt(db.ExecuteScalar(CommandType.Text, "SELECT COALESCE(MAX(NumeroLot), 0) + 1 FROM dbo.FAC_LOT_CDE WHERE CdOrganisme = @org AND CdAnnee = @an",
-                                                              New SqlParameter("@org", CodeOrganisme), New SqlParameter("@an", _CodeAnnee)))
-                        End If
-                        If Not MyBase.SaveToDatabase() Then Return False
-                        If DataState = DataState.Deleted OrElse _Commandes Is Nothing Then Return True
-                        Dim ids = _Commandes.Where(Function(c) c.IdCommande > 0).Select(Function(c) c.IdCommande).ToArray
-                        Dim r = db.ExecuteNonQuery(CommandType.Text, "UPDATE dbo.FAC_CDE_COMMANDE SET CdLotCommandes = @lot WHERE IdCommande = ANY(@ids)",
-                                                   New SqlParameter("@lot", _IdLotCommande), New SqlParameter("@ids", ids))
-                        If Not r.Success Then
-                            LastError = r.Exception
-                            Return False
-                        End If
-                        For Each c In _Commandes
-                            Dim id = c.LockDataStateValue
-                            c.CodeLotCommandes = _IdLotCommande
-                            c.UnlockDataStateValue(id)
-                        Next
-                        Return True
-                    End Using
-                End Function)
+            Return EnregistrerNumeroteDansAnnee("dbo.FAC_LOT_CDE", "NumeroLot", "CdAnnee", _CodeAnnee, _NumeroLot, Sub(n) NumeroLot = n, _IdLotCommande,
+                                                "UPDATE dbo.FAC_CDE_COMMANDE SET CdLotCommandes = NULL WHERE CdLotCommandes = @id",
+                                                AddressOf RattacherCommandes)
+        End Function
+
+        Private Function RattacherCommandes() As Boolean
+            If DataState = DataState.Deleted OrElse _Commandes Is Nothing Then Return True
+            Dim ids = _Commandes.Where(Function(c) c.IdCommande > 0).Select(Function(c) c.IdCommande).ToArray
+            Using db As New DataWorker
+                Dim r = db.ExecuteNonQuery(CommandType.Text, "UPDATE dbo.FAC_CDE_COMMANDE SET CdLotCommandes = @lot WHERE IdCommande = ANY(@ids)",
+                                           New SqlParameter("@lot", _IdLotCommande), New SqlParameter("@ids", ids))
+                If Not r.Success Then
+                    LastError = r.Exception
+                    Return False
+                End If
+            End Using
+            For Each c In _Commandes
+                Dim id = c.LockDataStateValue
+                c.CodeLotCommandes = _IdLotCommande
+                c.UnlockDataStateValue(id)
+            Next
+            Return True
         End Function
 
         Public Overrides Function Reload() As Boolean
