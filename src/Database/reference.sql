@@ -170,7 +170,7 @@ INSERT INTO dbo.FAC_TYPE_COTISATION (CdOrganisme, CdCampagne, Espece, Libelle, C
     ('CARAE', to_char(current_date, 'YY'), NULL, 'Attestation de cotisation Chambre', 'ATTCOT', 0),
     ('GDS67', to_char(current_date, 'YY'), 'BO', 'Cotisation GDS bovins', 'APPCOT', 0);
 
--- Comptabilité : bordereaux d'encaissement (issue 10) : espèces des types de cotisation, ordres des paiements d'un
+-- Comptabilité : bordereaux d'encaissement : espèces des types de cotisation, ordres des paiements d'un
 -- bordereau (celui de ValRef 'O' ne se propose pas)
 INSERT INTO dbo.FAC_REF_DIVERS (TypeRef, Code, Libelle, LibelleCourt, ValRef, Ordre) VALUES
     ('FAESPE', 'BO', 'Bovins', 'Bovins', 'BO', 1),

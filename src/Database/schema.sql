@@ -1,5 +1,7 @@
 -- Schema of the program's database (PostgreSQL stand-in for the SQL Server the code was written for).
 -- Names are those the given SQL uses, unquoted. Flags the given SQL writes as -1/0 are smallint.
+-- No notice from the drop (no schema yet on a new database, or the objects it cascades to)
+SET client_min_messages = warning;
 DROP SCHEMA IF EXISTS dbo CASCADE;
 CREATE SCHEMA dbo;
 
@@ -155,11 +157,6 @@ CREATE TABLE dbo.FAC_OFFRE_SERVICE (
     Detail varchar(250)
 );
 
-CREATE TABLE dbo.FAC_REF_ARTICLE (
-    IdReference serial PRIMARY KEY,
-    CdOffreService integer REFERENCES dbo.FAC_OFFRE_SERVICE
-);
-
 -- Paramètres : prestations
 CREATE TABLE dbo.FAC_CATEGORIE_PRESTATION (
     CdOrganisme varchar(10) NOT NULL REFERENCES dbo.IS_ORGANISME,
@@ -183,12 +180,6 @@ CREATE TABLE dbo.FAC_PRESTATIONS (
     DtDebValidite date NOT NULL,
     DtFinValidite date,
     FOREIGN KEY (CdOrganisme, CdCategorie) REFERENCES dbo.FAC_CATEGORIE_PRESTATION
-);
-
--- Commandes (the orders' own columns come with the order screens)
-CREATE TABLE dbo.FAC_CDE_COMMANDE (
-    IdCommande serial PRIMARY KEY,
-    CdPrestation integer REFERENCES dbo.FAC_PRESTATIONS
 );
 
 -- Editions : modèles de documents imprimés par publipostage, historique des éditions et de leurs impressions
@@ -264,16 +255,19 @@ CREATE TABLE dbo.FAC_CATEGORIE_ARTICLE (
     PRIMARY KEY (CdOrganisme, IdCategorie)
 );
 
--- The references (created above with the service offers) belong to a category.
-ALTER TABLE dbo.FAC_REF_ARTICLE
-    ADD COLUMN CdOrganisme varchar(10),
-    ADD COLUMN CdCategorie varchar(10),
-    ADD COLUMN LibelleReference varchar(150),
-    ADD COLUMN TypeSpecial varchar(10),
-    ADD COLUMN CodeExterne varchar(50),
-    ADD COLUMN EstArticleCotisation smallint NOT NULL DEFAULT 0,
-    ADD COLUMN ReferenceFournisseur varchar(50),
-    ADD FOREIGN KEY (CdOrganisme, CdCategorie) REFERENCES dbo.FAC_CATEGORIE_ARTICLE;
+-- The references belong to a category, and to a service offer (CdOffreService).
+CREATE TABLE dbo.FAC_REF_ARTICLE (
+    IdReference serial PRIMARY KEY,
+    CdOffreService integer REFERENCES dbo.FAC_OFFRE_SERVICE,
+    CdOrganisme varchar(10),
+    CdCategorie varchar(10),
+    LibelleReference varchar(150),
+    TypeSpecial varchar(10),
+    CodeExterne varchar(50),
+    EstArticleCotisation smallint NOT NULL DEFAULT 0,
+    ReferenceFournisseur varchar(50),
+    FOREIGN KEY (CdOrganisme, CdCategorie) REFERENCES dbo.FAC_CATEGORIE_ARTICLE
+);
 
 CREATE TABLE dbo.FAC_TARIF_ARTICLE (
     IdTarifArticle serial PRIMARY KEY,
@@ -329,27 +323,29 @@ CREATE TABLE dbo.FAC_LOT_CDE (
     FOREIGN KEY (CdOrganisme, CdCategorieLot) REFERENCES dbo.FAC_CATEGORIE_PRESTATION
 );
 
--- The order table (created above with the services) gets the order's own columns.
-ALTER TABLE dbo.FAC_CDE_COMMANDE
-    ADD COLUMN CdOrganisme varchar(10) REFERENCES dbo.IS_ORGANISME,
-    ADD COLUMN CdAnnee varchar(2),
-    ADD COLUMN TypeFacture varchar(1),
-    ADD COLUMN TypePaiement varchar(1),
-    ADD COLUMN DetailPaiement varchar(250),
-    ADD COLUMN BonCommandeUid varchar(50),
-    ADD COLUMN DtValeur date,
-    ADD COLUMN DtRealisationPrestation date,
-    ADD COLUMN TypeTiers smallint,
-    ADD COLUMN NumTiers varchar(8),
-    ADD COLUMN NumDetenteur varchar(8),
-    ADD COLUMN Commentaire varchar(500),
-    ADD COLUMN MoisCL varchar(2),
-    ADD COLUMN SecteurCL varchar(20),
-    ADD COLUMN TauxRemise numeric(6,4) NOT NULL DEFAULT 0,
-    ADD COLUMN CdFabricant varchar(10),
-    ADD COLUMN CdLotCommandes integer REFERENCES dbo.FAC_LOT_CDE ON DELETE SET NULL,
-    ADD COLUMN DtCreation timestamp,
-    ADD COLUMN UserCreation varchar(50);
+CREATE TABLE dbo.FAC_CDE_COMMANDE (
+    IdCommande serial PRIMARY KEY,
+    CdPrestation integer REFERENCES dbo.FAC_PRESTATIONS,
+    CdOrganisme varchar(10) REFERENCES dbo.IS_ORGANISME,
+    CdAnnee varchar(2),
+    TypeFacture varchar(1),
+    TypePaiement varchar(1),
+    DetailPaiement varchar(250),
+    BonCommandeUid varchar(50),
+    DtValeur date,
+    DtRealisationPrestation date,
+    TypeTiers smallint,
+    NumTiers varchar(8),
+    NumDetenteur varchar(8),
+    Commentaire varchar(500),
+    MoisCL varchar(2),
+    SecteurCL varchar(20),
+    TauxRemise numeric(6,4) NOT NULL DEFAULT 0,
+    CdFabricant varchar(10),
+    CdLotCommandes integer REFERENCES dbo.FAC_LOT_CDE ON DELETE SET NULL,
+    DtCreation timestamp,
+    UserCreation varchar(50)
+);
 
 CREATE TABLE dbo.FAC_CDE_ARTICLE (
     IdCdeArticle serial PRIMARY KEY,
@@ -362,6 +358,21 @@ CREATE TABLE dbo.FAC_CDE_ARTICLE (
     Observations varchar(255)
 );
 
+-- Comptabilité : les lots de paiements (les reçus passés ensemble en comptabilité) ; DtCompta : jour de la
+-- validation (NULL : lot non validé). Une facture d'un lot y a son rang (OrdreLotPaiements).
+CREATE TABLE dbo.FAC_LOT_PAIEMENTS (
+    IdLotPaiements serial PRIMARY KEY,
+    CdOrganisme varchar(10) NOT NULL REFERENCES dbo.IS_ORGANISME,
+    CdAnnee varchar(2) NOT NULL,
+    NumeroLot integer NOT NULL,
+    Libelle varchar(100),
+    Commentaire varchar(500),
+    DtCreation date NOT NULL,
+    DtCompta date,
+    UserValidation varchar(50),
+    UNIQUE (CdOrganisme, CdAnnee, NumeroLot)
+);
+
 -- Statut: 'AT' to be billed, 'PA' paid…; Annule: -1 cancelled
 CREATE TABLE dbo.FAC_FACTURE (
     IdFacture serial PRIMARY KEY,
@@ -371,7 +382,7 @@ CREATE TABLE dbo.FAC_FACTURE (
     CdCommande integer REFERENCES dbo.FAC_CDE_COMMANDE ON DELETE CASCADE,
     CdComplCotisation integer,
     CdDemandeFact integer,
-    CdLotPaiements integer,
+    CdLotPaiements integer REFERENCES dbo.FAC_LOT_PAIEMENTS,
     CdMuseTitre integer,
     CdBordereauATM integer,
     TypeFacture varchar(1) NOT NULL,
@@ -410,7 +421,8 @@ CREATE TABLE dbo.FAC_FACTURE (
     UserAnnulation varchar(50),
     MotifAnnulation varchar(250),
     OctagriCleRdo varchar(50),
-    OctagriUserCreation varchar(50)
+    OctagriUserCreation varchar(50),
+    OrdreLotPaiements smallint
 );
 
 CREATE TABLE dbo.FAC_ARTICLE (
@@ -442,7 +454,9 @@ CREATE TABLE dbo.FAC_PAIEMENT (
     Origine varchar(10),
     DtValidation date,
     CdBordereau integer,
-    EstIncident smallint NOT NULL DEFAULT 0
+    EstIncident smallint NOT NULL DEFAULT 0,
+    CdTypeValidation varchar(1),
+    DtConstatIncidentPaiement date
 );
 
 -- Comptabilité : demandes de facturation, calendrier des prélèvements, titres ; les factures à facturer
@@ -478,7 +492,10 @@ CREATE TABLE dbo.FAC_ECHEANCE_PREL_AUTO (
     DtEcheance date NOT NULL UNIQUE,
     DtReglement date NOT NULL
 );
--- Titles the accounting gives the invoices (FAC_FACTURE.CdMuseTitre); AnneeTitre: 2 digits
+-- Titles the accounting gives the invoices (FAC_FACTURE.CdMuseTitre); AnneeTitre: 2 digits. Titres Muse et restes
+-- Muse (MajRestesMuse, ValidePaiementMuse) : le titre tel que Muse le tient : son client Muse (nature et code), sa
+-- relance (niveau 0 : aucune) ; les restes du fichier des restes intégrés aux titres (Lettrage : celui du fichier ;
+-- ResteAPayer : le montant restant dû)
 CREATE TABLE dbo.FAC_MUSE_TITRE (
     IdMuseTitre serial PRIMARY KEY,
     CdOrganisme varchar(10) REFERENCES dbo.IS_ORGANISME,
@@ -488,44 +505,30 @@ CREATE TABLE dbo.FAC_MUSE_TITRE (
     TypeFacture varchar(1),
     TotalTTC numeric(12,2) NOT NULL DEFAULT 0,
     ResteAPayer numeric(12,2) NOT NULL DEFAULT 0,
-    IndicateurSynchroMuse smallint NOT NULL DEFAULT 0
+    IndicateurSynchroMuse smallint NOT NULL DEFAULT 0,
+    NatureTiers varchar(10),
+    CodeTiers varchar(20),
+    DtDerniereRelance date,
+    NiveauRelance smallint NOT NULL DEFAULT 0
+);
+CREATE TABLE dbo.FAC_MUSE_RESTE (
+    IdMuseReste serial PRIMARY KEY,
+    CdMuseTitre integer,
+    CdComptabilite varchar(3),
+    Lettrage varchar(30),
+    NatureTiers varchar(10),
+    CodeTiers varchar(20),
+    ResteAPayer numeric(12,2) NOT NULL DEFAULT 0
 );
 -- Invoices waiting for a billing request: in none, not cancelled, still to bill, of a billed type
 CREATE VIEW dbo.V_FAC_A_FACTURER AS
 SELECT f.IdFacture AS IDFacture, f.CdOrganisme, f.Annee, f.CdPrestation, f.TypeFacture
 FROM dbo.FAC_FACTURE f
 WHERE f.CdDemandeFact IS NULL AND f.Annule = 0 AND f.Statut = 'AT' AND f.TypeFacture IN ('F', 'P', 'O');
--- Slips: of payments (FAC_PAIEMENT.CdBordereau) and of ATM CVO transfers (FAC_FACTURE.CdBordereauATM)
-CREATE TABLE dbo.FAC_BORDEREAU (
-    IdBordereau serial PRIMARY KEY,
-    CdOrganisme varchar(10) REFERENCES dbo.IS_ORGANISME,
-    Annee varchar(2),
-    NumeroOrdre integer NOT NULL DEFAULT 0,
-    DtValidation date,
-    NbPaiements integer NOT NULL DEFAULT 0,
-    Total numeric(12,2) NOT NULL DEFAULT 0
-);
-CREATE TABLE dbo.FAC_BORDEREAU_ATM (
-    IdBordereauAtm serial PRIMARY KEY,
-    CdOrganisme varchar(10) REFERENCES dbo.IS_ORGANISME,
-    Annee varchar(2),
-    NumeroOrdre integer NOT NULL DEFAULT 0
-);
-CREATE TABLE dbo.FAC_TRANSFERT_DETTE_ATM (
-    IdTransfertDetteAtm serial PRIMARY KEY,
-    CdOrganisme varchar(10) REFERENCES dbo.IS_ORGANISME,
-    Annee varchar(2),
-    NumeroOrdre integer NOT NULL DEFAULT 0
-);
--- CVO of a cotisation's invoice, and the slips that transfer it
-CREATE TABLE dbo.FAC_BILAN_CVO (
-    IdBilanCvo serial PRIMARY KEY,
-    CdFacture integer REFERENCES dbo.FAC_FACTURE ON DELETE CASCADE,
-    CdTransfertDetteAtm integer REFERENCES dbo.FAC_TRANSFERT_DETTE_ATM
-);
 
 -- Compte tiers : les compléments de cotisation que des factures facturent (CdComplCotisation), les
--- diminutions de recette portées sur les titres des factures
+-- diminutions de recette portées sur les titres des factures. Les cotisations portent le recensement et la CVO
+-- déclarés (nombres de têtes, UBE, forfaits).
 CREATE TABLE dbo.FAC_COMPL_COTISATION (
     IdComplCotisation serial PRIMARY KEY,
     CdOrganisme varchar(10) NOT NULL REFERENCES dbo.IS_ORGANISME,
@@ -542,7 +545,28 @@ CREATE TABLE dbo.FAC_COMPL_COTISATION (
     AvecForfaitCvoBovins smallint NOT NULL DEFAULT 0,
     AvecCvoOvinsCaprins smallint NOT NULL DEFAULT 0,
     AvecCvoOvins smallint NOT NULL DEFAULT 0,
-    AvecCvoCaprins smallint NOT NULL DEFAULT 0
+    AvecCvoCaprins smallint NOT NULL DEFAULT 0,
+    TypeFacture varchar(50),
+    ModeNombreBovins varchar(50),
+    CdOrganismePrestation varchar(50),
+    Categorie varchar(50),
+    AdherantNotifElec smallint NOT NULL DEFAULT 0,
+    NombreBovins integer NOT NULL DEFAULT 0,
+    UbeVache numeric(10,2) NOT NULL DEFAULT 0,
+    UbeAutreBovins numeric(10,2) NOT NULL DEFAULT 0,
+    AvecForfaitCvoOC smallint NOT NULL DEFAULT 0,
+    AvecNewForfaitCvoOC smallint NOT NULL DEFAULT 0,
+    AnneeRecensementOC varchar(50),
+    OvinsLaitReproducteurs integer NOT NULL DEFAULT 0,
+    OvinsViandeReproducteurs integer NOT NULL DEFAULT 0,
+    OvinsLaitNesAnneePassee integer NOT NULL DEFAULT 0,
+    OvinsViandeNesAnneePassee integer NOT NULL DEFAULT 0,
+    OvinsEngraissesAnneePassee integer NOT NULL DEFAULT 0,
+    CaprinsLaitReproducteurs integer NOT NULL DEFAULT 0,
+    CaprinsViandeReproducteurs integer NOT NULL DEFAULT 0,
+    CaprinsLaitNesAnneePassee integer NOT NULL DEFAULT 0,
+    CaprinsViandeNesAnneePassee integer NOT NULL DEFAULT 0,
+    CaprinsEngraissesAnneePassee integer NOT NULL DEFAULT 0
 );
 
 CREATE TABLE dbo.FAC_DIMINUTION (
@@ -556,26 +580,10 @@ CREATE TABLE dbo.FAC_DIMINUTION (
     Commentaire varchar(250)
 );
 
--- Comptabilité : les lots de paiements (les reçus passés ensemble en comptabilité) ; DtCompta : jour de la
--- validation (NULL : lot non validé). Une facture d'un lot y a son rang (OrdreLotPaiements).
-CREATE TABLE dbo.FAC_LOT_PAIEMENTS (
-    IdLotPaiements serial PRIMARY KEY,
-    CdOrganisme varchar(10) NOT NULL REFERENCES dbo.IS_ORGANISME,
-    CdAnnee varchar(2) NOT NULL,
-    NumeroLot integer NOT NULL,
-    Libelle varchar(100),
-    Commentaire varchar(500),
-    DtCreation date NOT NULL,
-    DtCompta date,
-    UserValidation varchar(50),
-    UNIQUE (CdOrganisme, CdAnnee, NumeroLot)
-);
-ALTER TABLE dbo.FAC_FACTURE ADD COLUMN OrdreLotPaiements smallint;
-ALTER TABLE dbo.FAC_FACTURE ADD FOREIGN KEY (CdLotPaiements) REFERENCES dbo.FAC_LOT_PAIEMENTS;
-
 -- Editions de masse des cotisations : les types de cotisation d'une campagne (CompatibleEdition : le type de
 -- document de leurs modèles ; DepartementSelection : 0 aucun, 1 facultatif, 2 obligatoire) et leurs articles,
--- les cotisations liées entre elles (un groupe par IdGroupe), et la vue des cotisations facturées
+-- les cotisations liées entre elles (un groupe par IdGroupe), et la vue des cotisations facturées.
+-- Un type de cotisation porte aussi ses réglages et sa prestation.
 CREATE TABLE dbo.FAC_TYPE_COTISATION (
     IdTypeCotisation serial PRIMARY KEY,
     CdOrganisme varchar(10) NOT NULL REFERENCES dbo.IS_ORGANISME,
@@ -583,14 +591,43 @@ CREATE TABLE dbo.FAC_TYPE_COTISATION (
     Espece varchar(2),
     Libelle varchar(150) NOT NULL,
     CompatibleEdition varchar(10),
-    DepartementSelection smallint NOT NULL DEFAULT 0
+    DepartementSelection smallint NOT NULL DEFAULT 0,
+    CdPrestation integer,
+    ModeSelection varchar(150),
+    CdDepartement integer NOT NULL DEFAULT 0,
+    CdSousTypeCotisation varchar(150),
+    CdOrganismePrestation varchar(150),
+    DtRechercheActifOC date,
+    TauxMinRemiseNotifElec numeric(12,4) NOT NULL DEFAULT 0,
+    AvecRemiseNotifElec smallint NOT NULL DEFAULT 0,
+    MinimumNombreBovins integer NOT NULL DEFAULT 0,
+    MaximumNombreBovins integer NOT NULL DEFAULT 0,
+    AvecRemboursementN98 smallint NOT NULL DEFAULT 0,
+    FranchiseRemboursementN98 numeric(12,4) NOT NULL DEFAULT 0,
+    OnlyActifsDateJourTraitement smallint NOT NULL DEFAULT 0,
+    AvecForfaitNotifElec smallint NOT NULL DEFAULT 0,
+    AvecCotisationCpb smallint NOT NULL DEFAULT 0,
+    AvecDocumentCirculationOC smallint NOT NULL DEFAULT 0,
+    AvecForfaitElevageVolaille smallint NOT NULL DEFAULT 0,
+    AvecDetailVolaille smallint NOT NULL DEFAULT 0,
+    AvecFactBouclesN10 smallint NOT NULL DEFAULT 0,
+    AvecFactBouclesR2Elec smallint NOT NULL DEFAULT 0,
+    NombreBovinsArrondi smallint NOT NULL DEFAULT 0,
+    AvecArticleFacultatif smallint NOT NULL DEFAULT 0,
+    TitreArticleFacultatif varchar(150)
 );
 
+-- ModeDecompte : le mode de décompte d'un article (FIXE : la quantité fixe ; NBBOV : les bovins ; CVO_B, CVO_BF,
+-- CVO_O, CVO_C, CVO_OC, CVO_ZF : la CVO d'une espèce, comme FAC_DIMINUTION.EspeceCVO)
 CREATE TABLE dbo.FAC_TYPE_COTIS_ARTICLES (
     IdTypeCotisationArticle serial PRIMARY KEY,
     CdTypeCotisation integer NOT NULL REFERENCES dbo.FAC_TYPE_COTISATION ON DELETE CASCADE,
     CdTarifArticle integer REFERENCES dbo.FAC_TARIF_ARTICLE,
-    Rang integer NOT NULL DEFAULT 0
+    Rang integer NOT NULL DEFAULT 0,
+    ModeDecompte varchar(10),
+    QuantiteFixe numeric(12,2) NOT NULL DEFAULT 0,
+    Facultatif smallint NOT NULL DEFAULT 0,
+    FacultatifActiveDefaut smallint NOT NULL DEFAULT 0
 );
 
 CREATE TABLE dbo.FAC_LIAISON_COTISATION (
@@ -604,153 +641,76 @@ SELECT f.*, c.IdComplCotisation, c.CdTypeCotisation, c.CdComplCotisTrfAtm, c.CdT
 FROM dbo.FAC_FACTURE f
 INNER JOIN dbo.FAC_COMPL_COTISATION c ON f.CdComplCotisation = c.IdComplCotisation;
 
--- Comptabilité : bordereaux d'encaissement (issue 10). Un bordereau regroupe les paiements d'un mode (TypeBordereau,
--- FATYPA) des cotisations d'un type, numéroté dans l'exercice comptable (AnneeCompta) de l'organisme ; ModeTri
--- (FAMTBO) : l'ordre de ses paiements ; NbTitres : ses factures qui ont reçu leur titre ; DtEnvoiFichierCompta : la
+-- Slips: of payments (FAC_PAIEMENT.CdBordereau) and of ATM CVO transfers (FAC_FACTURE.CdBordereauATM).
+-- Comptabilité : bordereaux d'encaissement. Un bordereau regroupe les paiements d'un mode (TypeBordereau, FATYPA)
+-- des cotisations d'un type, numéroté dans l'exercice comptable (AnneeCompta) de l'organisme ; ModeTri (FAMTBO) :
+-- l'ordre de ses paiements ; NbTitres : ses factures qui ont reçu leur titre ; DtEnvoiFichierCompta : la
 -- transmission de ses factures à la comptabilité ; DtEncaissementCompta : son archivage (encaissé en comptabilité).
 -- Les bordereaux ATM et de transfert de dette ATM sont numérotés de même dans l'exercice.
-CREATE TABLE IF NOT EXISTS dbo.FAC_BORDEREAU (
+CREATE TABLE dbo.FAC_BORDEREAU (
     IdBordereau serial PRIMARY KEY,
     CdOrganisme varchar(10) REFERENCES dbo.IS_ORGANISME,
+    Annee varchar(2),
     NumeroOrdre integer NOT NULL DEFAULT 0,
     DtValidation date,
     NbPaiements integer NOT NULL DEFAULT 0,
-    Total numeric(12,2) NOT NULL DEFAULT 0
+    Total numeric(12,2) NOT NULL DEFAULT 0,
+    AnneeCompta varchar(2),
+    CdTypeCotisation integer REFERENCES dbo.FAC_TYPE_COTISATION,
+    TypeBordereau varchar(1),
+    ModeTri varchar(1),
+    DtEmission date,
+    NbTitres integer NOT NULL DEFAULT 0,
+    DtEnvoiFichierCompta timestamp,
+    UserEnvoiFichierCompta varchar(50),
+    DtEncaissementCompta timestamp,
+    UserEncaissementCompta varchar(50)
 );
-ALTER TABLE dbo.FAC_BORDEREAU ADD COLUMN IF NOT EXISTS AnneeCompta varchar(2);
-ALTER TABLE dbo.FAC_BORDEREAU ADD COLUMN IF NOT EXISTS CdTypeCotisation integer REFERENCES dbo.FAC_TYPE_COTISATION;
-ALTER TABLE dbo.FAC_BORDEREAU ADD COLUMN IF NOT EXISTS TypeBordereau varchar(1);
-ALTER TABLE dbo.FAC_BORDEREAU ADD COLUMN IF NOT EXISTS ModeTri varchar(1);
-ALTER TABLE dbo.FAC_BORDEREAU ADD COLUMN IF NOT EXISTS DtEmission date;
-ALTER TABLE dbo.FAC_BORDEREAU ADD COLUMN IF NOT EXISTS NbTitres integer NOT NULL DEFAULT 0;
-ALTER TABLE dbo.FAC_BORDEREAU ADD COLUMN IF NOT EXISTS DtEnvoiFichierCompta timestamp;
-ALTER TABLE dbo.FAC_BORDEREAU ADD COLUMN IF NOT EXISTS UserEnvoiFichierCompta varchar(50);
-ALTER TABLE dbo.FAC_BORDEREAU ADD COLUMN IF NOT EXISTS DtEncaissementCompta timestamp;
-ALTER TABLE dbo.FAC_BORDEREAU ADD COLUMN IF NOT EXISTS UserEncaissementCompta varchar(50);
-CREATE TABLE IF NOT EXISTS dbo.FAC_BORDEREAU_ATM (
+CREATE TABLE dbo.FAC_BORDEREAU_ATM (
     IdBordereauAtm serial PRIMARY KEY,
     CdOrganisme varchar(10) REFERENCES dbo.IS_ORGANISME,
-    NumeroOrdre integer NOT NULL DEFAULT 0
+    Annee varchar(2),
+    NumeroOrdre integer NOT NULL DEFAULT 0,
+    AnneeCompta varchar(2)
 );
-ALTER TABLE dbo.FAC_BORDEREAU_ATM ADD COLUMN IF NOT EXISTS AnneeCompta varchar(2);
-CREATE TABLE IF NOT EXISTS dbo.FAC_TRANSFERT_DETTE_ATM (
+CREATE TABLE dbo.FAC_TRANSFERT_DETTE_ATM (
     IdTransfertDetteAtm serial PRIMARY KEY,
     CdOrganisme varchar(10) REFERENCES dbo.IS_ORGANISME,
-    NumeroOrdre integer NOT NULL DEFAULT 0
+    Annee varchar(2),
+    NumeroOrdre integer NOT NULL DEFAULT 0,
+    AnneeCompta varchar(2)
 );
-ALTER TABLE dbo.FAC_TRANSFERT_DETTE_ATM ADD COLUMN IF NOT EXISTS AnneeCompta varchar(2);
--- Les bilans C.V.O des bordereaux (la maintenance les lit par bordereau)
-ALTER TABLE dbo.FAC_BILAN_CVO ADD COLUMN IF NOT EXISTS CdBordereau integer;
-ALTER TABLE dbo.FAC_BILAN_CVO ADD COLUMN IF NOT EXISTS CdBordereauATM integer;
 
--- Comptabilité : titres Muse et restes Muse (MajRestesMuse, ValidePaiementMuse). Le titre tel que Muse le tient :
--- son client Muse (nature et code), sa relance (niveau 0 : aucune) ; les restes du fichier des restes intégrés
--- aux titres (Lettrage : celui du fichier ; ResteAPayer : le montant restant dû)
-CREATE TABLE IF NOT EXISTS dbo.FAC_MUSE_TITRE (
-    IdMuseTitre serial PRIMARY KEY
+-- CVO of a cotisation's invoice, and the slips that transfer it. Le bilan CVO d'une pièce (cotisation, facture,
+-- bordereau, reversement ou transfert ATM) : par espèce, pièces et HT (la maintenance les lit par bordereau).
+CREATE TABLE dbo.FAC_BILAN_CVO (
+    IdBilanCvo serial PRIMARY KEY,
+    CdFacture integer REFERENCES dbo.FAC_FACTURE ON DELETE CASCADE,
+    CdTransfertDetteAtm integer REFERENCES dbo.FAC_TRANSFERT_DETTE_ATM,
+    CdBordereau integer,
+    CdBordereauATM integer,
+    CdComplCotisation integer REFERENCES dbo.FAC_COMPL_COTISATION ON DELETE CASCADE,
+    DtMaj timestamp,
+    BovinNbPieces numeric(12,2) NOT NULL DEFAULT 0,
+    BovinHT numeric(12,2) NOT NULL DEFAULT 0,
+    OvinNbPieces numeric(12,2) NOT NULL DEFAULT 0,
+    OvinHT numeric(12,2) NOT NULL DEFAULT 0,
+    CaprinNbPieces numeric(12,2) NOT NULL DEFAULT 0,
+    CaprinHT numeric(12,2) NOT NULL DEFAULT 0,
+    ForfaitOCNbPieces numeric(12,2) NOT NULL DEFAULT 0,
+    ForfaitOCHT numeric(12,2) NOT NULL DEFAULT 0,
+    OvinCaprinNbPieces numeric(12,2) NOT NULL DEFAULT 0,
+    OvinCaprinHT numeric(12,2) NOT NULL DEFAULT 0,
+    EquinNbPieces numeric(12,2) NOT NULL DEFAULT 0,
+    EquinHT numeric(12,2) NOT NULL DEFAULT 0,
+    VolailleNbPieces numeric(12,2) NOT NULL DEFAULT 0,
+    VolailleHT numeric(12,2) NOT NULL DEFAULT 0
 );
-ALTER TABLE dbo.FAC_MUSE_TITRE ADD COLUMN IF NOT EXISTS NatureTiers varchar(10);
-ALTER TABLE dbo.FAC_MUSE_TITRE ADD COLUMN IF NOT EXISTS CodeTiers varchar(20);
-ALTER TABLE dbo.FAC_MUSE_TITRE ADD COLUMN IF NOT EXISTS DtDerniereRelance date;
-ALTER TABLE dbo.FAC_MUSE_TITRE ADD COLUMN IF NOT EXISTS NiveauRelance smallint NOT NULL DEFAULT 0;
-CREATE TABLE IF NOT EXISTS dbo.FAC_MUSE_RESTE (
-    IdMuseReste serial PRIMARY KEY
-);
-ALTER TABLE dbo.FAC_MUSE_RESTE ADD COLUMN IF NOT EXISTS CdMuseTitre integer;
-ALTER TABLE dbo.FAC_MUSE_RESTE ADD COLUMN IF NOT EXISTS CdComptabilite varchar(3);
-ALTER TABLE dbo.FAC_MUSE_RESTE ADD COLUMN IF NOT EXISTS Lettrage varchar(30);
-ALTER TABLE dbo.FAC_MUSE_RESTE ADD COLUMN IF NOT EXISTS NatureTiers varchar(10);
-ALTER TABLE dbo.FAC_MUSE_RESTE ADD COLUMN IF NOT EXISTS CodeTiers varchar(20);
-ALTER TABLE dbo.FAC_MUSE_RESTE ADD COLUMN IF NOT EXISTS ResteAPayer numeric(12,2) NOT NULL DEFAULT 0;
--- Maintenance (issue 13) : traitements numérotés (DiversTraitements). Les cotisations portent le recensement et la
--- CVO déclarés (nombres de têtes, UBE, forfaits) ; un type de cotisation ses réglages, sa prestation et, pour chaque
--- article, son mode de décompte (FIXE : la quantité fixe ; NBBOV : les bovins ; CVO_B, CVO_BF, CVO_O, CVO_C, CVO_OC,
--- CVO_ZF : la CVO d'une espèce, comme FAC_DIMINUTION.EspeceCVO). Le bilan CVO d'une pièce (cotisation, facture,
--- bordereau, reversement ou transfert ATM) : par espèce, pièces et HT. FAC_MAINTENANCE : les traitements faits.
-CREATE TABLE IF NOT EXISTS dbo.FAC_MAINTENANCE (
+
+-- Maintenance : traitements numérotés (DiversTraitements) ; FAC_MAINTENANCE : les traitements faits
+CREATE TABLE dbo.FAC_MAINTENANCE (
     IdMaintenance serial PRIMARY KEY,
     TypeOperation varchar(20) NOT NULL,
     IdEntite integer NOT NULL,
     DtTermine timestamp NOT NULL
-);
-ALTER TABLE dbo.FAC_BILAN_CVO ADD COLUMN IF NOT EXISTS CdComplCotisation integer REFERENCES dbo.FAC_COMPL_COTISATION ON DELETE CASCADE;
-ALTER TABLE dbo.FAC_BILAN_CVO ADD COLUMN IF NOT EXISTS CdBordereau integer;
-ALTER TABLE dbo.FAC_BILAN_CVO ADD COLUMN IF NOT EXISTS CdBordereauATM integer;
-ALTER TABLE dbo.FAC_BILAN_CVO ADD COLUMN IF NOT EXISTS DtMaj timestamp;
-ALTER TABLE dbo.FAC_BILAN_CVO ADD COLUMN IF NOT EXISTS BovinNbPieces numeric(12,2) NOT NULL DEFAULT 0;
-ALTER TABLE dbo.FAC_BILAN_CVO ADD COLUMN IF NOT EXISTS BovinHT numeric(12,2) NOT NULL DEFAULT 0;
-ALTER TABLE dbo.FAC_BILAN_CVO ADD COLUMN IF NOT EXISTS OvinNbPieces numeric(12,2) NOT NULL DEFAULT 0;
-ALTER TABLE dbo.FAC_BILAN_CVO ADD COLUMN IF NOT EXISTS OvinHT numeric(12,2) NOT NULL DEFAULT 0;
-ALTER TABLE dbo.FAC_BILAN_CVO ADD COLUMN IF NOT EXISTS CaprinNbPieces numeric(12,2) NOT NULL DEFAULT 0;
-ALTER TABLE dbo.FAC_BILAN_CVO ADD COLUMN IF NOT EXISTS CaprinHT numeric(12,2) NOT NULL DEFAULT 0;
-ALTER TABLE dbo.FAC_BILAN_CVO ADD COLUMN IF NOT EXISTS ForfaitOCNbPieces numeric(12,2) NOT NULL DEFAULT 0;
-ALTER TABLE dbo.FAC_BILAN_CVO ADD COLUMN IF NOT EXISTS ForfaitOCHT numeric(12,2) NOT NULL DEFAULT 0;
-ALTER TABLE dbo.FAC_BILAN_CVO ADD COLUMN IF NOT EXISTS OvinCaprinNbPieces numeric(12,2) NOT NULL DEFAULT 0;
-ALTER TABLE dbo.FAC_BILAN_CVO ADD COLUMN IF NOT EXISTS OvinCaprinHT numeric(12,2) NOT NULL DEFAULT 0;
-ALTER TABLE dbo.FAC_BILAN_CVO ADD COLUMN IF NOT EXISTS EquinNbPieces numeric(12,2) NOT NULL DEFAULT 0;
-ALTER TABLE dbo.FAC_BILAN_CVO ADD COLUMN IF NOT EXISTS EquinHT numeric(12,2) NOT NULL DEFAULT 0;
-ALTER TABLE dbo.FAC_BILAN_CVO ADD COLUMN IF NOT EXISTS VolailleNbPieces numeric(12,2) NOT NULL DEFAULT 0;
-ALTER TABLE dbo.FAC_BILAN_CVO ADD COLUMN IF NOT EXISTS VolailleHT numeric(12,2) NOT NULL DEFAULT 0;
-ALTER TABLE dbo.FAC_COMPL_COTISATION ADD COLUMN IF NOT EXISTS TypeFacture varchar(50);
-ALTER TABLE dbo.FAC_COMPL_COTISATION ADD COLUMN IF NOT EXISTS ModeNombreBovins varchar(50);
-ALTER TABLE dbo.FAC_COMPL_COTISATION ADD COLUMN IF NOT EXISTS CdOrganismePrestation varchar(50);
-ALTER TABLE dbo.FAC_COMPL_COTISATION ADD COLUMN IF NOT EXISTS Categorie varchar(50);
-ALTER TABLE dbo.FAC_COMPL_COTISATION ADD COLUMN IF NOT EXISTS AdherantNotifElec smallint NOT NULL DEFAULT 0;
-ALTER TABLE dbo.FAC_COMPL_COTISATION ADD COLUMN IF NOT EXISTS NombreBovins integer NOT NULL DEFAULT 0;
-ALTER TABLE dbo.FAC_COMPL_COTISATION ADD COLUMN IF NOT EXISTS AvecCvoBovins smallint NOT NULL DEFAULT 0;
-ALTER TABLE dbo.FAC_COMPL_COTISATION ADD COLUMN IF NOT EXISTS AvecForfaitCvoBovins smallint NOT NULL DEFAULT 0;
-ALTER TABLE dbo.FAC_COMPL_COTISATION ADD COLUMN IF NOT EXISTS UbeVache numeric(10,2) NOT NULL DEFAULT 0;
-ALTER TABLE dbo.FAC_COMPL_COTISATION ADD COLUMN IF NOT EXISTS UbeAutreBovins numeric(10,2) NOT NULL DEFAULT 0;
-ALTER TABLE dbo.FAC_COMPL_COTISATION ADD COLUMN IF NOT EXISTS AvecForfaitCvoOC smallint NOT NULL DEFAULT 0;
-ALTER TABLE dbo.FAC_COMPL_COTISATION ADD COLUMN IF NOT EXISTS AvecNewForfaitCvoOC smallint NOT NULL DEFAULT 0;
-ALTER TABLE dbo.FAC_COMPL_COTISATION ADD COLUMN IF NOT EXISTS AvecCvoOvins smallint NOT NULL DEFAULT 0;
-ALTER TABLE dbo.FAC_COMPL_COTISATION ADD COLUMN IF NOT EXISTS AvecCvoCaprins smallint NOT NULL DEFAULT 0;
-ALTER TABLE dbo.FAC_COMPL_COTISATION ADD COLUMN IF NOT EXISTS AvecCvoOvinsCaprins smallint NOT NULL DEFAULT 0;
-ALTER TABLE dbo.FAC_COMPL_COTISATION ADD COLUMN IF NOT EXISTS AnneeRecensementOC varchar(50);
-ALTER TABLE dbo.FAC_COMPL_COTISATION ADD COLUMN IF NOT EXISTS OvinsLaitReproducteurs integer NOT NULL DEFAULT 0;
-ALTER TABLE dbo.FAC_COMPL_COTISATION ADD COLUMN IF NOT EXISTS OvinsViandeReproducteurs integer NOT NULL DEFAULT 0;
-ALTER TABLE dbo.FAC_COMPL_COTISATION ADD COLUMN IF NOT EXISTS OvinsLaitNesAnneePassee integer NOT NULL DEFAULT 0;
-ALTER TABLE dbo.FAC_COMPL_COTISATION ADD COLUMN IF NOT EXISTS OvinsViandeNesAnneePassee integer NOT NULL DEFAULT 0;
-ALTER TABLE dbo.FAC_COMPL_COTISATION ADD COLUMN IF NOT EXISTS OvinsEngraissesAnneePassee integer NOT NULL DEFAULT 0;
-ALTER TABLE dbo.FAC_COMPL_COTISATION ADD COLUMN IF NOT EXISTS CaprinsLaitReproducteurs integer NOT NULL DEFAULT 0;
-ALTER TABLE dbo.FAC_COMPL_COTISATION ADD COLUMN IF NOT EXISTS CaprinsViandeReproducteurs integer NOT NULL DEFAULT 0;
-ALTER TABLE dbo.FAC_COMPL_COTISATION ADD COLUMN IF NOT EXISTS CaprinsLaitNesAnneePassee integer NOT NULL DEFAULT 0;
-ALTER TABLE dbo.FAC_COMPL_COTISATION ADD COLUMN IF NOT EXISTS CaprinsViandeNesAnneePassee integer NOT NULL DEFAULT 0;
-ALTER TABLE dbo.FAC_COMPL_COTISATION ADD COLUMN IF NOT EXISTS CaprinsEngraissesAnneePassee integer NOT NULL DEFAULT 0;
-ALTER TABLE dbo.FAC_COMPL_COTISATION ADD COLUMN IF NOT EXISTS CdTransfertDetteAtm integer;
-ALTER TABLE dbo.FAC_COMPL_COTISATION ADD COLUMN IF NOT EXISTS CdComplCotisTrfAtm integer;
-ALTER TABLE dbo.FAC_TYPE_COTISATION ADD COLUMN IF NOT EXISTS CdPrestation integer;
-ALTER TABLE dbo.FAC_TYPE_COTISATION ADD COLUMN IF NOT EXISTS ModeSelection varchar(150);
-ALTER TABLE dbo.FAC_TYPE_COTISATION ADD COLUMN IF NOT EXISTS CdDepartement integer NOT NULL DEFAULT 0;
-ALTER TABLE dbo.FAC_TYPE_COTISATION ADD COLUMN IF NOT EXISTS CdSousTypeCotisation varchar(150);
-ALTER TABLE dbo.FAC_TYPE_COTISATION ADD COLUMN IF NOT EXISTS CdOrganismePrestation varchar(150);
-ALTER TABLE dbo.FAC_TYPE_COTISATION ADD COLUMN IF NOT EXISTS DtRechercheActifOC date;
-ALTER TABLE dbo.FAC_TYPE_COTISATION ADD COLUMN IF NOT EXISTS TauxMinRemiseNotifElec numeric(12,4) NOT NULL DEFAULT 0;
-ALTER TABLE dbo.FAC_TYPE_COTISATION ADD COLUMN IF NOT EXISTS AvecRemiseNotifElec smallint NOT NULL DEFAULT 0;
-ALTER TABLE dbo.FAC_TYPE_COTISATION ADD COLUMN IF NOT EXISTS MinimumNombreBovins integer NOT NULL DEFAULT 0;
-ALTER TABLE dbo.FAC_TYPE_COTISATION ADD COLUMN IF NOT EXISTS MaximumNombreBovins integer NOT NULL DEFAULT 0;
-ALTER TABLE dbo.FAC_TYPE_COTISATION ADD COLUMN IF NOT EXISTS AvecRemboursementN98 smallint NOT NULL DEFAULT 0;
-ALTER TABLE dbo.FAC_TYPE_COTISATION ADD COLUMN IF NOT EXISTS FranchiseRemboursementN98 numeric(12,4) NOT NULL DEFAULT 0;
-ALTER TABLE dbo.FAC_TYPE_COTISATION ADD COLUMN IF NOT EXISTS OnlyActifsDateJourTraitement smallint NOT NULL DEFAULT 0;
-ALTER TABLE dbo.FAC_TYPE_COTISATION ADD COLUMN IF NOT EXISTS AvecForfaitNotifElec smallint NOT NULL DEFAULT 0;
-ALTER TABLE dbo.FAC_TYPE_COTISATION ADD COLUMN IF NOT EXISTS AvecCotisationCpb smallint NOT NULL DEFAULT 0;
-ALTER TABLE dbo.FAC_TYPE_COTISATION ADD COLUMN IF NOT EXISTS AvecDocumentCirculationOC smallint NOT NULL DEFAULT 0;
-ALTER TABLE dbo.FAC_TYPE_COTISATION ADD COLUMN IF NOT EXISTS AvecForfaitElevageVolaille smallint NOT NULL DEFAULT 0;
-ALTER TABLE dbo.FAC_TYPE_COTISATION ADD COLUMN IF NOT EXISTS AvecDetailVolaille smallint NOT NULL DEFAULT 0;
-ALTER TABLE dbo.FAC_TYPE_COTISATION ADD COLUMN IF NOT EXISTS AvecFactBouclesN10 smallint NOT NULL DEFAULT 0;
-ALTER TABLE dbo.FAC_TYPE_COTISATION ADD COLUMN IF NOT EXISTS AvecFactBouclesR2Elec smallint NOT NULL DEFAULT 0;
-ALTER TABLE dbo.FAC_TYPE_COTISATION ADD COLUMN IF NOT EXISTS NombreBovinsArrondi smallint NOT NULL DEFAULT 0;
-ALTER TABLE dbo.FAC_TYPE_COTISATION ADD COLUMN IF NOT EXISTS AvecArticleFacultatif smallint NOT NULL DEFAULT 0;
-ALTER TABLE dbo.FAC_TYPE_COTISATION ADD COLUMN IF NOT EXISTS TitreArticleFacultatif varchar(150);
-ALTER TABLE dbo.FAC_TYPE_COTIS_ARTICLES ADD COLUMN IF NOT EXISTS ModeDecompte varchar(10);
-ALTER TABLE dbo.FAC_TYPE_COTIS_ARTICLES ADD COLUMN IF NOT EXISTS QuantiteFixe numeric(12,2) NOT NULL DEFAULT 0;
-ALTER TABLE dbo.FAC_TYPE_COTIS_ARTICLES ADD COLUMN IF NOT EXISTS Facultatif smallint NOT NULL DEFAULT 0;
-ALTER TABLE dbo.FAC_TYPE_COTIS_ARTICLES ADD COLUMN IF NOT EXISTS FacultatifActiveDefaut smallint NOT NULL DEFAULT 0;
-ALTER TABLE dbo.FAC_PAIEMENT ADD COLUMN IF NOT EXISTS CdTypeValidation varchar(1);
-ALTER TABLE dbo.FAC_PAIEMENT ADD COLUMN IF NOT EXISTS DtConstatIncidentPaiement date;
-ALTER TABLE dbo.FAC_BORDEREAU ADD COLUMN IF NOT EXISTS AnneeCompta varchar(2);
-ALTER TABLE dbo.FAC_BORDEREAU_ATM ADD COLUMN IF NOT EXISTS AnneeCompta varchar(2);
-ALTER TABLE dbo.FAC_TRANSFERT_DETTE_ATM ADD COLUMN IF NOT EXISTS AnneeCompta varchar(2);
-CREATE TABLE IF NOT EXISTS dbo.FAC_MUSE_RESTE (
-    IdMuseReste serial PRIMARY KEY
 );
