@@ -98,12 +98,22 @@ Public Class FactAFacturerTests
 
     <Fact>
     Public Sub DirectDebitFollowsTheTiersMandate()
-        Db.Execute("INSERT INTO dbo.FAC_ADH_PREL_AUTO (CdOrganisme, CdCategoriePrestation, TypeTiers, NumTiers, DtDebutAutorisation) VALUES ('CARAE','IDE',2,'00000002','01/01/2020')")
+        Db.Execute("INSERT INTO dbo.FAC_ADH_PREL_AUTO (CdOrganisme, CdCategoriePrestation, TypeTiers, NumTiers, DtDebutAutorisation) VALUES ('CARAE','IDE',1,'00000002','01/01/2020')")
         Commande("comMettrePrelevement", 0)
         Assert.Equal("P", Db.Scalar("SELECT TypeFacture FROM dbo.FAC_FACTURE WHERE IdFacture = 2"))
         Assert.Equal("F", Db.Scalar("SELECT TypeFacture FROM dbo.FAC_FACTURE WHERE IdFacture = 1"))
         Assert.Contains("modifié le type pour 1 factures", GallaTor.UI.Core.UserMessage.LastMessage)
         Assert.Equal(1, Grid.Rows(0).Cells("Col_NbFactures").Value)
+    End Sub
+
+    <Fact>
+    Public Sub DirectDebitNeedsAMandateOfTheCategoryOrAllServicesInForceToday()
+        Db.Execute("INSERT INTO dbo.FAC_CATEGORIE_PRESTATION (CdOrganisme, IdCategorie, LibelleCategorie, EstTypeSpecial) VALUES ('CARAE','CTL','Contrôle',0), ('CARAE','[ALL]','Toutes prestations',-1)")
+        Db.Execute("INSERT INTO dbo.FAC_ADH_PREL_AUTO (CdOrganisme, CdCategoriePrestation, TypeTiers, NumTiers, DtDebutAutorisation, DtFinAutorisation) VALUES " &
+                   "('CARAE','CTL',1,'00000001','01/01/2020',NULL), ('CARAE','IDE',1,'00000001','01/01/2099',NULL), ('CARAE','[ALL]',1,'00000002','01/01/2020','31/12/2099')")
+        Commande("comMettrePrelevement", 0)
+        Assert.Equal("F", Db.Scalar("SELECT TypeFacture FROM dbo.FAC_FACTURE WHERE IdFacture = 1"))
+        Assert.Equal("P", Db.Scalar("SELECT TypeFacture FROM dbo.FAC_FACTURE WHERE IdFacture = 2"))
     End Sub
 
     <Fact>

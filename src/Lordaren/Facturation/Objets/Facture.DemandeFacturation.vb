@@ -1,6 +1,6 @@
 Imports GallaTor.Extensions
 Imports GallaTor.Objets.Core
-Imports Microsoft.Data.SqlClient
+Imports GallaTor.TimeDateHelpers
 
 Namespace Global.Lordaren.Facturation.Objets
 
@@ -98,17 +98,16 @@ Namespace Global.Lordaren.Facturation.Objets
         End Property
 
         ''' <summary>
-        ''' Met le type de la facture (facture / prélèvement) en accord avec le mandat de prélèvement actif du tiers
-        ''' chez l'organisme, et l'enregistre ; vrai si le type a changé.
+        ''' Met le type de la facture (facture / prélèvement) en accord avec les mandats du tiers chez l'organisme :
+        ''' prélèvement si l'un, en vigueur ce jour, couvre la catégorie de la prestation ou toutes les prestations ;
+        ''' l'enregistre ; vrai si le type a changé.
         ''' </summary>
         Public Function DeterminerPrelevementAuto() As Boolean
             If _TypeFacture <> "F" AndAlso _TypeFacture <> "P" Then Return False
             If HasDemandeFacturation OrElse String.IsNullOrEmpty(_NumTiers) Then Return False
-            Dim actif As Boolean
-            Using db = Global.Lordaren.Core.Data.NewLordarenDataWorker.NewInstance
-                actif = CLng(db.ExecuteScalar(CommandType.Text, "SELECT COUNT(*) FROM dbo.FAC_ADH_PREL_AUTO WHERE CdOrganisme = @org AND NumTiers = @t AND DtFinAutorisation IS NULL",
-                                              New SqlParameter("@org", CodeOrganisme), New SqlParameter("@t", _NumTiers))) > 0
-            End Using
+            Dim jour = DateOnlyHelper.Now
+            Dim actif = AdhesionPrelAuto.GetCount(NumeroTiers, Prestation?.Categorie, jour, True) +
+                AdhesionPrelAuto.GetCount(NumeroTiers, CategoriePrestation.GetCategorieToutesPrestations(Organisme), jour, True) > 0
             Dim nouveau = If(actif, "P", "F")
             If nouveau = _TypeFacture Then Return False
             TypeFacture = nouveau
