@@ -254,6 +254,13 @@ Public Class ParamTarifTests
     End Sub
 
     <Fact>
+    Public Sub TaxRateFollowsTheChosenSector()
+        OpenRow("dGrid_TarifArticle", "dBind_Tarif", 0)
+        Choose("cmbSecteurTva", CInt(Db.Scalar("SELECT IdSecteurTva FROM dbo.FAC_SECTEUR_TVA WHERE CdComptabilite = 'CAR' AND Code = 'R'")))
+        Assert.Equal(0.1D.ToString("P1"), Ui.Find(Of Control)(_Form, "Txt_TauxTVA").Controls.OfType(Of TextBoxBase).Single.Text)
+    End Sub
+
+    <Fact>
     Public Sub DeletedTariffLeavesListAndDatabase()
         OpenRow("dGrid_TarifArticle", "dBind_Tarif", 0)
         Click("Btn_SupprimerTarif")

@@ -137,6 +137,7 @@ Namespace Global.Lordaren.Facturation.Objets
             End Get
             Set(value As Integer)
                 SetValue(_CodeIdSecteurTva, value)
+                OnPropertyChanged(NameOf(TauxTva))
             End Set
         End Property
 
