@@ -135,6 +135,7 @@ Public Class DiversTraitementsTests
     Public Sub Treatment18PutsPaidTransferredDebtsBackToPaid()
         Maintenance.Facture(301, "CAIAE", "F", "DT", 50, 50, "2024-02-01")
         Maintenance.Facture(302, "CAIAE", "F", "EF", 50, 0, "2024-02-01")
+        Db.Execute("INSERT INTO dbo.FAC_PAIEMENT (CdFacture, DtPaiement, MontantPaye, CdTypePaiement) VALUES (301, '2024-03-01', 50, 'C')")
 
         Assert.Contains("1 factures sur 1", Maintenance.Traiter(18))
 
@@ -394,6 +395,22 @@ Public Class FactRecalculStatutTests
         Assert.Equal("EF", Statut(501))
         Assert.Equal("EF", Statut(502))
         Assert.Equal("AT", Statut(503))
+    End Sub
+
+    <Fact>
+    Public Sub ACancelledInvoiceGetsItsStatusAndRemainCorrected()
+        Db.Execute("UPDATE dbo.FAC_FACTURE SET Annule = -1, Statut = 'EF', ResteAPayer = 25 WHERE IdFacture = 501")
+        Choisir(New GallaTor.TimeDateHelpers.Annee(2024), 1)
+        Lancer()
+        Assert.Equal("AN 0.00", Db.Scalar("SELECT Statut || ' ' || ResteAPayer FROM dbo.FAC_FACTURE WHERE IdFacture = 501"))
+    End Sub
+
+    <Fact>
+    Public Sub ThePaymentsOfTheInvoiceAreCounted()
+        Db.Execute("INSERT INTO dbo.FAC_PAIEMENT (CdFacture, DtPaiement, MontantPaye, CdTypePaiement) VALUES (501, '2024-03-01', 30, 'C')")
+        Choisir(New GallaTor.TimeDateHelpers.Annee(2024), 1)
+        Lancer()
+        Assert.Equal("30.00 1 20.00", Db.Scalar("SELECT TotalPaye || ' ' || NbPaiements || ' ' || ResteAPayer FROM dbo.FAC_FACTURE WHERE IdFacture = 501"))
     End Sub
 
     <Fact>

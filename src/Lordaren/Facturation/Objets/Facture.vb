@@ -61,6 +61,7 @@ Namespace Global.Lordaren.Facturation.Objets
         Private _DateAnnulation As Date
         Private _UserAnnulation As String
         Private _MotifAnnulation As String
+        Private _EnLecture As Boolean
 
         ''' <summary>Le statut d'une facture à facturer.</summary>
         Public Const StatutAFacturer As String = "AT"
@@ -463,6 +464,7 @@ Namespace Global.Lordaren.Facturation.Objets
             Set(value As Boolean)
                 If value = _Annule Then Return
                 SetValue(_Annule, value)
+                If _EnLecture Then Return
                 If value Then
                     DateAnnulation = Date.Today
                     UserAnnulation = Global.Lordaren.Apps.GestIpg.GestIpgRuntimeSettings.LoginUtilisateur()
@@ -838,12 +840,10 @@ Namespace Global.Lordaren.Facturation.Objets
 
         ''' <summary>Le payé, le nombre et la date du dernier paiement depuis les paiements ; le reste : le net moins les diminutions et le payé (rien sur une facture annulée).</summary>
         Private Sub RecalculerReste()
-            If _Paiements IsNot Nothing Then
-                Dim actifs = _Paiements.ActiveItems
-                TotalPaye = actifs.Sum(Function(p) p.MontantPaye)
-                NombrePaiements = actifs.Count
-                DerniereDatePaiement = If(actifs.Count = 0, Nothing, actifs.Max(Function(p) p.DatePaiement).ToDateTime(TimeOnly.MinValue))
-            End If
+            Dim actifs = Paiements.ActiveItems
+            TotalPaye = actifs.Sum(Function(p) p.MontantPaye)
+            NombrePaiements = actifs.Count
+            DerniereDatePaiement = If(actifs.Count = 0, Nothing, actifs.Max(Function(p) p.DatePaiement).ToDateTime(TimeOnly.MinValue))
             RestePayer = If(_Annule, 0D, _NetTTC - _DiminutionTTC - _TotalPaye)
             ActualiserStatut()
         End Sub
@@ -923,8 +923,11 @@ Namespace Global.Lordaren.Facturation.Objets
             Return ok
         End Function
 
+        ''' <summary>Lit la ligne telle qu'elle est enregistrée (l'annulation lue ne recalcule rien : le recalcul corrige ensuite).</summary>
         Public Overrides Sub Fill(row As DataRow)
+            _EnLecture = True
             MyBase.Fill(row)
+            _EnLecture = False
             _Articles = Nothing
             _Paiements = Nothing
         End Sub
