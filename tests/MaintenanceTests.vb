@@ -83,6 +83,7 @@ Public Class DiversTraitementsTests
         Assert.Equal(#4/15/2023#, Valeur("SELECT DtLimitePaiement FROM dbo.FAC_FACTURE WHERE IdFacture = 301"))
         Assert.Equal("PA", Valeur("SELECT Statut FROM dbo.FAC_FACTURE WHERE IdFacture = 301"))
         Assert.Equal(60D, CDec(Valeur("SELECT MontantPaye FROM dbo.FAC_PAIEMENT WHERE CdFacture = 301 AND EstAutomatique = -1 AND CdTypePaiement = 'P'")))
+        Assert.Equal("60.00 1 0.00", Valeur("SELECT TotalPaye || ' ' || NbPaiements || ' ' || ResteAPayer FROM dbo.FAC_FACTURE WHERE IdFacture = 301"))
         Assert.Equal(#4/30/2024#, Valeur("SELECT DtLimitePaiement FROM dbo.FAC_FACTURE WHERE IdFacture = 302"))
         Assert.Equal("EF", Valeur("SELECT Statut FROM dbo.FAC_FACTURE WHERE IdFacture = 302"))
         Assert.Equal(0L, Valeur("SELECT COUNT(*) FROM dbo.FAC_PAIEMENT WHERE CdFacture = 302"))

@@ -167,6 +167,12 @@ Namespace Global.Lordaren.Facturation.Objets
             Return c
         End Function
 
+        ''' <summary>Un paiement enregistré que la liste tient déjà (même identifiant) y prend sa place au lieu d'y figurer deux fois.</summary>
+        Protected Overrides Sub InsertItem(index As Integer, item As Paiement)
+            Dim tenu = If(item.IdPaiement = 0, Nothing, Me.FirstOrDefault(Function(p) p.IdPaiement = item.IdPaiement))
+            If tenu Is Nothing Then MyBase.InsertItem(index, item) Else SetItem(IndexOf(tenu), item)
+        End Sub
+
         Public ReadOnly Property ActiveItems As List(Of Paiement)
             Get
                 Return Me.Where(Function(p) p.DataState <> DataState.Deleted).ToList
