@@ -106,7 +106,7 @@ Public Class DiversTraitementsTests
     Public Sub Treatment5DropsTheDefaultPaymentsOfDirectDebitsAndSetsTheDeadline()
         Maintenance.Facture(301, "CARAE", "P", "PA", 60, 60, "2009-12-31")
         Maintenance.Facture(302, "CARAE", "F", "PA", 30, 30, "2024-01-15")
-        Db.Execute("INSERT INTO dbo.FAC_PAIEMENT (CdFacture, DtPaiement, MontantPaye, CdTypePaiement) VALUES (301, '2010-01-05', 60, 'P'), (302, '2024-01-20', 30, 'C')")
+        Db.Execute("INSERT INTO dbo.FAC_PAIEMENT (CdFacture, DtPaiement, MontantPaye, CdTypePaiement, EstAutomatique) VALUES (301, '2010-01-05', 60, 'P', -1), (302, '2024-01-20', 30, 'C', 0)")
         Db.Execute("UPDATE dbo.FAC_FACTURE SET NbPaiements = 1")
 
         Assert.Contains("mise à jour 2 factures", Maintenance.Traiter(5))

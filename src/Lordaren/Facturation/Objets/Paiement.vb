@@ -152,7 +152,7 @@ Namespace Global.Lordaren.Facturation.Objets
 
         ''' <summary>Un paiement validé (entré dans un bordereau) ne se supprime pas.</summary>
         Protected Overrides Function CanBeDeleted() As Boolean
-            Return Not HasValidation AndAlso Not _EstAutomatique
+            Return Not HasValidation
         End Function
 
     End Class
