@@ -136,11 +136,13 @@ Public Class DiversTraitementsTests
     Public Sub Treatment18PutsPaidTransferredDebtsBackToPaid()
         Maintenance.Facture(301, "CAIAE", "F", "DT", 50, 50, "2024-02-01")
         Maintenance.Facture(302, "CAIAE", "F", "EF", 50, 0, "2024-02-01")
+        Maintenance.Facture(303, "CAIAE", "F", "DT", 50, 0, "2024-02-01")
         Db.Execute("INSERT INTO dbo.FAC_PAIEMENT (CdFacture, DtPaiement, MontantPaye, CdTypePaiement) VALUES (301, '2024-03-01', 50, 'C')")
 
-        Assert.Contains("1 factures sur 1", Maintenance.Traiter(18))
+        Assert.Contains("1 factures sur 2", Maintenance.Traiter(18))
 
         Assert.Equal("PA", Valeur("SELECT Statut FROM dbo.FAC_FACTURE WHERE IdFacture = 301"))
+        Assert.Equal("DT", Valeur("SELECT Statut FROM dbo.FAC_FACTURE WHERE IdFacture = 303"))
     End Sub
 
     <Fact>

@@ -41,10 +41,11 @@ Namespace Global.Lordaren.Facturation.Objets
             End Set
         End Property
 
-        ''' <summary>Le statut que donnent l'annulation, la mise en facturation et le reste à payer.</summary>
+        ''' <summary>Le statut que donnent l'annulation, la mise en facturation et le reste à payer ; une dette transférée à l'ATM (statut D…) le garde tant qu'elle est impayée.</summary>
         Public ReadOnly Property StatutCalcule As String
             Get
                 If Annule Then Return StatutAnnule
+                If RestePayer > 0 AndAlso If(Statut, "").StartsWith("D", StringComparison.Ordinal) Then Return Statut
                 If Not EstMiseFacturation Then Return StatutAFacturer
                 Return If(RestePayer > 0, StatutEnFacturation, StatutPaye)
             End Get
