@@ -83,6 +83,7 @@ Public Class DiversTraitementsTests
         Assert.Equal(#4/15/2023#, Valeur("SELECT DtLimitePaiement FROM dbo.FAC_FACTURE WHERE IdFacture = 301"))
         Assert.Equal("PA", Valeur("SELECT Statut FROM dbo.FAC_FACTURE WHERE IdFacture = 301"))
         Assert.Equal(60D, CDec(Valeur("SELECT MontantPaye FROM dbo.FAC_PAIEMENT WHERE CdFacture = 301 AND EstAutomatique = -1 AND CdTypePaiement = 'P'")))
+        Assert.Equal("60.00 1 0.00", Valeur("SELECT TotalPaye || ' ' || NbPaiements || ' ' || ResteAPayer FROM dbo.FAC_FACTURE WHERE IdFacture = 301"))
         Assert.Equal(#4/30/2024#, Valeur("SELECT DtLimitePaiement FROM dbo.FAC_FACTURE WHERE IdFacture = 302"))
         Assert.Equal("EF", Valeur("SELECT Statut FROM dbo.FAC_FACTURE WHERE IdFacture = 302"))
         Assert.Equal(0L, Valeur("SELECT COUNT(*) FROM dbo.FAC_PAIEMENT WHERE CdFacture = 302"))
@@ -105,7 +106,7 @@ Public Class DiversTraitementsTests
     Public Sub Treatment5DropsTheDefaultPaymentsOfDirectDebitsAndSetsTheDeadline()
         Maintenance.Facture(301, "CARAE", "P", "PA", 60, 60, "2009-12-31")
         Maintenance.Facture(302, "CARAE", "F", "PA", 30, 30, "2024-01-15")
-        Db.Execute("INSERT INTO dbo.FAC_PAIEMENT (CdFacture, DtPaiement, MontantPaye, CdTypePaiement) VALUES (301, '2010-01-05', 60, 'P'), (302, '2024-01-20', 30, 'C')")
+        Db.Execute("INSERT INTO dbo.FAC_PAIEMENT (CdFacture, DtPaiement, MontantPaye, CdTypePaiement, EstAutomatique) VALUES (301, '2010-01-05', 60, 'P', -1), (302, '2024-01-20', 30, 'C', 0)")
         Db.Execute("UPDATE dbo.FAC_FACTURE SET NbPaiements = 1")
 
         Assert.Contains("mise à jour 2 factures", Maintenance.Traiter(5))
@@ -135,10 +136,13 @@ Public Class DiversTraitementsTests
     Public Sub Treatment18PutsPaidTransferredDebtsBackToPaid()
         Maintenance.Facture(301, "CAIAE", "F", "DT", 50, 50, "2024-02-01")
         Maintenance.Facture(302, "CAIAE", "F", "EF", 50, 0, "2024-02-01")
+        Maintenance.Facture(303, "CAIAE", "F", "DT", 50, 0, "2024-02-01")
+        Db.Execute("INSERT INTO dbo.FAC_PAIEMENT (CdFacture, DtPaiement, MontantPaye, CdTypePaiement) VALUES (301, '2024-03-01', 50, 'C')")
 
-        Assert.Contains("1 factures sur 1", Maintenance.Traiter(18))
+        Assert.Contains("1 factures sur 2", Maintenance.Traiter(18))
 
         Assert.Equal("PA", Valeur("SELECT Statut FROM dbo.FAC_FACTURE WHERE IdFacture = 301"))
+        Assert.Equal("DT", Valeur("SELECT Statut FROM dbo.FAC_FACTURE WHERE IdFacture = 303"))
     End Sub
 
     <Fact>
@@ -394,6 +398,22 @@ Public Class FactRecalculStatutTests
         Assert.Equal("EF", Statut(501))
         Assert.Equal("EF", Statut(502))
         Assert.Equal("AT", Statut(503))
+    End Sub
+
+    <Fact>
+    Public Sub ACancelledInvoiceGetsItsStatusAndRemainCorrected()
+        Db.Execute("UPDATE dbo.FAC_FACTURE SET Annule = -1, Statut = 'EF', ResteAPayer = 25 WHERE IdFacture = 501")
+        Choisir(New GallaTor.TimeDateHelpers.Annee(2024), 1)
+        Lancer()
+        Assert.Equal("AN 0.00", Db.Scalar("SELECT Statut || ' ' || ResteAPayer FROM dbo.FAC_FACTURE WHERE IdFacture = 501"))
+    End Sub
+
+    <Fact>
+    Public Sub ThePaymentsOfTheInvoiceAreCounted()
+        Db.Execute("INSERT INTO dbo.FAC_PAIEMENT (CdFacture, DtPaiement, MontantPaye, CdTypePaiement) VALUES (501, '2024-03-01', 30, 'C')")
+        Choisir(New GallaTor.TimeDateHelpers.Annee(2024), 1)
+        Lancer()
+        Assert.Equal("30.00 1 20.00", Db.Scalar("SELECT TotalPaye || ' ' || NbPaiements || ' ' || ResteAPayer FROM dbo.FAC_FACTURE WHERE IdFacture = 501"))
     End Sub
 
     <Fact>

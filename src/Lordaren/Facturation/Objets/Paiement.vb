@@ -152,7 +152,7 @@ Namespace Global.Lordaren.Facturation.Objets
 
         ''' <summary>Un paiement validé (entré dans un bordereau) ne se supprime pas.</summary>
         Protected Overrides Function CanBeDeleted() As Boolean
-            Return Not HasValidation AndAlso Not _EstAutomatique
+            Return Not HasValidation
         End Function
 
     End Class
@@ -166,6 +166,12 @@ Namespace Global.Lordaren.Facturation.Objets
             c.FillWhere("CdFacture = @f ORDER BY DtPaiement, IdPaiement", New SqlParameter("@f", idFacture))
             Return c
         End Function
+
+        ''' <summary>Un paiement enregistré que la liste tient déjà (même identifiant) y prend sa place au lieu d'y figurer deux fois.</summary>
+        Protected Overrides Sub InsertItem(index As Integer, item As Paiement)
+            Dim tenu = If(item.IdPaiement = 0, Nothing, Me.FirstOrDefault(Function(p) p.IdPaiement = item.IdPaiement))
+            If tenu Is Nothing Then MyBase.InsertItem(index, item) Else SetItem(IndexOf(tenu), item)
+        End Sub
 
         Public ReadOnly Property ActiveItems As List(Of Paiement)
             Get
