@@ -11,7 +11,8 @@ Public NotInheritable Class CompteTiers
     ''' Tiers 67123456 (flagged herd, Octagri company E123, billing address) and 67000002 (no Octagri code); the
     ''' invoices of 67123456: 101 CARAE billed, 20 € of 120 € paid by cheque, two Octagri orders (RDO-1 on it, RDO-2 on
     ''' its line); 102 CARAE paid, with a title; 103 CARAE Octagri invoice to bill (RDO-2); 104 GDS67 cancelled;
-    ''' 105 CAIAE billed, of cotisation 7; 107 CARAE billed, of order 31, with title 77. Holders 67000003
+    ''' 105 CAIAE billed, of cotisation 7; 107 CARAE billed, of order 31, with title 77 (n° 901 of 24, at reminder n°2 of
+    ''' 01/09/2025). Holders 67000003
     ''' (Octagri E456) and 67000004; 108, the Octagri invoice of 67000002 to bill.
     ''' </summary>
     Public Shared Sub Charger()
@@ -55,6 +56,7 @@ Public NotInheritable Class CompteTiers
         Db.Execute("INSERT INTO dbo.FAC_ARTICLE (CdFacture, CdTarifArticle, Rang, Libelle, NombreElement, MontantUnitBrutHT, TauxTva, NetHT, NetTva, NetTTC, OctagriCleRdo) VALUES " &
                    "(101, NULL, 1, 'Conseil', 1, 100, 0.2, 100, 20, 120, 'RDO-2'), (102, NULL, 1, 'Analyse', 1, 41.67, 0.2, 41.67, 8.33, 50, NULL), " &
                    "(107, 21, 1, 'Visite d''élevage', 2, 50, 0.2, 100, 20, 120, NULL)")
+        Db.Execute("INSERT INTO dbo.FAC_MUSE_TITRE (IdMuseTitre, CdOrganisme, AnneeTitre, NumeroTitre, DtTitre, NiveauRelance, DtDerniereRelance) VALUES (77, 'CARAE', '24', 901, '15/04/2024', 2, '01/09/2025')")
         Db.Execute("INSERT INTO dbo.FAC_PAIEMENT (CdFacture, DtPaiement, MontantPaye, CdTypePaiement, Detail) VALUES (101, '2024-02-10', 20, 'C', 'Chèque n° 1'), (102, '2024-02-12', 50, 'T', NULL)")
         Db.Execute("SELECT setval(pg_get_serial_sequence('dbo.fac_facture', 'idfacture'), 200)")
         Db.Execute("SELECT setval(pg_get_serial_sequence('dbo.fac_cde_commande', 'idcommande'), 100)")

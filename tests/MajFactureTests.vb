@@ -308,6 +308,11 @@ Public Class MajFactureTests
     End Sub
 
     <Fact>
+    Public Sub TheTitleShowsItsOwnNumberAndYear()
+        FactureDeCommande(Sub(d) Assert.Equal("901/24", CompteTiers.Texte(d, "Txt_NumTitre")))
+    End Sub
+
+    <Fact>
     Public Sub TheTitleDetailIsPrintedOnce()
         Dim debut = Date.Now
         FactureDeCommande(
@@ -318,7 +323,7 @@ Public Class MajFactureTests
             End Sub)
 
         Dim doc = CompteTiers.Documents(debut).First(Function(x) x.Contains("CARAE-24-000107") AndAlso x.Contains("Copie détail du titre"))
-        Assert.Contains("CARAE-24-000077", doc)
+        Assert.Contains("901/24", doc)
         Assert.Contains("120,00 €", doc)
     End Sub
 

@@ -788,7 +788,7 @@ Namespace Global.Lordaren.Facturation.Objets
 
         Public ReadOnly Property LibelleNumeroTitreComplet As String
             Get
-                Return If(HasTitre, LibelleNumero(_CodeMuseTitre.Value), Nothing)
+                Return If(Titre Is Nothing, Nothing, LibelleNumeroTitre & "/" & CodeAnneeTitre)
             End Get
         End Property
 
