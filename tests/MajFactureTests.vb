@@ -313,6 +313,17 @@ Public Class MajFactureTests
     End Sub
 
     <Fact>
+    Public Sub TheTitlesLastReminderIsShown()
+        FactureDeCommande(
+            Sub(d)
+                Rubrique(d, "Suivi de la facture")
+                Assert.True(Ui.Find(Of Control)(d, "txtTypeRelance").Visible)
+                Assert.Equal("Relance n°2", CompteTiers.Texte(d, "txtTypeRelance"))
+                Assert.Equal(#2025-09-01#, Ui.Find(Of LabeledDateSelector)(d, "txtDtDernRelance").Value)
+            End Sub)
+    End Sub
+
+    <Fact>
     Public Sub TheTitleDetailIsPrintedOnce()
         Dim debut = Date.Now
         FactureDeCommande(

@@ -638,22 +638,22 @@ Namespace Global.Lordaren.Facturation.Objets
             End Get
         End Property
 
-        ''' <summary>Les relances comptables de la facture (aucune tant que la facture n'a pas de titre).</summary>
+        ''' <summary>Les relances comptables de la facture : celles de son titre Muse (aucune sans titre).</summary>
         Public ReadOnly Property HasRelanceCompta As Boolean
             Get
-                Return False
+                Return If(TitreMuse?.NiveauRelance, 0) > 0
             End Get
         End Property
 
         Public ReadOnly Property DateDerniereRelanceCompta As Date
             Get
-                Return Nothing
+                Return If(TitreMuse Is Nothing, Nothing, TitreMuse.DateDerniereRelance)
             End Get
         End Property
 
         Public ReadOnly Property LibelleNiveauRelanceCompta As String
             Get
-                Return Nothing
+                Return TitreMuse?.LibelleNiveauRelance
             End Get
         End Property
 
