@@ -324,6 +324,13 @@ Public Class MajFactureTests
     End Sub
 
     <Fact>
+    Public Sub TheDebitDateIsTheSettlementDateOfTheInvoicesRequest()
+        Db.Execute("INSERT INTO dbo.FAC_DEMANDE_FACTURATION (IdDemFact, CdOrganisme, Annee, NumeroOrdre, TypeFacture, DtCreation, DtReglement) VALUES (1, 'CARAE', '24', 1, 'P', '20/01/2024', '15/02/2024')")
+        Db.Execute("UPDATE dbo.FAC_FACTURE SET TypeFacture = 'P', CdDemandeFact = 1 WHERE IdFacture = 101")
+        Facture(101, Sub(d) Assert.Equal(#2024-02-15#, Ui.Find(Of LabeledDateSelector)(d, "DtPick_DtPrel").Value))
+    End Sub
+
+    <Fact>
     Public Sub TheTitleDetailIsPrintedOnce()
         Dim debut = Date.Now
         FactureDeCommande(

@@ -679,7 +679,8 @@ Namespace Global.Lordaren.Facturation.Objets
 
         Public ReadOnly Property DemandeFacturationDateReglement As Date
             Get
-                Return Nothing
+                Dim demande = If(HasDemandeFacturation, DemandeFacturation.Load(_CodeDemandeFacturation.Value), Nothing)
+                Return If(demande Is Nothing, Nothing, demande.DateReglement.ToDateTime(TimeOnly.MinValue))
             End Get
         End Property
 
