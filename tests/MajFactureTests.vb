@@ -308,6 +308,29 @@ Public Class MajFactureTests
     End Sub
 
     <Fact>
+    Public Sub TheTitleShowsItsOwnNumberAndYear()
+        FactureDeCommande(Sub(d) Assert.Equal("901/24", CompteTiers.Texte(d, "Txt_NumTitre")))
+    End Sub
+
+    <Fact>
+    Public Sub TheTitlesLastReminderIsShown()
+        FactureDeCommande(
+            Sub(d)
+                Rubrique(d, "Suivi de la facture")
+                Assert.True(Ui.Find(Of Control)(d, "txtTypeRelance").Visible)
+                Assert.Equal("Relance n°2", CompteTiers.Texte(d, "txtTypeRelance"))
+                Assert.Equal(#2025-09-01#, Ui.Find(Of LabeledDateSelector)(d, "txtDtDernRelance").Value)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub TheDebitDateIsTheSettlementDateOfTheInvoicesRequest()
+        Db.Execute("INSERT INTO dbo.FAC_DEMANDE_FACTURATION (IdDemFact, CdOrganisme, Annee, NumeroOrdre, TypeFacture, DtCreation, DtReglement) VALUES (1, 'CARAE', '24', 1, 'P', '20/01/2024', '15/02/2024')")
+        Db.Execute("UPDATE dbo.FAC_FACTURE SET TypeFacture = 'P', CdDemandeFact = 1 WHERE IdFacture = 101")
+        Facture(101, Sub(d) Assert.Equal(#2024-02-15#, Ui.Find(Of LabeledDateSelector)(d, "DtPick_DtPrel").Value))
+    End Sub
+
+    <Fact>
     Public Sub TheTitleDetailIsPrintedOnce()
         Dim debut = Date.Now
         FactureDeCommande(
@@ -318,7 +341,7 @@ Public Class MajFactureTests
             End Sub)
 
         Dim doc = CompteTiers.Documents(debut).First(Function(x) x.Contains("CARAE-24-000107") AndAlso x.Contains("Copie détail du titre"))
-        Assert.Contains("CARAE-24-000077", doc)
+        Assert.Contains("901/24", doc)
         Assert.Contains("120,00 €", doc)
     End Sub
 
