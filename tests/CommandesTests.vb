@@ -50,7 +50,7 @@ Public Class CommandesTests
     End Sub
 
     <Fact>
-    Public Sub ShippingIsAddedWhenTagsAreOrderedAndTheManufacturerIsRequired()
+    Public Sub ShippingAndTheManufacturerAreGivenWhenTagsAreOrdered()
         Commandes.EnCours(
             Sub(actives)
                 Commandes.Dans(Of MajCommande)(Sub() Cliquer(actives, "Btn_New"),
@@ -59,10 +59,7 @@ Public Class CommandesTests
                         Choisir(m, "cmbTypeFacture", "F")
                         Quantite(m, "2_1", 10D)
                         Assert.Equal(1D, Ui.Find(Of GallaTor.Winforms.KryptonToolkit.Controls.DecimalTextBox)(m, "Txt_Nb_2_2").Value)
-                        Cliquer(m, "Btn_Valider")
-                        Assert.Contains("fabricant est obligatoire", GallaTor.UI.Core.UserMessage.LastMessage)
-                        Assert.Equal(0L, Db.Scalar("SELECT COUNT(*) FROM dbo.FAC_CDE_COMMANDE"))
-                        Choisir(m, "cmbFabricant", "ALLF")
+                        Assert.True(Ui.Find(Of Control)(m, "hgr_CommandeFabricant").Visible)
                         Cliquer(m, "Btn_Valider")
                     End Sub)
             End Sub)

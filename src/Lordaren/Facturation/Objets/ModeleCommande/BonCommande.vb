@@ -165,8 +165,8 @@ Namespace Global.Lordaren.Facturation.Objets.ModeleCommande
         End Function
 
         ''' <summary>
-        ''' Tient à jour les articles que le bon calcule : les frais de port, un envoi dès qu'un article fabriqué est
-        ''' commandé, aucun sinon.
+        ''' Tient à jour ce que le bon calcule : les frais de port, un envoi dès qu'un article fabriqué est commandé, aucun
+        ''' sinon ; dès lors aussi le fabricant d'une commande qui n'en a pas, le premier des fabricants (CDFABR).
         ''' </summary>
         Public Sub MajArticleSpecifique(cde As Commande)
             Dim lignes = cde.Articles.ActiveItems
@@ -179,6 +179,10 @@ Namespace Global.Lordaren.Facturation.Objets.ModeleCommande
                     RaiseEvent RequireArticleMaj(Me, New CdeArticleEventArgs(l))
                 End If
             Next
+            If envoi AndAlso String.IsNullOrEmpty(cde.CodeFabricant) Then
+                cde.CodeFabricant = RefFacturationDiversCollection.Load("CDFABR").FirstOrDefault?.Code
+                RaiseEvent RequireGlobalMaj(Me, EventArgs.Empty)
+            End If
         End Sub
 
         Public Overrides Function ToString() As String
