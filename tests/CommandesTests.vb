@@ -89,6 +89,24 @@ Public Class CommandesTests
     End Sub
 
     <Fact>
+    Public Sub QuantitiesTypedAfterARefusedSaveAreSaved()
+        Commandes.EnCours(
+            Sub(actives)
+                Commandes.Dans(Of MajCommande)(Sub() Cliquer(actives, "Btn_New"),
+                    Sub(m)
+                        Quantite(m, "1_1", 1D)
+                        Cliquer(m, "Btn_Valider")
+                        Assert.Contains("tiers de la commande est obligatoire", GallaTor.UI.Core.UserMessage.LastMessage)
+                        SaisirTiers(m, "67123456")
+                        Quantite(m, "2_1", 10D)
+                        Cliquer(m, "Btn_Valider")
+                    End Sub)
+            End Sub)
+        ' 50 + 10 x 1,25 + 8 of shipping.
+        Assert.Equal("70.50|3", Scalar("SELECT f.NetHT || '|' || (SELECT COUNT(*) FROM dbo.FAC_CDE_ARTICLE) FROM dbo.FAC_FACTURE f"))
+    End Sub
+
+    <Fact>
     Public Sub OrderWithoutAnyQuantityIsNotSaved()
         Commandes.EnCours(
             Sub(actives)

@@ -74,12 +74,14 @@ Namespace Global.Lordaren.Facturation.Objets
             End Set
         End Property
 
+        ''' <summary>La quantité ; une ligne supprimée faute de quantité (à un enregistrement refusé) revient quand elle en a une.</summary>
         <Column("NombreElement")>
         Public Property NombreElement As Decimal
             Get
                 Return _NombreElement
             End Get
             Set(value As Decimal)
+                If value <> 0 Then Undelete()
                 SetValue(_NombreElement, value)
             End Set
         End Property
@@ -234,11 +236,11 @@ Namespace Global.Lordaren.Facturation.Objets
             End Get
         End Property
 
-        ''' <summary>La ligne de cet ObjectId (texte ou Guid), ou Nothing ; avecSupprimees : les lignes supprimées comptent aussi.</summary>
-        Public Function FindObjectByGuid(id As String, avecSupprimees As Boolean) As CdeArticle
+        ''' <summary>La ligne de cet ObjectId (texte ou Guid), ou Nothing ; activesSeulement : sans les lignes supprimées.</summary>
+        Public Function FindObjectByGuid(id As String, activesSeulement As Boolean) As CdeArticle
             Dim g As Guid
             If Not Guid.TryParse(id, g) Then Return Nothing
-            Return Me.FirstOrDefault(Function(a) a.ObjectId = g AndAlso (avecSupprimees OrElse a.DataState <> DataState.Deleted))
+            Return Me.FirstOrDefault(Function(a) a.ObjectId = g AndAlso (Not activesSeulement OrElse a.DataState <> DataState.Deleted))
         End Function
 
         ''' <summary>Retire les lignes sans quantité qui ne sont pas enregistrées.</summary>

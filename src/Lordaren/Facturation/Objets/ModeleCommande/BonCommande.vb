@@ -165,11 +165,12 @@ Namespace Global.Lordaren.Facturation.Objets.ModeleCommande
         End Function
 
         ''' <summary>
-        ''' Tient à jour ce que le bon calcule : les frais de port, un envoi dès qu'un article fabriqué est commandé, aucun
-        ''' sinon ; dès lors aussi le fabricant d'une commande qui n'en a pas, le premier des fabricants (CDFABR).
+        ''' Tient à jour ce que le bon calcule : les frais de port, un envoi dès qu'un article fabriqué est commandé (même
+        ''' supprimés faute de quantité à un enregistrement refusé), aucun sinon ; dès lors aussi le fabricant d'une commande
+        ''' qui n'en a pas, le premier des fabricants (CDFABR).
         ''' </summary>
         Public Sub MajArticleSpecifique(cde As Commande)
-            Dim lignes = cde.Articles.ActiveItems
+            Dim lignes = cde.Articles.ToList
             Dim envoi = lignes.Any(Function(l) l.NombreElement <> 0 AndAlso Article(l)?.EstFabrique)
             For Each l In lignes.Where(Function(x) Article(x)?.TypeSpecial = BonArticle.TypeFraisPort)
                 Dim n = If(envoi, 1D, 0D)
