@@ -181,6 +181,20 @@ Public Class CommandesTests
     End Sub
 
     <Fact>
+    Public Sub AChangedQuantityIsSavedOnRequestBeforeTheInvoiceIsShown()
+        Commandes.EnCours(
+            Sub(actives)
+                SaisirCommande(actives, "67123456", "F", ("1_1", 1D))
+                Modifier(actives,
+                    Sub(m)
+                        Quantite(m, "1_1", 3D)
+                        Commandes.Dans(Of MajFacture)(Sub() Cliquer(m, "btnVoirFacture"), Sub(f) Assert.Equal(1, Lignes(f, "dGrid_Articles")))
+                    End Sub)
+            End Sub)
+        Assert.Equal(3D, CDec(Scalar("SELECT NombreElement FROM dbo.FAC_CDE_ARTICLE")))
+    End Sub
+
+    <Fact>
     Public Sub ReceiptIsPrintedThenReprinted()
         Commandes.EnCours(
             Sub(actives)

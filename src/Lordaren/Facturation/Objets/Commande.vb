@@ -307,10 +307,16 @@ Namespace Global.Lordaren.Facturation.Objets
         <Browsable(False)>
         Public ReadOnly Property Articles As CdeArticleCollection
             Get
-                If _Articles Is Nothing Then _Articles = If(_IdCommande = 0, CdeArticleCollection.NewInstance, CdeArticleCollection.Load(_IdCommande))
+                If _Articles Is Nothing Then _Articles = Suivre(If(_IdCommande = 0, CdeArticleCollection.NewInstance, CdeArticleCollection.Load(_IdCommande)))
                 Return _Articles
             End Get
         End Property
+
+        ''' <summary>Une quantité changée sur une ligne modifie la commande.</summary>
+        Private Function Suivre(lignes As CdeArticleCollection) As CdeArticleCollection
+            If lignes IsNot Nothing Then AddHandler lignes.ListChanged, Sub(s, e) If e.PropertyDescriptor?.Name = NameOf(CdeArticle.NombreElement) Then MarquerModifiee()
+            Return lignes
+        End Function
 
         ''' <summary>La facture de la commande, lue à la première demande ; Nothing avant le premier enregistrement.</summary>
         <Browsable(False)>
@@ -686,7 +692,7 @@ Namespace Global.Lordaren.Facturation.Objets
         ''' <summary>Une copie de la commande avec ses propres lignes et sa propre facture : la modifier ne touche pas l'original.</summary>
         Public Shadows Function Copy() As Commande
             Dim c = DirectCast(MyBase.Copy(), Commande)
-            c._Articles = _Articles?.Copy
+            c._Articles = c.Suivre(_Articles?.Copy)
             c._Facture = _Facture?.Copy
             c.Validator = Nothing
             c.CopierEditions()
