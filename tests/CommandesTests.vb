@@ -107,6 +107,20 @@ Public Class CommandesTests
     End Sub
 
     <Fact>
+    Public Sub ANewOrderIsAnOctagriInvoiceOnlyWhereTheLedgerUsesOctagri()
+        Db.Execute("UPDATE dbo.IS_ORGANISME SET CdComptabilite = 'GDB' WHERE IdOrganisme = 'CARAE'")
+        Commandes.EnCours(
+            Sub(actives)
+                Commandes.Dans(Of MajCommande)(Sub() Cliquer(actives, "Btn_New"),
+                    Sub(m)
+                        ' The dialog makes its first order before it reads its bon; from a reset on, the bon's default counts.
+                        CliquerEntete(m, "btn_Reinitialiser")
+                        Assert.Equal("F", Ui.Find(Of GallaTor.Winforms.KryptonToolkit.Controls.LabeledComboBox)(m, "cmbTypeFacture").SelectedValue)
+                    End Sub)
+            End Sub)
+    End Sub
+
+    <Fact>
     Public Sub OrderWithoutAnyQuantityIsNotSaved()
         Commandes.EnCours(
             Sub(actives)

@@ -65,10 +65,10 @@ Namespace Global.Lordaren.Facturation.Objets.ModeleCommande
             End Get
         End Property
 
-        ''' <summary>Le type de facture d'une nouvelle commande : F jusqu'en 2020, O (Octagri) ensuite.</summary>
+        ''' <summary>Le type de facture d'une nouvelle commande : O (Octagri) si la comptabilité de l'organisme utilise Octagri cette année-là, F sinon.</summary>
         Public ReadOnly Property TypeFactureDefaut As String
             Get
-                Return If(Annee.Value < 2021, "F", "O")
+                Return If(Prestation.Organisme.GetOptions(Annee.PremierJour).UsesOctagri, "O", "F")
             End Get
         End Property
 
