@@ -50,7 +50,7 @@ Public Class CommandesTests
     End Sub
 
     <Fact>
-    Public Sub ShippingIsAddedWhenTagsAreOrderedAndTheManufacturerIsRequired()
+    Public Sub ShippingAndTheManufacturerAreGivenWhenTagsAreOrdered()
         Commandes.EnCours(
             Sub(actives)
                 Commandes.Dans(Of MajCommande)(Sub() Cliquer(actives, "Btn_New"),
@@ -59,10 +59,7 @@ Public Class CommandesTests
                         Choisir(m, "cmbTypeFacture", "F")
                         Quantite(m, "2_1", 10D)
                         Assert.Equal(1D, Ui.Find(Of GallaTor.Winforms.KryptonToolkit.Controls.DecimalTextBox)(m, "Txt_Nb_2_2").Value)
-                        Cliquer(m, "Btn_Valider")
-                        Assert.Contains("fabricant est obligatoire", GallaTor.UI.Core.UserMessage.LastMessage)
-                        Assert.Equal(0L, Db.Scalar("SELECT COUNT(*) FROM dbo.FAC_CDE_COMMANDE"))
-                        Choisir(m, "cmbFabricant", "ALLF")
+                        Assert.True(Ui.Find(Of Control)(m, "hgr_CommandeFabricant").Visible)
                         Cliquer(m, "Btn_Valider")
                     End Sub)
             End Sub)
@@ -89,6 +86,38 @@ Public Class CommandesTests
                     End Sub)
             End Sub)
         Assert.Equal("03|S12|03", Scalar("SELECT c.MoisCL || '|' || c.SecteurCL || '|' || f.MoisCL FROM dbo.FAC_CDE_COMMANDE c JOIN dbo.FAC_FACTURE f ON f.CdCommande = c.IdCommande"))
+    End Sub
+
+    <Fact>
+    Public Sub QuantitiesTypedAfterARefusedSaveAreSaved()
+        Commandes.EnCours(
+            Sub(actives)
+                Commandes.Dans(Of MajCommande)(Sub() Cliquer(actives, "Btn_New"),
+                    Sub(m)
+                        Quantite(m, "1_1", 1D)
+                        Cliquer(m, "Btn_Valider")
+                        Assert.Contains("tiers de la commande est obligatoire", GallaTor.UI.Core.UserMessage.LastMessage)
+                        SaisirTiers(m, "67123456")
+                        Quantite(m, "2_1", 10D)
+                        Cliquer(m, "Btn_Valider")
+                    End Sub)
+            End Sub)
+        ' 50 + 10 x 1,25 + 8 of shipping.
+        Assert.Equal("70.50|3", Scalar("SELECT f.NetHT || '|' || (SELECT COUNT(*) FROM dbo.FAC_CDE_ARTICLE) FROM dbo.FAC_FACTURE f"))
+    End Sub
+
+    <Fact>
+    Public Sub ANewOrderIsAnOctagriInvoiceOnlyWhereTheLedgerUsesOctagri()
+        Db.Execute("UPDATE dbo.IS_ORGANISME SET CdComptabilite = 'GDB' WHERE IdOrganisme = 'CARAE'")
+        Commandes.EnCours(
+            Sub(actives)
+                Commandes.Dans(Of MajCommande)(Sub() Cliquer(actives, "Btn_New"),
+                    Sub(m)
+                        ' The dialog makes its first order before it reads its bon; from a reset on, the bon's default counts.
+                        CliquerEntete(m, "btn_Reinitialiser")
+                        Assert.Equal("F", Ui.Find(Of GallaTor.Winforms.KryptonToolkit.Controls.LabeledComboBox)(m, "cmbTypeFacture").SelectedValue)
+                    End Sub)
+            End Sub)
     End Sub
 
     <Fact>
@@ -163,6 +192,20 @@ Public Class CommandesTests
                             End Sub)
                     End Sub)
             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AChangedQuantityIsSavedOnRequestBeforeTheInvoiceIsShown()
+        Commandes.EnCours(
+            Sub(actives)
+                SaisirCommande(actives, "67123456", "F", ("1_1", 1D))
+                Modifier(actives,
+                    Sub(m)
+                        Quantite(m, "1_1", 3D)
+                        Commandes.Dans(Of MajFacture)(Sub() Cliquer(m, "btnVoirFacture"), Sub(f) Assert.Equal(1, Lignes(f, "dGrid_Articles")))
+                    End Sub)
+            End Sub)
+        Assert.Equal(3D, CDec(Scalar("SELECT NombreElement FROM dbo.FAC_CDE_ARTICLE")))
     End Sub
 
     <Fact>

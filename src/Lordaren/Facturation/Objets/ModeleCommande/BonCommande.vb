@@ -65,10 +65,10 @@ Namespace Global.Lordaren.Facturation.Objets.ModeleCommande
             End Get
         End Property
 
-        ''' <summary>Le type de facture d'une nouvelle commande : F jusqu'en 2020, O (Octagri) ensuite.</summary>
+        ''' <summary>Le type de facture d'une nouvelle commande : O (Octagri) si la comptabilité de l'organisme utilise Octagri cette année-là, F sinon.</summary>
         Public ReadOnly Property TypeFactureDefaut As String
             Get
-                Return If(Annee.Value < 2021, "F", "O")
+                Return If(Prestation.Organisme.GetOptions(Annee.PremierJour).UsesOctagri, "O", "F")
             End Get
         End Property
 
@@ -165,11 +165,12 @@ Namespace Global.Lordaren.Facturation.Objets.ModeleCommande
         End Function
 
         ''' <summary>
-        ''' Tient à jour les articles que le bon calcule : les frais de port, un envoi dès qu'un article fabriqué est
-        ''' commandé, aucun sinon.
+        ''' Tient à jour ce que le bon calcule : les frais de port, un envoi dès qu'un article fabriqué est commandé (même
+        ''' supprimés faute de quantité à un enregistrement refusé), aucun sinon ; dès lors aussi le fabricant d'une commande
+        ''' qui n'en a pas, le premier des fabricants (CDFABR).
         ''' </summary>
         Public Sub MajArticleSpecifique(cde As Commande)
-            Dim lignes = cde.Articles.ActiveItems
+            Dim lignes = cde.Articles.ToList
             Dim envoi = lignes.Any(Function(l) l.NombreElement <> 0 AndAlso Article(l)?.EstFabrique)
             For Each l In lignes.Where(Function(x) Article(x)?.TypeSpecial = BonArticle.TypeFraisPort)
                 Dim n = If(envoi, 1D, 0D)
@@ -179,6 +180,10 @@ Namespace Global.Lordaren.Facturation.Objets.ModeleCommande
                     RaiseEvent RequireArticleMaj(Me, New CdeArticleEventArgs(l))
                 End If
             Next
+            If envoi AndAlso String.IsNullOrEmpty(cde.CodeFabricant) Then
+                cde.CodeFabricant = RefFacturationDiversCollection.Load("CDFABR").FirstOrDefault?.Code
+                RaiseEvent RequireGlobalMaj(Me, EventArgs.Empty)
+            End If
         End Sub
 
         Public Overrides Function ToString() As String
