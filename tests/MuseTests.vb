@@ -304,8 +304,9 @@ Public Class ValidePaiementQualiacTests
     End Sub
 
     <Fact>
-    Public Sub AllPrestationsListEveryOctagriInvoice()
-        Assert.Equal({4, 5}, Chercher(_Form, 0))
+    Public Sub TheScreenOpensOnTheUnpaidInvoicesOfAllPrestations()
+        Cliquer(_Form, "Btn_ValiderMode")
+        Assert.Equal({4, 5}, Ui.Part(Of BindingSource)(_Form, "dBind_Paiements").List.Cast(Of Global.Lordaren.Facturation.Objets.Facture).Select(Function(x) x.IdFacture))
     End Sub
 
 End Class

@@ -57,7 +57,7 @@ Namespace GallaTor.Winforms.KryptonToolkit.Controls
             Return -1
         End Function
 
-        ''' <summary>Fills the list with items and selects selectedValue (or the value asked for before).</summary>
+        ''' <summary>Fills the list with items and selects selectedValue (or the value asked for before; with none, the first item).</summary>
         Public Sub Initialize(items As IEnumerable(Of ComboItem), Optional selectedValue As Object = Nothing)
             If selectedValue IsNot Nothing Then _WantedValue = selectedValue
             _Filling = True
@@ -69,7 +69,10 @@ Namespace GallaTor.Winforms.KryptonToolkit.Controls
                     _ComboBox.Items.Add(item)
                 Next
                 _ComboBox.EndUpdate()
-                _ComboBox.SelectedIndex = IndexOfValue(_WantedValue)
+                Dim index = IndexOfValue(_WantedValue)
+                ' With no value asked, the list starts on its first item, as a list filled from its data source does.
+                If index = -1 AndAlso _WantedValue Is Nothing AndAlso _ComboBox.Items.Count > 0 Then index = 0
+                _ComboBox.SelectedIndex = index
                 _Filling = False
                 ComboBox_SelectedIndexChanged(Me, EventArgs.Empty)
             Finally
