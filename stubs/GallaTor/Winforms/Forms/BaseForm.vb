@@ -128,6 +128,13 @@ Namespace GallaTor.Winforms.KryptonToolkit.Forms
 
 #End Region
 
+        Protected Overrides Sub OnLoad(e As EventArgs)
+            MyBase.OnLoad(e)
+            ' A dialog centred on its owner by its own start position (plain ShowDialog) is placed as the positioned display
+            ' places it: kept on the screen.
+            If Modal AndAlso StartPosition = FormStartPosition.CenterParent Then Place(InitialFormPosition.CenterParent, Owner)
+        End Sub
+
         Protected Overrides Sub OnShown(e As EventArgs)
             MyBase.OnShown(e)
             If _Loaded Then Return
