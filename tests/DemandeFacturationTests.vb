@@ -328,6 +328,8 @@ Public Class GestDemFactTests
                 g.EndEdit()
                 g.Rows(0).Cells("Col_DateTitre").Value = New Date(2021, 2, 10)
                 Ui.Raise(g, "OnKeyDown", New KeyEventArgs(Keys.F5))
+                ' Leaving the grid writes what the next row's editor shows.
+                g.EndEdit()
                 Ui.Find(Of Button)(d, "Btn_Valider").PerformClick()
             End Sub)
         Bouton("Btn_MajTitres").PerformClick()

@@ -161,6 +161,9 @@ Namespace GallaTor.Winforms.KryptonToolkit.Controls
         ''' generated columns (those GenerateColumns made before there was a list).
         ''' </summary>
         Private Sub Source_ListChanged(sender As Object, e As ListChangedEventArgs)
+            ' The row being edited changed: its editor shows the new value, as .NET does (Mono's keeps the old one,
+            ' written back when the cell is left).
+            If e.ListChangedType = ListChangedType.ItemChanged AndAlso IsCurrentCellInEditMode AndAlso e.NewIndex = CurrentCellAddress.Y Then RefreshEdit()
             If e.ListChangedType <> ListChangedType.Reset OrElse _Rebinding OrElse _Source Is Nothing Then Return
             Dim props = _Source.GetItemProperties(Nothing)
             If Not Columns.Cast(Of DataGridViewColumn).Any(Function(c) c.Tag Is GeneratedTag AndAlso Not c.IsDataBound AndAlso props.Find(c.DataPropertyName, True) IsNot Nothing) Then Return
