@@ -88,8 +88,16 @@ Public Module Program
         End If
         Application.EnableVisualStyles()
         Application.SetCompatibleTextRenderingDefault(False)
+        AddHandler Application.ThreadException, AddressOf SignalerException
         Application.Run(CreateScreen(args(0), BuildServices()))
         Return 0
     End Function
+
+    ''' <summary>Une exception levée dans un écran est signalée par la boîte de WinForms, et le programme continue (Quitter l'arrête).</summary>
+    Private Sub SignalerException(sender As Object, e As Threading.ThreadExceptionEventArgs)
+        Using boite As New ThreadExceptionDialog(e.Exception)
+            If boite.ShowDialog() = DialogResult.Abort Then Application.Exit()
+        End Using
+    End Sub
 
 End Module
