@@ -113,8 +113,6 @@ Public Class CommandesTests
             Sub(actives)
                 Commandes.Dans(Of MajCommande)(Sub() Cliquer(actives, "Btn_New"),
                     Sub(m)
-                        ' The dialog makes its first order before it reads its bon; from a reset on, the bon's default counts.
-                        CliquerEntete(m, "btn_Reinitialiser")
                         Assert.Equal("F", Ui.Find(Of GallaTor.Winforms.KryptonToolkit.Controls.LabeledComboBox)(m, "cmbTypeFacture").SelectedValue)
                     End Sub)
             End Sub)

@@ -35,6 +35,7 @@ Namespace GallaTor.Winforms.KryptonToolkit.Forms
         Private _ShowStatusStrip As Boolean
         Private _ShowSizeGrip As Boolean = True
         Private _Loaded As Boolean
+        Private _Active As Boolean
 
         ''' <summary>A screen without services (designer, or screens built from data alone).</summary>
         Public Sub New()
@@ -135,8 +136,21 @@ Namespace GallaTor.Winforms.KryptonToolkit.Forms
             If Modal AndAlso StartPosition = FormStartPosition.CenterParent Then Place(InitialFormPosition.CenterParent, Owner)
         End Sub
 
+        ''' <summary>A screen activated as it is first shown is loaded first: its Activated handlers see it loaded.</summary>
+        Protected Overrides Sub OnActivated(e As EventArgs)
+            _Active = True
+            If Visible Then SignalerChargement()
+            MyBase.OnActivated(e)
+        End Sub
+
         Protected Overrides Sub OnShown(e As EventArgs)
+            ' Windows activates a form it shows, before Shown; Mono without a window manager never does.
+            If Not _Active Then OnActivated(EventArgs.Empty)
             MyBase.OnShown(e)
+            SignalerChargement()
+        End Sub
+
+        Private Sub SignalerChargement()
             If _Loaded Then Return
             _Loaded = True
             ' Paint the screen before the loads FormLoaded usually starts.
