@@ -681,7 +681,7 @@ Namespace Global.Lordaren.Facturation.Objets
 
         Public ReadOnly Property DemandeFacturationDateReglement As Date
             Get
-                Dim demande = If(HasDemandeFacturation, DemandeFacturation.Load(_CodeDemandeFacturation.Value), Nothing)
+                Dim demande = DemandeFacturation
                 Return If(demande Is Nothing, Nothing, demande.DateReglement.ToDateTime(TimeOnly.MinValue))
             End Get
         End Property
