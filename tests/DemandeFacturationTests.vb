@@ -348,6 +348,20 @@ Public Class GestDemFactTests
     End Sub
 
     <Fact>
+    Public Sub TitlesOfEqualTotalsAreListedByTiersNumber()
+        Db.Execute("UPDATE dbo.FAC_FACTURE SET CdDemandeFact = 1, NetTTC = 60 WHERE IdFacture = 3")
+        Valider(1)
+        Dim noms As String() = Nothing
+        Ui.WhenDialogShows(Of DetailTitres)(
+            Sub(d)
+                noms = Ui.Find(Of DataGridView)(d, "dGrid_Factures").Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("Col_EditFormGrid_Nom").Value)).ToArray
+                d.Close()
+            End Sub)
+        Bouton("Btn_MajTitres").PerformClick()
+        Assert.Equal({"GAEC B", "SCEA C", "EARL A"}, noms)
+    End Sub
+
+    <Fact>
     Public Sub TitleCopiesArePrintedOnceAndRecorded()
         Valider(1)
         Titrer()

@@ -25,9 +25,11 @@ Namespace Lordaren.Core.Entities
 
     ''' <summary>
     ''' The number of a tiers: its kind, its registry number (8 digits) and, for producers, the number
-    ''' of the holding they belong to. Two identifiers are equal when kind and number are.
+    ''' of the holding they belong to. Two identifiers are equal when kind and number are; they are ordered
+    ''' by kind, then number.
     ''' </summary>
     Public Class IdentifiantTiers
+        Implements IComparable
 
         ''' <summary>Length of a registry number.</summary>
         Public Const LongueurNumero As Integer = 8
@@ -69,6 +71,13 @@ Namespace Lordaren.Core.Entities
         Public Overrides Function Equals(obj As Object) As Boolean
             Dim o = TryCast(obj, IdentifiantTiers)
             Return o IsNot Nothing AndAlso o.TypeTiers = TypeTiers AndAlso o.Numero = Numero
+        End Function
+
+        Public Function CompareTo(obj As Object) As Integer Implements IComparable.CompareTo
+            Dim o = TryCast(obj, IdentifiantTiers)
+            If o Is Nothing Then Return 1
+            Dim c = TypeTiers.CompareTo(o.TypeTiers)
+            Return If(c <> 0, c, String.CompareOrdinal(Numero, o.Numero))
         End Function
 
         Public Overrides Function GetHashCode() As Integer
