@@ -299,6 +299,16 @@ Public Class CommandesTests
     End Sub
 
     <Fact>
+    Public Sub AnOrderTickedInTheGridIsSelected()
+        Commandes.EnCours(
+            Sub(actives)
+                SaisirCommande(actives, "67123456", "F", ("1_1", 1D))
+                Ui.ClickCell(Ui.Find(Of DataGridView)(actives, "dGrid_Commandes"), 0, "Col_Selected")
+                Assert.Contains("Nb commandes sélectionnées : 1", Ui.Status(actives))
+            End Sub)
+    End Sub
+
+    <Fact>
     Public Sub FiltersKeepTheInvoiceTypesAndDepartementChosen()
         Commandes.EnCours(
             Sub(actives)

@@ -348,6 +348,24 @@ Public Class GestDemFactTests
     End Sub
 
     <Fact>
+    Public Sub OneF5OnTheTitleYearFillsOneRow()
+        Db.Execute("UPDATE dbo.FAC_FACTURE SET CdDemandeFact = 1 WHERE IdFacture = 3")
+        Valider(1)
+        Ui.WhenDialogShows(Of DetailTitres)(
+            Sub(d)
+                Dim g = Ui.Find(Of DataGridView)(d, "dGrid_Factures")
+                g.Rows(0).Cells("Col_LibelleNumeroTitre").Value = "700"
+                g.Rows(0).Cells("Col_DateTitre").Value = New Date(2021, 2, 10)
+                g.CurrentCell = g.Rows(0).Cells("Col_LibelleAnneeTitre")
+                g.BeginEdit(True)
+                Ui.Press(g, Keys.F5)
+                Ui.Find(Of Button)(d, "Btn_Valider").PerformClick()
+            End Sub)
+        Bouton("Btn_MajTitres").PerformClick()
+        Assert.Equal("700,701", Db.Scalar("SELECT string_agg(t.NumeroTitre::text, ',' ORDER BY t.NumeroTitre) FROM dbo.FAC_FACTURE f JOIN dbo.FAC_MUSE_TITRE t ON t.IdMuseTitre = f.CdMuseTitre WHERE f.CdDemandeFact = 1"))
+    End Sub
+
+    <Fact>
     Public Sub TitlesOfEqualTotalsAreListedByTiersNumber()
         Db.Execute("UPDATE dbo.FAC_FACTURE SET CdDemandeFact = 1, NetTTC = 60 WHERE IdFacture = 3")
         Valider(1)

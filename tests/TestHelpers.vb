@@ -72,6 +72,22 @@ Public Module Ui
         Application.DoEvents()
     End Sub
 
+    ''' <summary>Clicks the middle of a grid cell with the mouse.</summary>
+    Public Sub ClickCell(grid As DataGridView, row As Integer, column As String)
+        Dim r = grid.GetCellDisplayRectangle(grid.Columns(column).Index, row, False)
+        Dim e As New MouseEventArgs(MouseButtons.Left, 1, r.X + r.Width \ 2, r.Y + r.Height \ 2, 0)
+        Raise(grid, "OnMouseDown", e)
+        Raise(grid, "OnMouseClick", e)
+        Raise(grid, "OnMouseUp", e)
+    End Sub
+
+    ''' <summary>Presses a key on a control: the key-down message reaches its window as the keyboard's would.</summary>
+    Public Sub Press(control As Control, key As Keys)
+        Dim m = Message.Create(control.Handle, &H100, New IntPtr(key), IntPtr.Zero)
+        control.GetType.GetMethod("WndProc", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(control, {m})
+        Application.DoEvents()
+    End Sub
+
     ''' <summary>Works the next dialog of that type once it is shown (a modal dialog holds the test until it closes).</summary>
     Public Sub WhenDialogShows(Of T As Form)(work As Action(Of T))
         Dim timer As New Timer With {.Interval = 20}

@@ -32,16 +32,38 @@ Namespace GallaTor.Winforms.KryptonToolkit.Controls
         End Sub
 
         ''' <summary>A function key pressed while a cell is edited is told to the grid's KeyDown (Mono's editing
-        ''' control keeps it, and a grid in EditOnEnter mode is always editing).</summary>
+        ''' control keeps it, and a grid in EditOnEnter mode is always editing). A key the grid itself hands on to its
+        ''' list editor is not: the grid tells it to its KeyDown after.</summary>
         Protected Overrides Function ProcessKeyPreview(ByRef m As Message) As Boolean
             Const WM_KEYDOWN As Integer = &H100
             Dim key = CType(CInt(m.WParam) And Keys.KeyCode, Keys)
-            If m.Msg = WM_KEYDOWN AndAlso EditingControl IsNot Nothing AndAlso key >= Keys.F1 AndAlso key <= Keys.F24 Then
+            If m.Msg = WM_KEYDOWN AndAlso EditingControl IsNot Nothing AndAlso Not _OwnKey AndAlso key >= Keys.F1 AndAlso key <= Keys.F24 Then
                 Dim e As New KeyEventArgs(key Or ModifierKeys)
                 OnKeyDown(e)
                 If e.Handled Then Return True
             End If
             Return MyBase.ProcessKeyPreview(m)
+        End Function
+
+        ''' <summary>F4 not taken by KeyDown opens or closes the choices of the list cell being edited, as the Windows list
+        ''' does (Mono's does not).</summary>
+        Protected Overrides Sub OnKeyDown(e As KeyEventArgs)
+            MyBase.OnKeyDown(e)
+            Dim combo = TryCast(EditingControl, ComboBox)
+            If e.KeyCode <> Keys.F4 OrElse e.Handled OrElse combo Is Nothing Then Return
+            combo.DroppedDown = Not combo.DroppedDown
+            e.Handled = True
+        End Sub
+
+        Private _OwnKey As Boolean
+
+        Protected Overrides Function ProcessKeyEventArgs(ByRef m As Message) As Boolean
+            _OwnKey = True
+            Try
+                Return MyBase.ProcessKeyEventArgs(m)
+            Finally
+                _OwnKey = False
+            End Try
         End Function
 
         Protected Overrides Sub OnCellMouseClick(e As DataGridViewCellMouseEventArgs)
@@ -162,8 +184,8 @@ Namespace GallaTor.Winforms.KryptonToolkit.Controls
         ''' </summary>
         Private Sub Source_ListChanged(sender As Object, e As ListChangedEventArgs)
             ' The row being edited changed: its editor shows the new value, as .NET does (Mono's keeps the old one,
-            ' written back when the cell is left).
-            If e.ListChangedType = ListChangedType.ItemChanged AndAlso IsCurrentCellInEditMode AndAlso e.NewIndex = CurrentCellAddress.Y Then RefreshEdit()
+            ' written back when the cell is left). A check box cell edits in place, with no editor to refresh.
+            If e.ListChangedType = ListChangedType.ItemChanged AndAlso IsCurrentCellInEditMode AndAlso EditingControl IsNot Nothing AndAlso e.NewIndex = CurrentCellAddress.Y Then RefreshEdit()
             If e.ListChangedType <> ListChangedType.Reset OrElse _Rebinding OrElse _Source Is Nothing Then Return
             Dim props = _Source.GetItemProperties(Nothing)
             If Not Columns.Cast(Of DataGridViewColumn).Any(Function(c) c.Tag Is GeneratedTag AndAlso Not c.IsDataBound AndAlso props.Find(c.DataPropertyName, True) IsNot Nothing) Then Return
