@@ -18,7 +18,11 @@ fi
 # PostgreSQL on localhost, database "facturation" owned by role "facturation" (see src/App.config)
 ver=$(ls /usr/lib/postgresql | sort -n | tail -1)
 pg_lsclusters -h | grep -q "^$ver main" || pg_createcluster "$ver" main >/dev/null
-pg_ctlcluster "$ver" main start 2>/dev/null || true
+if ! pg_isready -q -h localhost; then
+    # A machine stopped with the server running leaves its lock files; a new process may now hold their PID
+    rm -f /var/run/postgresql/.s.PGSQL.*.lock "$(pg_lsclusters -h | awk -v v="$ver" '$1 == v && $2 == "main" {print $6}')/postmaster.pid"
+    pg_ctlcluster "$ver" main start || true
+fi
 for i in $(seq 30); do pg_isready -q -h localhost && break; sleep 1; done
 su postgres -c "psql -q -v ON_ERROR_STOP=1" <<'SQL'
 SELECT 'CREATE ROLE facturation LOGIN PASSWORD ''facturation''' WHERE NOT EXISTS (SELECT FROM pg_roles WHERE rolname = 'facturation')\gexec
