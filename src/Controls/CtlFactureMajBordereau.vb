@@ -173,7 +173,7 @@ Public NotInheritable Class CtlFactureMajBordereau
     Private Sub LoadTypeCotisation()
         Dim ModeleEspece As Lordaren.Facturation.Objets.RefFacturationDivers
         ModeleEspece = CType(cmbEspece.SelectedModel, Lordaren.Facturation.Objets.RefFacturationDivers)
-        If ModeleEspece Is Nothing Or ctlCampagne.Annee Is Nothing Then
+        If ModeleEspece Is Nothing Or ctlCampagne.Annee Is Nothing Or _Organisme Is Nothing Then
             cmbTypeCotisation.Clear()
             Exit Sub
         End If
