@@ -151,6 +151,8 @@ Namespace Controls
 
             'On va archiver le bordereau en cours, alimener les propri�t�s de date et user
             Dim luser = Services.GetRequiredService(Of GestIpgRuntimeSettings)
+            Dim dtPrec = _Bordereau.DateEncaissementCompta
+            Dim sUserPrec = _Bordereau.UserEncaissementCompta
             If bArchiver Then
                 ' Now is local machine time, and it is stored as the archiving date.
                 _Bordereau.DateEncaissementCompta = Now
@@ -164,6 +166,10 @@ Namespace Controls
             ' The parent is notified after every save attempt, whatever SaveToDatabase returned;
             ' only the return value tells the caller whether the save succeeded.
             Dim bRes As Boolean = _Bordereau.SaveToDatabase
+            If Not bRes Then
+                _Bordereau.DateEncaissementCompta = dtPrec
+                _Bordereau.UserEncaissementCompta = sUserPrec
+            End If
 
             'Informer le parent
             OnBordereauUpdated(New BordereauUpdatedEventArgs(_Bordereau, ActionRealiseSurObjet.Modif))
@@ -226,7 +232,7 @@ Namespace Controls
 
         Private Sub Btn_Archiver_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Btn_Archiver.Click
             ' MajCtl reads HasEncaissementCompta from the in-memory batch, so the buttons follow
-            ' the values just assigned even when the save failed.
+            ' the values saved; a failed save has put the old ones back.
             ArchivageBordereau(True)
             Me.MajCtl()
         End Sub
