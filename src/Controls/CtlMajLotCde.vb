@@ -35,7 +35,7 @@ Public NotInheritable Class CtlMajLotCde : Inherits GallaTor.Winforms.KryptonToo
 
     Public Function LoadLotCde(lot As LotCde) As Boolean
         ' Cleared first so that a null argument leaves no lot behind.
-        _Lot = Nothing
+        Reset()
         If lot Is Nothing Then Return False
         ' The control binds the object returned by Copy, not the caller's instance.
         _Lot = lot.Copy
