@@ -151,23 +151,26 @@ Public NotInheritable Class ExtractCommandes
             ' The extractor is connected only for the search, so its query and load phases update
             ' this form's status bar. It is disconnected again once results are in.
             Me.ConnectBaseFormEvents(Me._PrsExtract)
-            ' The "0" prefix makes an empty box read as 0, and "12" becomes "012", which is 12.
-            ' Any non-digit text makes CInt throw.
-            Me._PrsExtract.Rechercher(Me.ctlAnnee.Annee.ToOldAnnee,
-                              Me.ctlPeriode.Periode,
-                              Me.ctlDepartement.Departement,
-                              CInt("0" & Me.Txt_MaxElev.Text),
-                              Me.Ck_ElevHCP.Checked,
-                              Me.Ck_ElevCPL.Checked,
-                              Me.Ck_ElevCPV.Checked,
-                              Me.Ck_ElevCPLV.Checked)
-            ' Fresh results start with nothing selected, so the create button stays disabled until
-            ' the user picks rows.
-            Me._PrsExtract.SelectNone()
-            Me.DisconnectBaseFormEvents(Me._PrsExtract)
+            Try
+                ' The "0" prefix makes an empty box read as 0, and "12" becomes "012", which is 12.
+                ' Any non-digit text makes CInt throw.
+                Me._PrsExtract.Rechercher(Me.ctlAnnee.Annee.ToOldAnnee,
+                                  Me.ctlPeriode.Periode,
+                                  Me.ctlDepartement.Departement,
+                                  CInt("0" & Me.Txt_MaxElev.Text),
+                                  Me.Ck_ElevHCP.Checked,
+                                  Me.Ck_ElevCPL.Checked,
+                                  Me.Ck_ElevCPV.Checked,
+                                  Me.Ck_ElevCPLV.Checked)
+                ' Fresh results start with nothing selected, so the create button stays disabled until
+                ' the user picks rows.
+                Me._PrsExtract.SelectNone()
+            Finally
+                Me.DisconnectBaseFormEvents(Me._PrsExtract)
 
-            Me.CompteElements()
-            Me.CursorSetDefaut()
+                Me.CompteElements()
+                Me.CursorSetDefaut()
+            End Try
         End If
     End Sub
 
