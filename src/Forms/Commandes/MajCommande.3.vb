@@ -475,7 +475,7 @@ Namespace Forms.Commandes
                 Dim strType As String
                 ' D�but des factures en janvier 2021 : R => O
                 If Me.ctlAnnee.Annee < 2021 Then
-                    strType = If(_Bon Is Nothing, "F", _Bon.TypeFactureDefaut)
+                    strType = If(_Bon Is Nothing, "R", _Bon.TypeFactureDefaut)
                 Else
                     strType = If(_Bon Is Nothing, "O", _Bon.TypeFactureDefaut)
                 End If
