@@ -258,17 +258,27 @@ Public NotInheritable Class DetailLot
                 If _Bord IsNot Nothing Then
                     ' Only payments pointing at this bordereau are reset to 0; payments linked
                     ' elsewhere keep their code.
-                    For Each paiem In fact.Paiements
-                        If paiem.CodeBordereau = _Bord.IdBordereau Then
-                            paiem.CodeBordereau = 0
-                        End If
+                    Dim paiemsRetires = fact.Paiements.Where(Function(p) p.CodeBordereau = _Bord.IdBordereau).ToList()
+                    For Each paiem In paiemsRetires
+                        paiem.CodeBordereau = 0
                     Next
                     If fact.SaveToDatabase Then
+                        Dim position As Integer = dBindFactures.Position
                         dBindFactures.RemoveCurrent()
                         _Bord.CalculerTotaux()
-                        _Bord.SaveToDatabase()
-                        UpdateBilans(_Bord.ImputationsComptables, _Bord.Tarifications)
-                        CompteElements()
+                        If _Bord.SaveToDatabase Then
+                            UpdateBilans(_Bord.ImputationsComptables, _Bord.Tarifications)
+                            CompteElements()
+                        Else
+                            ' The bordereau could not be saved: the payments are linked back to it.
+                            For Each paiem In paiemsRetires
+                                paiem.CodeBordereau = _Bord.IdBordereau
+                            Next
+                            fact.SaveToDatabase()
+                            dBindFactures.Insert(position, fact)
+                            dBindFactures.Position = position
+                            _Bord.CalculerTotaux()
+                        End If
                     End If
                 End If
             End If
