@@ -266,8 +266,9 @@ Namespace Forms.Compta
                     ' False because only the values changed, not the columns.
                     Me.dBindBordereaux.ResetBindings(False)
                     Me.CompteElements()
-                    Me.CursorSetDefaut()
                 End If
+
+                Me.CursorSetDefaut()
 
             End If
 
