@@ -266,8 +266,8 @@ Namespace Forms.Compta
                     _Demandes(index).Reload()
                     dBind_Demandes.ResetCurrentItem()
                     MyBase.CompteElements()
-                    Me.CursorSetDefaut()
                 End If
+                Me.CursorSetDefaut()
             End If
         End Sub
 
