@@ -186,7 +186,7 @@ Public NotInheritable Class ValidePaiementMuse
     End If
     ResetActions()
     _ValidFactures = FacturePaiementMuseCollection.Load(Me.ctlAnnee.Annee.ToOldAnnee, Me.ctlOrganisme.Organisme, tsPaye, AddressOf HandleBaseFormEvents)
-    If tryFiltreIpg Then
+    If tryFiltreIpg AndAlso _ValidFactures IsNot Nothing Then
       ' The IPG filter runs in memory on the loaded unpaid list, and its result is re-sorted by
       ' NumeroCheptel.
       _ValidFactures = FacturePaiementMuseCollection.NewInstance(_ValidFactures.Where(Function(f) f.IsIpg).OrderBy(Function(f) f.NumeroCheptel))
