@@ -253,7 +253,7 @@ Partial Public NotInheritable Class ValidePaiementQualiac
                                                         prestationChoisie,
                                                         AddressOf HandleBaseFormEvents)
 
-        If nonAutorise Then
+        If nonAutorise AndAlso _ValidFactures IsNot Nothing Then
             ' Keeps only IPG invoices, ordered by NumeroCheptel, and replaces the loaded
             ' collection with them.
             Dim factsT = (From f In _ValidFactures Where f.IsIpg).OrderBy(Function(f) f.NumeroCheptel)
