@@ -95,12 +95,17 @@ Public NotInheritable Class MajAdhPrelAuto
 
     Private Sub btnFermer_Click(sender As System.Object, e As System.EventArgs) Handles btnFermer.Click
 
-        ' Any answer other than Yes, including Cancel and None, reverts the edits, and the form
-        ' closes anyway.
+        ' Yes saves, and a successful save closes the form itself. Cancel leaves the form open. Any
+        ' other answer, None included, reverts the edits and closes.
         Select Case CheckSaveState()
             Case UserMessageResponse.Yes
 
                 Save()
+                Return
+
+            Case UserMessageResponse.Cancel
+
+                Return
 
             Case Else
 
