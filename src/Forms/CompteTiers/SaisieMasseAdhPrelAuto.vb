@@ -155,17 +155,18 @@ Friend Class SaisieMasseAdhPrelAuto
 
 
     ''' <summary>
-    ''' Yes saves, and a successful Save closes the form itself. Any other answer, or no dirty row
-    ''' at all, reloads from the baseline, and Close runs whatever the outcome.
+    ''' Yes saves, and a successful Save closes the form itself. Cancel leaves the form open. Any
+    ''' other answer, or no dirty row at all, reloads from the baseline and closes.
     ''' </summary>
     Private Sub btnFermer_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnFermer.Click
         Select Case Me.CheckSaveState()
             Case UserMessageResponse.Yes
                 Me.Save()
+            Case UserMessageResponse.Cancel
             Case Else
                 Me.Reload()
+                Me.Close()
         End Select
-        Me.Close()
     End Sub
 
     Private Sub Btn_Annuler_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Btn_Annuler.Click
