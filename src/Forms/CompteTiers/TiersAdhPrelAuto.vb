@@ -87,6 +87,7 @@ Public NotInheritable Class TiersAdhPrelAuto
                 If adh.DataState = DataState.Deleted Then
                     If adh.SaveToDatabase() Then
                         _ColAdhPrelAuto.RemoveAt(index)
+                        CompteElements()
                     End If
                     ' Runs whether or not the save succeeded.
                     AvertissementOctagri()
@@ -108,10 +109,13 @@ Public NotInheritable Class TiersAdhPrelAuto
                 ' Form events are connected only for the print, and the worker is reset afterwards
                 ' so the next load starts from scratch.
                 Me.ConnectBaseFormEvents(_UIWorker.Publipostage)
-                _UIWorker.AjouterElement(ti)
-                _UIWorker.Print()
-                Me.DisconnectBaseFormEvents(_UIWorker.Publipostage)
-                _UIWorker.ResetPublipostage()
+                Try
+                    _UIWorker.AjouterElement(ti)
+                    _UIWorker.Print()
+                Finally
+                    Me.DisconnectBaseFormEvents(_UIWorker.Publipostage)
+                    _UIWorker.ResetPublipostage()
+                End Try
             End If
         End If
     End Sub
@@ -124,10 +128,13 @@ Public NotInheritable Class TiersAdhPrelAuto
                                                    "Aucun modèle de d'avenant à l'adhésion au prélèvement automatique n'est disponible pour l'organisme sélectionné.")
             Else
                 Me.ConnectBaseFormEvents(_UIWorker.Publipostage)
-                _UIWorker.AjouterElement(adh)
-                _UIWorker.Print()
-                Me.DisconnectBaseFormEvents(_UIWorker.Publipostage)
-                _UIWorker.ResetPublipostage()
+                Try
+                    _UIWorker.AjouterElement(adh)
+                    _UIWorker.Print()
+                Finally
+                    Me.DisconnectBaseFormEvents(_UIWorker.Publipostage)
+                    _UIWorker.ResetPublipostage()
+                End Try
             End If
         End If
     End Sub
