@@ -271,7 +271,7 @@ Partial Public NotInheritable Class DiversTraitements
                 ' des factures, il faut le mettre à jour avec le même code suffixé de _CVO afin que la nouvelle facture
                 ' soit alimentée à Octagri
                 '
-                Dim octagriCleRdo As String = oldFact.Articles(0).OctagriCleRdo
+                Dim octagriCleRdo As String = If(oldFact.Articles.Count > 0, oldFact.Articles(0).OctagriCleRdo, Nothing)
 
                 ' The key is taken from the first article of the old invoice. A null or empty key
                 ' leaves the new articles unchanged; otherwise "K1" becomes "K1_CVO" on every new
