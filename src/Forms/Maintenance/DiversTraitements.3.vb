@@ -62,6 +62,7 @@ Partial Public NotInheritable Class DiversTraitements
         If Not cl.SaveToDatabase() Then
             UserMessage.MessageCritical("Erreur de sauvegarde", "Une erreur s'est produite lors de la sauvegarde. " & _
                                         "Le processus de maintenance va s'arrêter.")
+            GoTo EndTraitement
         End If
 
         result = True
@@ -146,13 +147,16 @@ EndTraitement:
         If Not cl.SaveToDatabase() Then
             UserMessage.MessageCritical("Erreur de sauvegarde", "Une erreur s'est produite lors de la sauvegarde. " & _
                                         "Le processus de maintenance va s'arrêter.")
+            GoTo EndTraitement
         End If
         If Not newCl.SaveToDatabase() Then
             UserMessage.MessageCritical("Erreur de sauvegarde", "Une erreur s'est produite lors de la sauvegarde. " & _
                                         "Le processus de maintenance va s'arrêter.")
+            GoTo EndTraitement
         End If
 
         result = True
+EndTraitement:
         Me.ResetAllStatusInfo()
         Me.CursorSetDefaut()
         Return result
@@ -189,9 +193,9 @@ EndTraitement:
             If aut.DateDebutAutorisation < t.DateDebutActivite Then
                 aut.DateDebutAutorisation = t.DateDebutActivite
             End If
-            ' A period that ends on or before its start is listed and the record reloaded; any
+            ' A dated period that ends on or before its start is listed and the record reloaded; any
             ' listed record stops the run before saving.
-            If aut.DateFinAutorisation <= aut.DateDebutAutorisation Then
+            If aut.DateFinAutorisation <> DateOnly.MinValue AndAlso aut.DateFinAutorisation <= aut.DateDebutAutorisation Then
                 If listeIncoherente.Length > 0 Then
                     listeIncoherente.Append(", ")
                 End If
@@ -214,6 +218,7 @@ EndTraitement:
         If Not cl.SaveToDatabase() Then
             UserMessage.MessageCritical("Erreur de sauvegarde", "Une erreur s'est produite lors de la sauvegarde. " & _
                                         "Le processus de maintenance va s'arrêter.")
+            GoTo EndTraitement
         End If
 
         result = True
