@@ -192,9 +192,9 @@ Partial Public NotInheritable Class DiversTraitements
         Dim sql As String = String.Empty
         Dim qr As QueryResult = Nothing
 
-        ' When the query returns no rows, execution falls through to Echec, so an empty set is
-        ' rolled back and reported as an error.
-        If dtbCotisations.Rows.Count <> 0 Then
+        ' When the query fails or returns no rows, execution falls through to Echec, so an empty
+        ' set is rolled back and reported as an error.
+        If dtbCotisations IsNot Nothing AndAlso dtbCotisations.Rows.Count <> 0 Then
             For Each row As DataRow In dtbCotisations.Rows
                 ' {2} inserts the comparison operator, so this clears the transfer code only on
                 ' the non-'ATMRU' row, and exactly one row must change.
