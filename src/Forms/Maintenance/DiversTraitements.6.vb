@@ -441,6 +441,7 @@ LE_TRAITEMENT_SE_TERMINE_INOPINEMENT:
                 If Not collAdhPrelAutoCarae.SaveToDatabase() Then
                     UserMessage.MessageCritical("Erreur de sauvegarde",
                                                 "Une erreur s'est produite lors de la sauvegarde. Le processus de maintenance va s'arrêter.")
+                    GoTo LE_PROGRAMME_S_EST_TERMINE_INOPINEMENT
                 End If
                 ok = True
 LE_PROGRAMME_S_EST_TERMINE_INOPINEMENT:
@@ -530,12 +531,12 @@ LE_PROGRAMME_S_EST_TERMINE_INOPINEMENT:
                 If Not collAdhPrelAutoCarae.SaveToDatabase() Then
                     UserMessage.MessageCritical("Erreur de sauvegarde",
                                                 "Une erreur s'est produite lors de la sauvegarde. Le processus de maintenance va s'arrêter.")
-                End If
-                If Not collAdhPrelAutoCaiae.SaveToDatabase() Then
+                ElseIf Not collAdhPrelAutoCaiae.SaveToDatabase() Then
                     UserMessage.MessageCritical("Erreur de sauvegarde",
                                                 "Une erreur s'est produite lors de la sauvegarde. Le processus de maintenance va s'arrêter.")
+                Else
+                    ok = True
                 End If
-                ok = True
                 Me.ResetAllStatusInfo()
                 CursorSetDefaut()
                 Return ok
@@ -612,7 +613,7 @@ LE_PROGRAMME_S_EST_TERMINE_INOPINEMENT:
             StatusClearInfo()
             UserMessage.MessageInformation(
                 "Fin de maintenance",
-                "L'opération de maintenance est terminée.\n\nVeuillez refaire une synchronisation des titres suivie d'un traitement du dernier état des restes avant de lancer la 2ème partie de ce traitement."
+                "L'opération de maintenance est terminée." & Environment.NewLine & Environment.NewLine & "Veuillez refaire une synchronisation des titres suivie d'un traitement du dernier état des restes avant de lancer la 2ème partie de ce traitement."
             )
         End Sub
 
