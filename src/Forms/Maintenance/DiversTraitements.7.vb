@@ -35,10 +35,12 @@ Partial Public NotInheritable Class DiversTraitements
 
             If Not db.ExecuteNonQuery(CommandType.Text, "DELETE FROM dbo.FAC_PAIEMENT WHERE CdFacture={0};".ToFormatInvariant(factId)).Success Then
                 db.RollbackTransaction(tId)
+                Return
             End If
 
             If Not Traitement20_CasParticulers(factId, db) Then
                 db.RollbackTransaction(tId)
+                Return
             End If
 
             ' The invoice is loaded after the deletes, so it starts with no payments, and with no
@@ -75,6 +77,7 @@ Partial Public NotInheritable Class DiversTraitements
 
                 If Not dim_.SaveToDatabase() Then
                     db.RollbackTransaction(tId)
+                    Return
                 End If
 
             Next
@@ -142,6 +145,7 @@ Partial Public NotInheritable Class DiversTraitements
 
             If Not fact.SaveToDatabase() Then
                 db.RollbackTransaction(tId)
+                Return
             End If
 
             ' The title's sync data is reset and saved first. It is then reloaded from MUSE and
@@ -151,17 +155,18 @@ Partial Public NotInheritable Class DiversTraitements
             If Not IsNothing(titre) Then
                 titre.ReinitSynchroMuse()
 
-                If Not titre.SaveToDatabase() Then db.RollbackTransaction(tId)
+                If Not titre.SaveToDatabase() Then db.RollbackTransaction(tId) : Return
 
                 titre.LoadFromMuse()
 
-                If Not titre.SaveToDatabase() Then db.RollbackTransaction(tId)
+                If Not titre.SaveToDatabase() Then db.RollbackTransaction(tId) : Return
             End If
 
         Catch ex As Exception
 
             UserMessage.MessageException(ex)
             db.RollbackTransaction(tId)
+            Return
 
         End Try
 
