@@ -450,7 +450,7 @@ Namespace Forms.Maintenance
                 End If
 
                 ' Mise à jour des codes articles OCTAGRI
-                Dim octCode As String = factureCot.Articles(0).OctagriCleRdo
+                Dim octCode As String = If(factureCot.Articles.Count > 0, factureCot.Articles(0).OctagriCleRdo, Nothing)
                 If Not String.IsNullOrEmpty(octCode) Then
                     Dim octCodeCie As String = octCode & "_CVO"
                     For Each a As Article In factureCotCie.Articles
