@@ -353,9 +353,9 @@ ErreurTraitement:
             End If
 
             ' The clone's key comes from the first article of the original invoice, for example
-            ' "R12" becomes "R12_CVO". The original invoice must hold at least one article at this
-            ' point.
-            Dim cle = factureOriginale.Articles(0).OctagriCleRdo
+            ' "R12" becomes "R12_CVO". An original invoice with no article left gives no key, and the
+            ' clone's articles keep theirs.
+            Dim cle = If(factureOriginale.Articles.Count > 0, factureOriginale.Articles(0).OctagriCleRdo, Nothing)
             If Not String.IsNullOrEmpty(cle) Then
                 Dim nouvelleCle = cle & "_CVO"
 
