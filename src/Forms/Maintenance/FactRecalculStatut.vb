@@ -24,6 +24,11 @@ Public NotInheritable Class FactRecalculStatut
     ''' </summary>
     Private _Factures As FactureCollection
 
+    ''' <summary>
+    ''' True while Btn_LanceTraitement_Click is processing the invoices.
+    ''' </summary>
+    Private _TraitementEnCours As Boolean
+
 
 #Region "Initialisation"
     Public Sub New(ByVal services As IServiceProvider)
@@ -69,6 +74,9 @@ Public NotInheritable Class FactRecalculStatut
     Private Sub Btn_LanceTraitement_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Btn_LanceTraitement.Click
 
         '-- Contrôles de sécurités
+        If _TraitementEnCours Then
+            Return
+        End If
         If (_Factures Is Nothing) OrElse (_Factures.Count = 0) Then
             ' This is a second guard; OnCompteElements already disables the button for Nothing or
             ' an empty collection.
@@ -86,30 +94,40 @@ Public NotInheritable Class FactRecalculStatut
 
         '-- Traitement
         Dim i As Integer = 1
-        ' Each invoice is recalculated and then saved before the next one. An exception in either
-        ' call ends the loop and skips the final message, and invoices already processed are not
-        ' revisited.
-        For Each objFacture As Facture In _Factures
+        _TraitementEnCours = True
+        Try
+            ' Each invoice is recalculated and then saved before the next one. An exception in either
+            ' call ends the loop and skips the final message, and invoices already processed are not
+            ' revisited.
+            For Each objFacture As Facture In _Factures
 
-            '-- Affichage du statut
-            StatusSetInfo(FormIcons.Processing, "Mise à jour - Facture n°{0} ...", objFacture.IdFacture)
+                '-- Affichage du statut
+                StatusSetInfo(FormIcons.Processing, "Mise à jour - Facture n°{0} ...", objFacture.IdFacture)
 
-            '-- Avancement de la barre de progression
-            ProgressBarSetValue(i)
+                '-- Avancement de la barre de progression
+                ProgressBarSetValue(i)
 
-            '-- Laisse l'application se dérouler (rafraichir l'interface, gérer les évènements, etc ... )
-            System.Windows.Forms.Application.DoEvents()
+                '-- Laisse l'application se dérouler (rafraichir l'interface, gérer les évènements, etc ... )
+                System.Windows.Forms.Application.DoEvents()
 
-            '-- Traitement
-            objFacture.RecalculTotaux()
+                '-- Fenêtre fermée pendant le traitement
+                If Me.IsDisposed OrElse Not Me.Visible Then
+                    Return
+                End If
+
+                '-- Traitement
+                objFacture.RecalculTotaux()
 
 
-            '-- Sauvegarde
-            objFacture.SaveToDatabase()
+                '-- Sauvegarde
+                objFacture.SaveToDatabase()
 
-            '-- Incrémentation compteur
-            i += 1
-        Next
+                '-- Incrémentation compteur
+                i += 1
+            Next
+        Finally
+            _TraitementEnCours = False
+        End Try
 
         '-- Reset du statut
         ResetAllStatusInfo()
