@@ -150,7 +150,7 @@ Namespace Forms.Parametres
 
         Private Sub dBind_Categorie_CurrentChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dBind_Categorie.CurrentChanged
             Reset_ModifCategorie()
-            Btn_NewReference.Enabled = _Categories.Count > 0
+            Btn_NewReference.Enabled = _Categories IsNot Nothing AndAlso _Categories.Count > 0
             LoadReferences()
             ' Whenever another category is selected, the last modified price has its two account
             ' codes set back to 0 and its rhythm set back to "P".
@@ -434,7 +434,7 @@ Namespace Forms.Parametres
                 Btn_ModifierReference.Enabled = False
                 Btn_SupprimerReference.Enabled = False
                 ' A new reference can be added once the organisation has at least one category.
-                Btn_NewReference.Enabled = _Categories.Count > 0
+                Btn_NewReference.Enabled = _Categories IsNot Nothing AndAlso _Categories.Count > 0
             Else
                 Dim _CurrentRef As ReferenceArticle = CType(dBind_ModifReference.Current, ReferenceArticle)
                 Txt_IDReference.TextEnabled = _Reference_Mode <> ModeMajObjet.Modify
