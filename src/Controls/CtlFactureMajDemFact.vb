@@ -428,7 +428,7 @@ Public NotInheritable Class CtlFactureMajDemFact
                 resultat = ExportOctagri.ExporterOctagri(_DemFact, dial_Folder.SelectedPath, _IgnoredAnomaliesSet)
                 If resultat IsNot Nothing AndAlso resultat.Passed Then
 
-                    UserMessage.MessageInformation("Création de l'export OCTAGRI terminé.", "L'export OCTAGRI a été généré avec succès.\nLe fichier est disponible sous {0}.", resultat.ZipFile.FullName)
+                    UserMessage.MessageInformation("Création de l'export OCTAGRI terminé.", "L'export OCTAGRI a été généré avec succès." & Environment.NewLine & "Le fichier est disponible sous {0}.", resultat.ZipFile.FullName)
 
                     ' ----- ETAPE 3 : Enregistrement de la transmission -----
                     If UserMessage.MessageQuestion(MessageQuestionType.YesNo, "Enregistrement de la transmission vers OCTAGRI", "Voulez-vous enregistrer le fait que cette demande a été transmise vers OCTAGRI ?") = UserMessageResponse.Yes Then
