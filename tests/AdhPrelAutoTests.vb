@@ -205,6 +205,10 @@ Public Class AdhPrelAutoTests
         Assert.Equal(1, Grid.Rows.Count)
         Assert.Equal(0L, Db.Scalar("SELECT COUNT(*) FROM dbo.FAC_ADH_PREL_AUTO WHERE CdCategoriePrestation = 'IDENT'"))
         Assert.Equal(1L, Db.Scalar("SELECT COUNT(*) FROM dbo.FAC_ADH_PREL_AUTO"))
+        Assert.Contains("Nb d'autorisations : 1", Ui.Status(_Form))
+        ' The last mandate deleted, the tiers has no debit left.
+        Ui.Find(Of Button)(_Form, "btnSupprimer").PerformClick()
+        Assert.True(Ui.Find(Of Control)(_Form, "lblPrelNo").Visible)
     End Sub
 
     <Fact>
@@ -215,6 +219,14 @@ Public Class AdhPrelAutoTests
                 SaisirRib(d, "30004", "00823", "00010001234", "76")
                 Ui.Type(d, Ui.Find(Of Control)(d, "txtBIC"), "AGRIFRPP")
                 Cliquer(d, "Btn_Enregistrer")
+                Assert.True(d.Visible)
+                ' Closing with Cancel does nothing; with Yes, it tries the save again, refused.
+                UserMessage.AutoResponse = UserMessageResponse.Cancel
+                Cliquer(d, "btnFermer")
+                Assert.True(d.Visible)
+                Assert.Equal("76", Ui.Find(Of TextBox)(Ui.Find(Of Control)(d, "CtlRib_Rib"), "Txt_CleRib").Text)
+                UserMessage.AutoResponse = UserMessageResponse.Yes
+                Cliquer(d, "btnFermer")
                 Assert.True(d.Visible)
             End Sub)
         Assert.Contains("clé RIB est incorrecte", UserMessage.LastMessage)
@@ -230,6 +242,11 @@ Public Class AdhPrelAutoTests
                 SaisirRib(d, "30004", "00823", "00010001234", "75")
                 Ui.Type(d, Ui.Find(Of Control)(d, "txtBIC"), "AGRIFRPP")
                 Cocher(d, "IDENT", "CONSE")
+                ' Cancel at closing keeps the dialog and the ticked rows.
+                UserMessage.AutoResponse = UserMessageResponse.Cancel
+                Cliquer(d, "btnFermer")
+                Assert.True(d.Visible)
+                UserMessage.AutoResponse = UserMessageResponse.Yes
                 Cliquer(d, "Btn_Enregistrer")
             End Sub)
         Assert.Equal(2, Grid.Rows.Count)

@@ -10,9 +10,10 @@ Public NotInheritable Class Maintenance
     ''' <summary>
     ''' CAIAE cotisation types of the campaign (year 2 digits): 5 bovine (COBO: base fee 40 € fixed, bovine CVO 1.50 € an
     ''' UBE) and 6 ovine/caprine (COOC, no article); cotisation 7 of tiers 67123456 (10 + 2 UBE with bovine CVO) and its
-    ''' invoice 401 billed on 05/03, with its two lines (40 + 18 € HT, no VAT).
+    ''' invoice 401 billed on 05/03, with its two lines (40 + 18 € HT, no VAT); when asked, the CIE prestations 12 (bovine)
+    ''' and 13 (ovine/caprine) the split treatments give the new types.
     ''' </summary>
-    Public Shared Sub Cotisations(campagne As String)
+    Public Shared Sub Cotisations(campagne As String, Optional avecPrestationsCie As Boolean = False)
         Db.Execute("INSERT INTO dbo.FAC_CATEGORIE_PRESTATION VALUES ('CAIAE','IPGBO','Identification bovine',0,NULL), ('CAIAE','IPGOC','Identification ovine',0,NULL)")
         Db.Execute("INSERT INTO dbo.FAC_PRESTATIONS (IdPrestation, CdOrganisme, CdCategorie, CodePrestation, LibellePrestation, DtDebValidite) VALUES " &
                    "(10, 'CAIAE', 'IPGBO', 'COBO', 'Cotisation bovine', '2020-01-01'), (11, 'CAIAE', 'IPGOC', 'COOC', 'Cotisation ovine', '2020-01-01')")
@@ -29,6 +30,10 @@ Public NotInheritable Class Maintenance
                    "(401, 'CAIAE', @p0, 10, 7, 'F', 'EF', 1, '67123456', 58, 58, 58, '2023-02-01 08:30', 'facturation', '2023-03-05', '2023-05-05')", campagne)
         Db.Execute("INSERT INTO dbo.FAC_ARTICLE (CdFacture, CdTarifArticle, Rang, Libelle, NombreElement, MontantUnitBrutHT, NetHT, NetTTC) VALUES " &
                    "(401, 31, 1, 'Cotisation de base', 1, 40, 40, 40), (401, 32, 2, 'CVO bovine', 12, 1.5, 18, 18)")
+        If avecPrestationsCie Then
+            Db.Execute("INSERT INTO dbo.FAC_PRESTATIONS (IdPrestation, CdOrganisme, CdCategorie, CodePrestation, LibellePrestation, DtDebValidite) VALUES " &
+                       "(12, 'CAIAE', 'IPGBO', 'CIE_BOV', 'Cotisation CIE Bovine', '2023-01-01'), (13, 'CAIAE', 'IPGOC', 'CIE_OC', 'Cotisation CIE Ovine/Caprine', '2023-01-01')")
+        End If
         Db.Execute("SELECT setval(pg_get_serial_sequence('dbo.fac_facture', 'idfacture'), 500)")
         Db.Execute("SELECT setval(pg_get_serial_sequence('dbo.fac_compl_cotisation', 'idcomplcotisation'), 50)")
         Db.Execute("SELECT setval(pg_get_serial_sequence('dbo.fac_type_cotisation', 'idtypecotisation'), 50)")
@@ -278,9 +283,7 @@ Public Class DiversTraitementsTests
 
     <Fact>
     Public Sub Treatment24SplitsThe2024CotisationsIntoTheirBillingRequest()
-        Maintenance.Cotisations("24")
-        Db.Execute("INSERT INTO dbo.FAC_PRESTATIONS (IdPrestation, CdOrganisme, CdCategorie, CodePrestation, LibellePrestation, DtDebValidite) VALUES " &
-                   "(12, 'CAIAE', 'IPGBO', 'CIE_BOV', 'Cotisation CIE Bovine', '2023-01-01'), (13, 'CAIAE', 'IPGOC', 'CIE_OC', 'Cotisation CIE Ovine/Caprine', '2023-01-01')")
+        Maintenance.Cotisations("24", avecPrestationsCie:=True)
 
         Db.Execute("INSERT INTO dbo.FAC_DEMANDE_FACTURATION (IdDemFact, CdOrganisme, Annee, NumeroOrdre, TypeFacture, DtCreation, DtValidation, NbFactures, TotalTTC) VALUES (3, 'CAIAE', '24', 1, 'F', '2024-03-01', '2024-03-05', 1, 58)")
         Db.Execute("UPDATE dbo.FAC_FACTURE SET CdDemandeFact = 3 WHERE IdFacture = 401")
@@ -299,10 +302,21 @@ Public Class DiversTraitementsTests
     End Sub
 
     <Fact>
+    Public Sub Treatment24SplitsACotisationBilledForItsCvoOnly()
+        Maintenance.Cotisations("24", avecPrestationsCie:=True)
+        Db.Execute("DELETE FROM dbo.FAC_TYPE_COTIS_ARTICLES WHERE CdTarifArticle = 31")
+        Db.Execute("DELETE FROM dbo.FAC_ARTICLE WHERE CdTarifArticle = 31")
+
+        Assert.Contains("avec succ", Maintenance.Traiter(24))
+
+        Assert.Equal(0L, Valeur("SELECT COUNT(*) FROM dbo.FAC_ARTICLE WHERE CdFacture = 401"))
+        Dim cie = CInt(Valeur("SELECT f.IdFacture FROM dbo.FAC_FACTURE f JOIN dbo.FAC_COMPL_COTISATION c ON c.IdComplCotisation = f.CdComplCotisation WHERE c.CdTypeCotisation <> 5"))
+        Assert.Equal(18D, CDec(Valeur("SELECT NetHT FROM dbo.FAC_FACTURE WHERE IdFacture = @p0", cie)))
+    End Sub
+
+    <Fact>
     Public Sub Treatment25KeepsNoCieCotisationWithoutCvo()
-        Maintenance.Cotisations("25")
-        Db.Execute("INSERT INTO dbo.FAC_PRESTATIONS (IdPrestation, CdOrganisme, CdCategorie, CodePrestation, LibellePrestation, DtDebValidite) VALUES " &
-                   "(12, 'CAIAE', 'IPGBO', 'CIE_BOV', 'Cotisation CIE Bovine', '2023-01-01'), (13, 'CAIAE', 'IPGOC', 'CIE_OC', 'Cotisation CIE Ovine/Caprine', '2023-01-01')")
+        Maintenance.Cotisations("25", avecPrestationsCie:=True)
         Db.Execute("UPDATE dbo.FAC_COMPL_COTISATION SET AvecCvoBovins = 0")
         Db.Execute("DELETE FROM dbo.FAC_ARTICLE WHERE CdTarifArticle = 32")
 
