@@ -62,7 +62,7 @@ Partial Public NotInheritable Class MajCommande
       hgr_Articles.Tag = _Bon.OrganismeUniqueId
 
       Dim wTop As Int32 = 0
-      Dim wLeft As Int32
+      Dim wTopLigne As Int32
 
       For Each wGroupeArticle As BonGroupeArticle In _Bon.Groupes.Values
 
@@ -87,8 +87,7 @@ Partial Public NotInheritable Class MajCommande
 
          wTop += wGrpBox.Height + 4
 
-         ' Despite its name, wLeft is the vertical offset of the row inside the group box.
-         wLeft = 2
+         wTopLigne = 2
 
          For Each wArticle As BonArticle In wGroupeArticle.Articles.Values
 
@@ -97,7 +96,7 @@ Partial Public NotInheritable Class MajCommande
                   .Name = "Txt_Nb" & wArticle.RangControleSuffix,
                   .Width = _L_TxtNb,
                   .Height = 20,
-                  .Top = wLeft,
+                  .Top = wTopLigne,
                   .Left = 6,
                   .TextAlign = HorizontalAlignment.Center,
                   .ShowZero = False,
@@ -113,7 +112,7 @@ Partial Public NotInheritable Class MajCommande
                   .AutoSize = False,
                   .Height = 20,
                   .Padding = New Padding(3, 0, 0, 0),
-                  .Top = wLeft,
+                  .Top = wTopLigne,
                   .Left = 52
                }
 
@@ -140,7 +139,7 @@ Partial Public NotInheritable Class MajCommande
                   .AutoSize = False,
                   .Width = _L_LblPU,
                   .Height = 20,
-                  .Top = wLeft,
+                  .Top = wTopLigne,
                   .Padding = New Padding(0, 0, 0, 0),
                   .Anchor = AnchorStyles.Right,
                   .Left = 52 + wLblArticleLibelle.Width
@@ -165,7 +164,7 @@ Partial Public NotInheritable Class MajCommande
                   .Width = _L_LblEgal,
                   .Height = 20,
                   .Padding = New Padding(0, 0, 0, 0),
-                  .Top = wLeft,
+                  .Top = wTopLigne,
                   .Anchor = AnchorStyles.Right,
                   .Left = 52 + wLblArticleLibelle.Width + _L_LblPU
                }
@@ -189,7 +188,7 @@ Partial Public NotInheritable Class MajCommande
                   .Width = _L_LblTot,
                   .Padding = New Padding(0, 0, 0, 0),
                   .Height = 20,
-                  .Top = wLeft,
+                  .Top = wTopLigne,
                   .Anchor = AnchorStyles.Right,
                   .Left = 52 + wLblArticleLibelle.Width + _L_LblPU + _L_LblEgal
                }
@@ -224,7 +223,7 @@ Partial Public NotInheritable Class MajCommande
             If wArticle.AvecDetail Then
 
                ' The notes row goes below the article row, 24 lower.
-               wLeft += 24
+               wTopLigne += 24
 
                ' Le texte pour la valeur du détail
 
@@ -233,7 +232,7 @@ Partial Public NotInheritable Class MajCommande
                wLblDetail.Width = _L_LblDet
                wLblDetail.Height = 20
                wLblDetail.Padding = New Padding(0, 0, 0, 0)
-               wLblDetail.Top = wLeft
+               wLblDetail.Top = wTopLigne
                wLblDetail.Left = 6
 
                With wLblDetail.StateCommon.ShortText
@@ -253,7 +252,7 @@ Partial Public NotInheritable Class MajCommande
                ' before the box edge.
                wTxtDetail.Width = wGrpBox.Width - 10 - 6 - _L_LblDet
                wTxtDetail.Height = 20
-               wTxtDetail.Top = wLeft
+               wTxtDetail.Top = wTopLigne
                wTxtDetail.Left = 86
                wTxtDetail.TextAlign = HorizontalAlignment.Left
                wTxtDetail.Anchor = AnchorStyles.Left Or AnchorStyles.Right
@@ -271,7 +270,7 @@ Partial Public NotInheritable Class MajCommande
 
             End If
 
-            wLeft += 24
+            wTopLigne += 24
 
          Next
 
@@ -283,7 +282,7 @@ Partial Public NotInheritable Class MajCommande
             wTxtTotalQte.AutoSize = False
             wTxtTotalQte.Width = _L_TxtNb
             wTxtTotalQte.Height = 20
-            wTxtTotalQte.Top = wLeft
+            wTxtTotalQte.Top = wTopLigne
             wTxtTotalQte.Left = 6
             wTxtTotalQte.TextAlign = HorizontalAlignment.Center
             wTxtTotalQte.TextEnabled = False
@@ -300,7 +299,7 @@ Partial Public NotInheritable Class MajCommande
             wLblPrixTotal.AutoSize = False
             wLblPrixTotal.Width = _L_LblTot
             wLblPrixTotal.Height = 20
-            wLblPrixTotal.Top = wLeft
+            wLblPrixTotal.Top = wTopLigne
             ' Right-aligned with the line totals above.
             wLblPrixTotal.Left = wGrpBox.Width - 10 - _L_LblTot
             wLblPrixTotal.Anchor = AnchorStyles.Right
