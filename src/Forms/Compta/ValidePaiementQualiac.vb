@@ -236,7 +236,7 @@ Partial Public NotInheritable Class ValidePaiementQualiac
         Else
             ' Mode -3 loads unpaid invoices as mode 0 would; the IPG filter is applied after
             ' loading.
-            modeVisuOcta = CType(0, TriState)
+            modeVisuOcta = TriState.False
             nonAutorise = True
         End If
 

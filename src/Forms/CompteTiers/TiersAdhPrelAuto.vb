@@ -229,7 +229,7 @@ Public NotInheritable Class TiersAdhPrelAuto
             Using frm As New SaisieMasseAdhPrelAuto(Me.Services)
                 AddHandler frm.AdhesionPrelAutoUpdated, AddressOf MajForm_AdhPrelAutoUpdated
                 frm.Init(adh, mode)
-                frm.ShowDialog(CType(1, GallaTor.Winforms.Core.InitialFormPosition))
+                frm.ShowDialog(GallaTor.Winforms.Core.InitialFormPosition.CenterScreen)
                 RemoveHandler frm.AdhesionPrelAutoUpdated, AddressOf MajForm_AdhPrelAutoUpdated
             End Using
             ' Batch dialogs may touch several rows, so the list is reloaded from the database
@@ -242,7 +242,7 @@ Public NotInheritable Class TiersAdhPrelAuto
             Using frm As New SaisieMasseAdhPrelAuto(Me.Services)
                 AddHandler frm.AdhesionPrelAutoUpdated, AddressOf MajForm_AdhPrelAutoUpdated
                 frm.Init(orga, ti, mode)
-                frm.ShowDialog(CType(1, GallaTor.Winforms.Core.InitialFormPosition))
+                frm.ShowDialog(GallaTor.Winforms.Core.InitialFormPosition.CenterScreen)
                 RemoveHandler frm.AdhesionPrelAutoUpdated, AddressOf MajForm_AdhPrelAutoUpdated
             End Using
             LoadAutorisations()
@@ -265,7 +265,7 @@ Public NotInheritable Class TiersAdhPrelAuto
             Using frm As New MajAdhPrelAuto(Me.Services)
                 AddHandler frm.AdhesionPrelAutoUpdated, AddressOf MajForm_AdhPrelAutoUpdated
                 frm.Init(adh, CtlTiers_Tiers.Tiers, mode, ColAutorisations)
-                frm.ShowDialog(CType(1, GallaTor.Winforms.Core.InitialFormPosition))
+                frm.ShowDialog(GallaTor.Winforms.Core.InitialFormPosition.CenterScreen)
                 RemoveHandler frm.AdhesionPrelAutoUpdated, AddressOf MajForm_AdhPrelAutoUpdated
             End Using
             ' Only the buttons are refreshed here. The list itself is kept current by
