@@ -176,6 +176,8 @@ Public Class MajRestesMuseTests
         Db.Execute("UPDATE dbo.IS_USER SET EstVelbeTro = -1")
         Using f = Ui.Open("MajRestesMuse")
             ConfronterFichier(f, "CAI", "Comptabilite;Lettrage;NatureTiers;CodeTiers;ResteAPayer" & vbLf & "CAI;T21-000601;C;00000077;12.00")
+            ' The analysis is blocked: no title is listed for validation.
+            Assert.Equal(0, Ui.Part(Of BindingSource)(f, "dBindTitres").Count)
         End Using
         Assert.StartsWith("Effectuez une resynchronisation MUSE", UserMessage.LastMessage)
         Assert.Equal(CShort(0), Db.Scalar("SELECT IndicateurSynchroMuse FROM dbo.FAC_MUSE_TITRE WHERE IdMuseTitre = 9"))

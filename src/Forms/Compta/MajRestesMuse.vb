@@ -321,6 +321,8 @@ Public NotInheritable Class MajRestesMuse
 
             If blnMauvaiseComptabilite Then
                 MessageCritical("BLOCAGE DE SECURITE !", "Effectuez une resynchronisation MUSE avant de relancer ce traitement.")
+                Me.Reset()
+                GoTo FinTraitement
 
             ElseIf ColRestesImp.Count = 0 OrElse (NbRestesIntegres / ColRestesImp.Count) <= 0.10 Then
                 If ActiveUser.IsVelbeTro Then
@@ -457,126 +459,128 @@ FinTraitement:
         Dim DictHTMLPayes As Dictionary(Of String, String) = New Dictionary(Of String, String)
         Dim DictHTMLImpayes As Dictionary(Of String, String) = New Dictionary(Of String, String)
 
-        Dim LordarenWorker As NewLordarenDataWorker = NewInterServicesDataWorker.NewInstance
-        Dim idTransaction As Guid = LordarenWorker.BeginTransaction
-        ' The progress bar runs from 1 to the number of selected titles.
-        For Each oTitre As TitreMuse In _ColTitresToWork.SelectedItems
-            IntNoTitre = IntNoTitre + 1
-            Me.StatusSetInfo(GallaTor.UI.Core.FormIcons.Processing, "Validation du titre {0} en cours ...", oTitre.Lettrage)
-            Me.ProgressBarSetValue(IntNoTitre)
+        ' Disposing the worker rolls back the transaction if an exception leaves it open.
+        Using LordarenWorker As NewLordarenDataWorker = NewInterServicesDataWorker.NewInstance
+            Dim idTransaction As Guid = LordarenWorker.BeginTransaction
+            ' The progress bar runs from 1 to the number of selected titles.
+            For Each oTitre As TitreMuse In _ColTitresToWork.SelectedItems
+                IntNoTitre = IntNoTitre + 1
+                Me.StatusSetInfo(GallaTor.UI.Core.FormIcons.Processing, "Validation du titre {0} en cours ...", oTitre.Lettrage)
+                Me.ProgressBarSetValue(IntNoTitre)
 
-            'Si on arrive � mettre � jour le titre alors on traite le d�tail de chaque facture
-            'pour lancer le processus de relance si celle-ci est en attente : soit on l'arr�te car le titre est totalement sold�, soit on avance dans la relance
-            If oTitre.AppliquerAction() AndAlso oTitre.SaveToDatabase Then
+                'Si on arrive � mettre � jour le titre alors on traite le d�tail de chaque facture
+                'pour lancer le processus de relance si celle-ci est en attente : soit on l'arr�te car le titre est totalement sold�, soit on avance dans la relance
+                If oTitre.AppliquerAction() AndAlso oTitre.SaveToDatabase Then
 
-                For Each oFacture As FacturePaiementMuse In oTitre.Factures
-                    If oTitre.CodeAction = ActionTitreMuse.SoldeeTotalement Then
-                        NbFacturesSoldees = NbFacturesSoldees + 1
+                    For Each oFacture As FacturePaiementMuse In oTitre.Factures
+                        If oTitre.CodeAction = ActionTitreMuse.SoldeeTotalement Then
+                            NbFacturesSoldees = NbFacturesSoldees + 1
 
-                        ' Report lines are grouped per NumeroTiersComplet, so one client's
-                        ' invoices stay together once the keys are sorted below.
-                        If DictHTMLPayes.ContainsKey(oFacture.NumeroTiersComplet) Then
-                            DictHTMLPayes(oFacture.NumeroTiersComplet) = DictHTMLPayes(oFacture.NumeroTiersComplet) + BuildHTMLRow(oTitre, oFacture, HtmlRowStyle.Paye)
-                        Else
-                            DictHTMLPayes.Add(oFacture.NumeroTiersComplet, BuildHTMLRow(oTitre, oFacture, HtmlRowStyle.Paye))
+                            ' Report lines are grouped per NumeroTiersComplet, so one client's
+                            ' invoices stay together once the keys are sorted below.
+                            If DictHTMLPayes.ContainsKey(oFacture.NumeroTiersComplet) Then
+                                DictHTMLPayes(oFacture.NumeroTiersComplet) = DictHTMLPayes(oFacture.NumeroTiersComplet) + BuildHTMLRow(oTitre, oFacture, HtmlRowStyle.Paye)
+                            Else
+                                DictHTMLPayes.Add(oFacture.NumeroTiersComplet, BuildHTMLRow(oTitre, oFacture, HtmlRowStyle.Paye))
+                            End If
+
+                        ElseIf oTitre.CodeAction = ActionTitreMuse.RelanceEnAttente Or oTitre.CodeAction = ActionTitreMuse.RelanceDejaLancee Then
+                            Dim Style As HtmlRowStyle
+                            ' An ATM organisme invoice inside a multi-invoice title is listed as
+                            ' ignored and is not counted as unpaid.
+                            If oFacture.Organisme.EstAtm And oTitre.HasMultipleFactures Then
+                                Style = HtmlRowStyle.Ignore
+                            Else
+                                NbFacturesImpayees = NbFacturesImpayees + 1
+                                Style = HtmlRowStyle.Impaye
+                            End If
+
+                            If DictHTMLImpayes.ContainsKey(oFacture.NumeroTiersComplet) Then
+                                DictHTMLImpayes(oFacture.NumeroTiersComplet) = DictHTMLImpayes(oFacture.NumeroTiersComplet) + BuildHTMLRow(oTitre, oFacture, Style)
+                            Else
+                                DictHTMLImpayes.Add(oFacture.NumeroTiersComplet, BuildHTMLRow(oTitre, oFacture, Style))
+                            End If
                         End If
-
-                    ElseIf oTitre.CodeAction = ActionTitreMuse.RelanceEnAttente Or oTitre.CodeAction = ActionTitreMuse.RelanceDejaLancee Then
-                        Dim Style As HtmlRowStyle
-                        ' An ATM organisme invoice inside a multi-invoice title is listed as
-                        ' ignored and is not counted as unpaid.
-                        If oFacture.Organisme.EstAtm And oTitre.HasMultipleFactures Then
-                            Style = HtmlRowStyle.Ignore
-                        Else
-                            NbFacturesImpayees = NbFacturesImpayees + 1
-                            Style = HtmlRowStyle.Impaye
-                        End If
-
-                        If DictHTMLImpayes.ContainsKey(oFacture.NumeroTiersComplet) Then
-                            DictHTMLImpayes(oFacture.NumeroTiersComplet) = DictHTMLImpayes(oFacture.NumeroTiersComplet) + BuildHTMLRow(oTitre, oFacture, Style)
-                        Else
-                            DictHTMLImpayes.Add(oFacture.NumeroTiersComplet, BuildHTMLRow(oTitre, oFacture, Style))
-                        End If
-                    End If
-                Next
-            End If
-        Next
-
-
-        'On vide les donn�es du tableau
-        dBindTitres.DataSource = GetType(TitreMuse)
-
-        'On ne montre que ceux qui ont un diff�rentiel
-        _ColTitresToWork = TitreMuseCollection.NewInstance(_ColTitresToWork.Where(Function(t) Not t.Selected))
-        dBindTitres.DataSource = _ColTitresToWork
-
-        Dim stbHTMLPayes As New Text.StringBuilder
-        Dim stbHTMLImpayes As New Text.StringBuilder
-        stbHTMLPayes.Append("<TABLE border=""1"">")
-        ' The header order must match the cell order of the templates in BuildHTMLRow.
-        stbHTMLPayes.Append("<TR><TD>Action</TD><TD>Flagu�<BR>IPG</TD><TD>N� titre</TD><TD>N� Tiers</TD><TD>Nom Tiers</TD><TD>Libelle</TD><TD>Total TTC</TD><TD>Reste � payer</TD><TD>Dt. Relance</TD><TD>Type relance</TD></TR>")
-        stbHTMLImpayes.Append("<TABLE border=""1"">")
-        stbHTMLImpayes.Append("<TR><TD>Action</TD><TD>Flagu�<BR>IPG</TD><TD>N� titre</TD><TD>N� Tiers</TD><TD>Nom Tiers</TD><TD>Libelle</TD><TD>Total TTC</TD><TD>Reste � payer</TD><TD>Dt. Relance</TD><TD>Type relance</TD></TR>")
-
-        For Each Pair As KeyValuePair(Of String, String) In DictHTMLPayes.OrderBy(Function(f) f.Key)
-            stbHTMLPayes.Append(Pair.Value)
-        Next
-        stbHTMLPayes.Append("</TABLE>")
-
-        For Each Pair As KeyValuePair(Of String, String) In DictHTMLImpayes.OrderBy(Function(f) f.Key)
-            stbHTMLImpayes.Append(Pair.Value)
-        Next
-        stbHTMLImpayes.Append("</TABLE>")
-
-        Dim Destinataire As String = RefParamDivers.GetTexteParam("MAJ_RESTE_MAIL_DEST")
-        ' In test mode the report goes to MailConcepteur instead of the configured recipient.
-        Dim ToMail As String = If(ApplicationContext.ModeTest, RuntimeSettings.MailConcepteur, Destinataire)
-        Dim stbBody As String = "L'utilisateur '" & ActiveUser.NomPrenom & "' vient de passer avec succ�s une mise � jour de l'�tat des restes MUSE." &
-                        "<BR/>Comptabilit� trait�e : " & Me.ctlComptabilite.Comptabilite.Libelle &
-                        "<BR/>" & GallaTor.Extensions.StringExtensions.ToFormatInvariant("Nb. titres s�lectionn�s : {0:N0}", IntNoTitre) &
-                        "<BR/>" & GallaTor.Extensions.StringExtensions.ToFormatInvariant("Nb. factures constat�es pay�s : {0:N0}", NbFacturesSoldees) &
-                        "<BR/>" & GallaTor.Extensions.StringExtensions.ToFormatInvariant("Nb. factures constat�es impay�s : {0:N0}", NbFacturesImpayees) &
-                        "<BR/><BR/><BR/>D�tail des pi�ces sold�es :" &
-                        "<BR/>" & stbHTMLPayes.ToString &
-                        "<BR/><BR/>D�tail des pi�ces restant impay�es :" &
-                        "<BR/>" & stbHTMLImpayes.ToString
-
-        Using ReportMailMessage As New MailMessage("robot@mailer.example", ToMail, "Information de mise � jour de l'�tat des restes.", "<HTML><BODY>" & stbBody & "</BODY></HTML>")
-            ' The attachment is the file that produced the list, which is why the file input stays
-            ' locked until Reset.
-            Using Joint As New Attachment(Me.ctlFichierMuse.Fichier.FullName)
-                ReportMailMessage.IsBodyHtml = True
-                ReportMailMessage.Attachments.Add(Joint)
-                Try
-                    Using SMTPClient As SmtpClient = RuntimeSettings.ClientSmtp
-                        SMTPClient.Send(ReportMailMessage)
-                    End Using
-                Catch ex As SmtpException
-                    MessageException(ex)
-                    ' The transaction is rolled back and the sync date is not recorded.
-                    LordarenWorker.RollbackTransaction(idTransaction)
-                    GoTo FinTraitement
-                End Try
-            End Using
-        End Using
-
-        Dim paramComptabilite As Comptabilite = Me.ctlComptabilite.Comptabilite
-        Dim dteSynchro As DateTime = Date.Now
-        Dim strAuteurSynchro As String = ActiveUser.Nom
-        ' With a group set, every accounting of the group receives the same date and author.
-        If Not String.IsNullOrEmpty(paramComptabilite.Groupe) Then
-            Dim ColComptaGroupees As ComptabiliteCollection = ComptabiliteCollection.Load(paramComptabilite.Groupe)
-            For Each oCompta As Comptabilite In ColComptaGroupees
-                oCompta.SetLastSync("MUSE", dteSynchro, strAuteurSynchro)
+                    Next
+                End If
             Next
-        Else
-            paramComptabilite.SetLastSync("MUSE", dteSynchro, strAuteurSynchro)
-        End If
 
-        ' Committed only after the mail was sent and the sync date recorded.
-        LordarenWorker.CommitTransaction(idTransaction)
-        MessageInformation("MISE A JOUR TERMINEE", "La mise � jour de l'�tat des restes s'est faite correctement." & Environment.NewLine &
-                           "Un email d'information a �t� envoy� � l'adresse <" & ToMail & "> pour signaler le traitement.")
+
+            'On vide les donn�es du tableau
+            dBindTitres.DataSource = GetType(TitreMuse)
+
+            'On ne montre que ceux qui ont un diff�rentiel
+            _ColTitresToWork = TitreMuseCollection.NewInstance(_ColTitresToWork.Where(Function(t) Not t.Selected))
+            dBindTitres.DataSource = _ColTitresToWork
+
+            Dim stbHTMLPayes As New Text.StringBuilder
+            Dim stbHTMLImpayes As New Text.StringBuilder
+            stbHTMLPayes.Append("<TABLE border=""1"">")
+            ' The header order must match the cell order of the templates in BuildHTMLRow.
+            stbHTMLPayes.Append("<TR><TD>Action</TD><TD>Flagu�<BR>IPG</TD><TD>N� titre</TD><TD>N� Tiers</TD><TD>Nom Tiers</TD><TD>Libelle</TD><TD>Total TTC</TD><TD>Reste � payer</TD><TD>Dt. Relance</TD><TD>Type relance</TD></TR>")
+            stbHTMLImpayes.Append("<TABLE border=""1"">")
+            stbHTMLImpayes.Append("<TR><TD>Action</TD><TD>Flagu�<BR>IPG</TD><TD>N� titre</TD><TD>N� Tiers</TD><TD>Nom Tiers</TD><TD>Libelle</TD><TD>Total TTC</TD><TD>Reste � payer</TD><TD>Dt. Relance</TD><TD>Type relance</TD></TR>")
+
+            For Each Pair As KeyValuePair(Of String, String) In DictHTMLPayes.OrderBy(Function(f) f.Key)
+                stbHTMLPayes.Append(Pair.Value)
+            Next
+            stbHTMLPayes.Append("</TABLE>")
+
+            For Each Pair As KeyValuePair(Of String, String) In DictHTMLImpayes.OrderBy(Function(f) f.Key)
+                stbHTMLImpayes.Append(Pair.Value)
+            Next
+            stbHTMLImpayes.Append("</TABLE>")
+
+            Dim Destinataire As String = RefParamDivers.GetTexteParam("MAJ_RESTE_MAIL_DEST")
+            ' In test mode the report goes to MailConcepteur instead of the configured recipient.
+            Dim ToMail As String = If(ApplicationContext.ModeTest, RuntimeSettings.MailConcepteur, Destinataire)
+            Dim stbBody As String = "L'utilisateur '" & ActiveUser.NomPrenom & "' vient de passer avec succ�s une mise � jour de l'�tat des restes MUSE." &
+                            "<BR/>Comptabilit� trait�e : " & Me.ctlComptabilite.Comptabilite.Libelle &
+                            "<BR/>" & GallaTor.Extensions.StringExtensions.ToFormatInvariant("Nb. titres s�lectionn�s : {0:N0}", IntNoTitre) &
+                            "<BR/>" & GallaTor.Extensions.StringExtensions.ToFormatInvariant("Nb. factures constat�es pay�s : {0:N0}", NbFacturesSoldees) &
+                            "<BR/>" & GallaTor.Extensions.StringExtensions.ToFormatInvariant("Nb. factures constat�es impay�s : {0:N0}", NbFacturesImpayees) &
+                            "<BR/><BR/><BR/>D�tail des pi�ces sold�es :" &
+                            "<BR/>" & stbHTMLPayes.ToString &
+                            "<BR/><BR/>D�tail des pi�ces restant impay�es :" &
+                            "<BR/>" & stbHTMLImpayes.ToString
+
+            Using ReportMailMessage As New MailMessage("robot@mailer.example", ToMail, "Information de mise � jour de l'�tat des restes.", "<HTML><BODY>" & stbBody & "</BODY></HTML>")
+                ' The attachment is the file that produced the list, which is why the file input stays
+                ' locked until Reset.
+                Using Joint As New Attachment(Me.ctlFichierMuse.Fichier.FullName)
+                    ReportMailMessage.IsBodyHtml = True
+                    ReportMailMessage.Attachments.Add(Joint)
+                    Try
+                        Using SMTPClient As SmtpClient = RuntimeSettings.ClientSmtp
+                            SMTPClient.Send(ReportMailMessage)
+                        End Using
+                    Catch ex As SmtpException
+                        MessageException(ex)
+                        ' The transaction is rolled back and the sync date is not recorded.
+                        LordarenWorker.RollbackTransaction(idTransaction)
+                        GoTo FinTraitement
+                    End Try
+                End Using
+            End Using
+
+            Dim paramComptabilite As Comptabilite = Me.ctlComptabilite.Comptabilite
+            Dim dteSynchro As DateTime = Date.Now
+            Dim strAuteurSynchro As String = ActiveUser.Nom
+            ' With a group set, every accounting of the group receives the same date and author.
+            If Not String.IsNullOrEmpty(paramComptabilite.Groupe) Then
+                Dim ColComptaGroupees As ComptabiliteCollection = ComptabiliteCollection.Load(paramComptabilite.Groupe)
+                For Each oCompta As Comptabilite In ColComptaGroupees
+                    oCompta.SetLastSync("MUSE", dteSynchro, strAuteurSynchro)
+                Next
+            Else
+                paramComptabilite.SetLastSync("MUSE", dteSynchro, strAuteurSynchro)
+            End If
+
+            ' Committed only after the mail was sent and the sync date recorded.
+            LordarenWorker.CommitTransaction(idTransaction)
+            MessageInformation("MISE A JOUR TERMINEE", "La mise � jour de l'�tat des restes s'est faite correctement." & Environment.NewLine &
+                               "Un email d'information a �t� envoy� � l'adresse <" & ToMail & "> pour signaler le traitement.")
+        End Using
 
 
 FinTraitement:
