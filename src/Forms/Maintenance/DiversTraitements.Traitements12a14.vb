@@ -345,8 +345,9 @@ fin:
         For Each co As Cotisation In col
             Dim p As Prestation = Prestation.GetPrestation(Organisme.GetOrganisme("CARAE"), co.Prestation.CodePrestation)
             ' This needs a CARAE type to already exist for the year, species and sub-type, with
-            ' department 0. If the load finds none, tco is used at 312 without a check.
+            ' department 0. If the load finds none, the move is rolled back.
             Dim tco As TypeCotisation = TypeCotisation.Load(co.Annee, co.CodeEspece, "CARAE", CType(0, Departement), co.CodeSousTypeCotisation)
+            If tco Is Nothing Then GoTo error_retour
 
             If Not db.ExecuteNonQuery(CommandType.Text, "UPDATE dbo.FAC_FACTURE SET CdOrganisme='CARAE', CdPrestation={0} WHERE IdFacture={1};".ToFormatInvariant(p.IdPrestation, co.Facture.IdFacture)).Success Then
                 GoTo error_retour
