@@ -284,7 +284,7 @@ Public NotInheritable Class CtlFindFactTiers
 
 
         If fact Is Nothing Then
-            UserMessage.MessageCritical("Facture non trouv�e", "La facture n�{0} de l'organisme <{1}> pour l'ann�e {2} n'existe pas.", txtNumFact.Text, ctlOrganisme.Organisme, ctlAnnee.Annee.Notation4Chiffres)
+            UserMessage.MessageCritical("Facture non trouv�e", "La facture n�{0} de l'organisme <{1}> pour l'ann�e {2} n'existe pas.", txtNumFact.Text, ctlOrganisme.Organisme, ctlAnnee.Annee?.Notation4Chiffres)
             ' Clearing the text raises TextChanged, which disables the search button again.
             txtNumFact.Text = String.Empty
 
