@@ -52,7 +52,8 @@ Public NotInheritable Class DetailTitres
     ''' <summary>
     ''' Invoices of a slip are always sorted by Octagri code, and the auto-fill button stays hidden.
     ''' </summary>
-    Public Sub New(ByVal bord As Bordereau, bReadOnly As Boolean)
+    Public Sub New(services As IServiceProvider, ByVal bord As Bordereau, bReadOnly As Boolean)
+        MyBase.New(services)
 
         ' Cet appel est requis par le concepteur.
         InitializeComponent()

@@ -251,7 +251,7 @@ Namespace Forms.Compta
 
                 ElseIf e.Action = ControleBordereauAction.ShowDetailTitres Then
 
-                    Using f As New DetailTitres(e.CurrentBordereau, True)
+                    Using f As New DetailTitres(Me.Services, e.CurrentBordereau, True)
                         f.ShowDialog(GallaTor.Winforms.Core.InitialFormPosition.ParentInCenter, Me)
                     End Using
 
