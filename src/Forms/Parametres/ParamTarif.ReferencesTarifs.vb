@@ -443,6 +443,11 @@ Namespace Forms.Parametres
                 Exit Sub
             End If
 
+            ' As in the modify path, the codes come from the combos at save time.
+            t.CodeIdSecteurTva = CType(cmbSecteurTva.SelectedValue, Integer)
+            t.CodeCompteBudgetaire = CType(cmbCompteBugetaire.SelectedValue, Integer)
+            t.CodeCompteAnalytique = CType(cmbSectionAnalytique.SelectedValue, Integer)
+
             ' The zero-amount confirmation comes before Validate, so a declined prompt leaves the
             ' edit in place.
             If CheckTarif(t) Then
