@@ -10,8 +10,8 @@ Public NotInheritable Class Maintenance
     ''' <summary>
     ''' CAIAE cotisation types of the campaign (year 2 digits): 5 bovine (COBO: base fee 40 € fixed, bovine CVO 1.50 € an
     ''' UBE) and 6 ovine/caprine (COOC, no article); cotisation 7 of tiers 67123456 (10 + 2 UBE with bovine CVO) and its
-    ''' invoice 401 billed on 05/03, with its two lines (40 + 18 € HT, no VAT); when asked, the CIE prestations 12 (bovine)
-    ''' and 13 (ovine/caprine) the split treatments give the new types.
+    ''' invoice 401 billed on 05/03, with its two lines (40 + 18 € HT, no VAT); when asked, also the CIE prestations 12
+    ''' (bovine) and 13 (ovine/caprine) that the split treatments give to the new types.
     ''' </summary>
     Public Shared Sub Cotisations(campagne As String, Optional avecPrestationsCie As Boolean = False)
         Db.Execute("INSERT INTO dbo.FAC_CATEGORIE_PRESTATION VALUES ('CAIAE','IPGBO','Identification bovine',0,NULL), ('CAIAE','IPGOC','Identification ovine',0,NULL)")
